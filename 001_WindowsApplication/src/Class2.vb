@@ -1,0 +1,3 @@
+Public Class Class2
+
+End Class

@@ -1,0 +1,911 @@
+Imports System.Math
+Imports System.Data.OleDb
+Imports MathNet.Numerics.Interpolation
+Imports System.Windows.Forms.DataVisualization.Charting
+
+Partial Public Class frm_Main
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart4()
+
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_Main))
+        Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
+        Dim Legend1 As System.Windows.Forms.DataVisualization.Charting.Legend = New System.Windows.Forms.DataVisualization.Charting.Legend()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.ud_TinHR1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_TinHR1.Value = New Decimal(New Integer() {55, 0, 0, 0})
+        Me.box_LoadProfileHR1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_LoadProfileHR1.Enabled = False
+        Me.box_LoadProfileHR1.FormattingEnabled = True
+        Me.box_LoadProfileHR1.Items.AddRange(New Object() {"Constant", "Linear"})
+        Me.box_LoadProfileHR1.Location = New System.Drawing.Point(270, 102)
+        Me.box_LoadProfileHR1.Name = "box_LoadProfileHR1"
+        Me.box_LoadProfileHR1.Size = New System.Drawing.Size(114, 26)
+        Me.box_LoadProfileHR1.TabIndex = 54
+        Me.lbl_minLoadFractionHR1.AutoSize = True
+        Me.lbl_minLoadFractionHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_minLoadFractionHR1.Location = New System.Drawing.Point(6, 179)
+        Me.lbl_minLoadFractionHR1.Name = "lbl_minLoadFractionHR1"
+        Me.lbl_minLoadFractionHR1.Size = New System.Drawing.Size(188, 18)
+        Me.lbl_minLoadFractionHR1.TabIndex = 49
+        Me.lbl_minLoadFractionHR1.Text = "Minimum load Fraction [%]:"
+        Me.lbl_TambProgHR1.AutoSize = True
+        Me.lbl_TambProgHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_TambProgHR1.Location = New System.Drawing.Point(6, 131)
+        Me.lbl_TambProgHR1.Name = "lbl_TambProgHR1"
+        Me.lbl_TambProgHR1.Size = New System.Drawing.Size(284, 18)
+        Me.lbl_TambProgHR1.TabIndex = 48
+        Me.lbl_TambProgHR1.Text = "Ambient temperature at Nominal load [°C]:"
+        Me.ud_NomLoadAmbTempHR1.DecimalPlaces = 2
+        Me.ud_NomLoadAmbTempHR1.Enabled = False
+        Me.ud_NomLoadAmbTempHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_NomLoadAmbTempHR1.Location = New System.Drawing.Point(270, 129)
+        Me.ud_NomLoadAmbTempHR1.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_NomLoadAmbTempHR1.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_NomLoadAmbTempHR1.Name = "ud_NomLoadAmbTempHR1"
+        Me.ud_NomLoadAmbTempHR1.Size = New System.Drawing.Size(114, 24)
+        Me.ud_NomLoadAmbTempHR1.TabIndex = 50
+        Me.ud_NomLoadAmbTempHR1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_NomLoadAmbTempHR1.Value = New Decimal(New Integer() {5, 0, 0, -2147483648})
+        Me.ud_minLoadAmbTempHR1.DecimalPlaces = 2
+        Me.ud_minLoadAmbTempHR1.Enabled = False
+        Me.ud_minLoadAmbTempHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_minLoadAmbTempHR1.Location = New System.Drawing.Point(270, 153)
+        Me.ud_minLoadAmbTempHR1.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_minLoadAmbTempHR1.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_minLoadAmbTempHR1.Name = "ud_minLoadAmbTempHR1"
+        Me.ud_minLoadAmbTempHR1.Size = New System.Drawing.Size(114, 24)
+        Me.ud_minLoadAmbTempHR1.TabIndex = 51
+        Me.ud_minLoadAmbTempHR1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_minLoadAmbTempHR1.Value = New Decimal(New Integer() {20, 0, 0, 0})
+        Me.lbl_minLoadTHR1.AutoSize = True
+        Me.lbl_minLoadTHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_minLoadTHR1.Location = New System.Drawing.Point(6, 155)
+        Me.lbl_minLoadTHR1.Name = "lbl_minLoadTHR1"
+        Me.lbl_minLoadTHR1.Size = New System.Drawing.Size(290, 18)
+        Me.lbl_minLoadTHR1.TabIndex = 53
+        Me.lbl_minLoadTHR1.Text = "Ambient temperature at Minimum load [°C]:"
+        Me.ud_minLoadFractionHR1.DecimalPlaces = 2
+        Me.ud_minLoadFractionHR1.Enabled = False
+        Me.ud_minLoadFractionHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_minLoadFractionHR1.Location = New System.Drawing.Point(270, 177)
+        Me.ud_minLoadFractionHR1.Name = "ud_minLoadFractionHR1"
+        Me.ud_minLoadFractionHR1.Size = New System.Drawing.Size(114, 24)
+        Me.ud_minLoadFractionHR1.TabIndex = 52
+        Me.ud_minLoadFractionHR1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_minLoadFractionHR1.Value = New Decimal(New Integer() {10, 0, 0, 0})
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(6, 104)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(291, 18)
+        Me.Label8.TabIndex = 44
+        Me.Label8.Text = "Load profile with ambient temperature"
+        Me.lbl_ToutHR1.AutoSize = True
+        Me.lbl_ToutHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_ToutHR1.Location = New System.Drawing.Point(6, 30)
+        Me.lbl_ToutHR1.Name = "lbl_ToutHR1"
+        Me.lbl_ToutHR1.Size = New System.Drawing.Size(276, 18)
+        Me.lbl_ToutHR1.TabIndex = 28
+        Me.lbl_ToutHR1.Text = "Outlet temperature (secondary fluid) [°C]:"
+        Me.ck_1HR.AutoSize = True
+        Me.ck_1HR.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ck_1HR.Location = New System.Drawing.Point(6, 7)
+        Me.ck_1HR.Name = "ck_1HR"
+        Me.ck_1HR.Size = New System.Drawing.Size(239, 22)
+        Me.ck_1HR.TabIndex = 43
+        Me.ck_1HR.Text = "Nominal Heating Capacity [kW]:"
+        Me.ck_1HR.UseVisualStyleBackColor = True
+        Me.ud_ToutHR1.DecimalPlaces = 2
+        Me.ud_ToutHR1.Enabled = False
+        Me.ud_ToutHR1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_ToutHR1.Location = New System.Drawing.Point(270, 29)
+        Me.ud_ToutHR1.Maximum = New Decimal(New Integer() {137, 0, 0, 0})
+        Me.ud_ToutHR1.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_ToutHR1.Name = "ud_ToutHR1"
+        Me.ud_ToutHR1.Size = New System.Drawing.Size(114, 24)
+        Me.ud_ToutHR1.TabIndex = 30
+        Me.ud_ToutHR1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_ToutHR1.Value = New Decimal(New Integer() {65, 0, 0, 0})
+        Me.ud_Q1HR.DecimalPlaces = 2
+        Me.ud_Q1HR.Enabled = False
+        Me.ud_Q1HR.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_Q1HR.Location = New System.Drawing.Point(270, 5)
+        Me.ud_Q1HR.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
+        Me.ud_Q1HR.Name = "ud_Q1HR"
+        Me.ud_Q1HR.Size = New System.Drawing.Size(114, 24)
+        Me.ud_Q1HR.TabIndex = 41
+        Me.ud_Q1HR.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_Q1HR.Value = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.tabHR2Input.Controls.Add(Me.pBox_infoLoadHR2)
+        Me.tabHR2Input.Controls.Add(Me.ud_maxAmbTempONHR2)
+        Me.tabHR2Input.Controls.Add(Me.lbl_maxAmbTempONHR2)
+        Me.tabHR2Input.Controls.Add(Me.ud_TinHR2)
+        Me.tabHR2Input.Controls.Add(Me.lbl_TinHR2)
+        Me.tabHR2Input.Controls.Add(Me.box_LoadProfileHR2)
+        Me.tabHR2Input.Controls.Add(Me.lbl_minLoadFractionHR2)
+        Me.tabHR2Input.Controls.Add(Me.lbl_TambProgHR2)
+        Me.tabHR2Input.Controls.Add(Me.ud_NomLoadAmbTempHR2)
+        Me.tabHR2Input.Controls.Add(Me.ud_minLoadAmbTempHR2)
+        Me.tabHR2Input.Controls.Add(Me.lbl_minLoadTHR2)
+        Me.tabHR2Input.Controls.Add(Me.ud_minLoadFractionHR2)
+        Me.tabHR2Input.Controls.Add(Me.Label9)
+        Me.tabHR2Input.Controls.Add(Me.ck_2HR)
+        Me.tabHR2Input.Controls.Add(Me.ud_ToutHR2)
+        Me.tabHR2Input.Controls.Add(Me.ud_Q2HR)
+        Me.tabHR2Input.Controls.Add(Me.lbl_ToutHR2)
+        Me.tabHR2Input.Location = New System.Drawing.Point(4, 27)
+        Me.tabHR2Input.Name = "tabHR2Input"
+        Me.tabHR2Input.Size = New System.Drawing.Size(402, 202)
+        Me.tabHR2Input.TabIndex = 4
+        Me.tabHR2Input.Text = "HR2"
+        Me.tabHR2Input.UseVisualStyleBackColor = True
+        Me.pBox_infoLoadHR2.BackColor = System.Drawing.Color.White
+        Me.pBox_infoLoadHR2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
+        Me.pBox_infoLoadHR2.ErrorImage = CType(resources.GetObject("pBox_infoLoadHR2.ErrorImage"), System.Drawing.Image)
+        Me.pBox_infoLoadHR2.Image = CType(resources.GetObject("pBox_infoLoadHR2.Image"), System.Drawing.Image)
+        Me.pBox_infoLoadHR2.InitialImage = CType(resources.GetObject("pBox_infoLoadHR2.InitialImage"), System.Drawing.Image)
+        Me.pBox_infoLoadHR2.Location = New System.Drawing.Point(245, 4)
+        Me.pBox_infoLoadHR2.Name = "pBox_infoLoadHR2"
+        Me.pBox_infoLoadHR2.Size = New System.Drawing.Size(23, 23)
+        Me.pBox_infoLoadHR2.TabIndex = 61
+        Me.pBox_infoLoadHR2.TabStop = False
+        Me.ud_maxAmbTempONHR2.DecimalPlaces = 2
+        Me.ud_maxAmbTempONHR2.Enabled = False
+        Me.ud_maxAmbTempONHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_maxAmbTempONHR2.Location = New System.Drawing.Point(270, 77)
+        Me.ud_maxAmbTempONHR2.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_maxAmbTempONHR2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_maxAmbTempONHR2.Name = "ud_maxAmbTempONHR2"
+        Me.ud_maxAmbTempONHR2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_maxAmbTempONHR2.TabIndex = 59
+        Me.ud_maxAmbTempONHR2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_maxAmbTempONHR2.Value = New Decimal(New Integer() {15, 0, 0, 0})
+        Me.lbl_maxAmbTempONHR2.AutoSize = True
+        Me.lbl_maxAmbTempONHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_maxAmbTempONHR2.Location = New System.Drawing.Point(6, 78)
+        Me.lbl_maxAmbTempONHR2.Name = "lbl_maxAmbTempONHR2"
+        Me.lbl_maxAmbTempONHR2.Size = New System.Drawing.Size(306, 18)
+        Me.lbl_maxAmbTempONHR2.TabIndex = 60
+        Me.lbl_maxAmbTempONHR2.Text = "Maximum ambient temperature HR2 ON [°C]:"
+        Me.ud_TinHR2.DecimalPlaces = 2
+        Me.ud_TinHR2.Enabled = False
+        Me.ud_TinHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_TinHR2.Location = New System.Drawing.Point(270, 53)
+        Me.ud_TinHR2.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_TinHR2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_TinHR2.Name = "ud_TinHR2"
+        Me.ud_TinHR2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_TinHR2.TabIndex = 56
+        Me.ud_TinHR2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_TinHR2.Value = New Decimal(New Integer() {40, 0, 0, 0})
+        Me.lbl_TinHR2.AutoSize = True
+        Me.lbl_TinHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_TinHR2.Location = New System.Drawing.Point(6, 54)
+        Me.lbl_TinHR2.Name = "lbl_TinHR2"
+        Me.lbl_TinHR2.Size = New System.Drawing.Size(263, 18)
+        Me.lbl_TinHR2.TabIndex = 55
+        Me.lbl_TinHR2.Text = "Inlet temperature (secondary fluid) [°C]:"
+        Me.box_LoadProfileHR2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_LoadProfileHR2.Enabled = False
+        Me.box_LoadProfileHR2.FormattingEnabled = True
+        Me.box_LoadProfileHR2.Items.AddRange(New Object() {"Constant", "Linear"})
+        Me.box_LoadProfileHR2.Location = New System.Drawing.Point(270, 102)
+        Me.box_LoadProfileHR2.Name = "box_LoadProfileHR2"
+        Me.box_LoadProfileHR2.Size = New System.Drawing.Size(114, 26)
+        Me.box_LoadProfileHR2.TabIndex = 54
+        Me.lbl_minLoadFractionHR2.AutoSize = True
+        Me.lbl_minLoadFractionHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_minLoadFractionHR2.Location = New System.Drawing.Point(6, 179)
+        Me.lbl_minLoadFractionHR2.Name = "lbl_minLoadFractionHR2"
+        Me.lbl_minLoadFractionHR2.Size = New System.Drawing.Size(188, 18)
+        Me.lbl_minLoadFractionHR2.TabIndex = 49
+        Me.lbl_minLoadFractionHR2.Text = "Minimum load Fraction [%]:" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.lbl_TambProgHR2.AutoSize = True
+        Me.lbl_TambProgHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_TambProgHR2.Location = New System.Drawing.Point(6, 131)
+        Me.lbl_TambProgHR2.Name = "lbl_TambProgHR2"
+        Me.lbl_TambProgHR2.Size = New System.Drawing.Size(284, 18)
+        Me.lbl_TambProgHR2.TabIndex = 48
+        Me.lbl_TambProgHR2.Text = "Ambient temperature at Nominal load [°C]:"
+        Me.ud_NomLoadAmbTempHR2.DecimalPlaces = 2
+        Me.ud_NomLoadAmbTempHR2.Enabled = False
+        Me.ud_NomLoadAmbTempHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_NomLoadAmbTempHR2.Location = New System.Drawing.Point(270, 129)
+        Me.ud_NomLoadAmbTempHR2.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_NomLoadAmbTempHR2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_NomLoadAmbTempHR2.Name = "ud_NomLoadAmbTempHR2"
+        Me.ud_NomLoadAmbTempHR2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_NomLoadAmbTempHR2.TabIndex = 50
+        Me.ud_NomLoadAmbTempHR2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_NomLoadAmbTempHR2.Value = New Decimal(New Integer() {5, 0, 0, -2147483648})
+        Me.ud_minLoadAmbTempHR2.DecimalPlaces = 2
+        Me.ud_minLoadAmbTempHR2.Enabled = False
+        Me.ud_minLoadAmbTempHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_minLoadAmbTempHR2.Location = New System.Drawing.Point(270, 153)
+        Me.ud_minLoadAmbTempHR2.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_minLoadAmbTempHR2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_minLoadAmbTempHR2.Name = "ud_minLoadAmbTempHR2"
+        Me.ud_minLoadAmbTempHR2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_minLoadAmbTempHR2.TabIndex = 51
+        Me.ud_minLoadAmbTempHR2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_minLoadAmbTempHR2.Value = New Decimal(New Integer() {15, 0, 0, 0})
+        Me.lbl_minLoadTHR2.AutoSize = True
+        Me.lbl_minLoadTHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_minLoadTHR2.Location = New System.Drawing.Point(6, 155)
+        Me.lbl_minLoadTHR2.Name = "lbl_minLoadTHR2"
+        Me.lbl_minLoadTHR2.Size = New System.Drawing.Size(290, 18)
+        Me.lbl_minLoadTHR2.TabIndex = 53
+        Me.lbl_minLoadTHR2.Text = "Ambient temperature at Minimum load [°C]:"
+        Me.ud_minLoadFractionHR2.DecimalPlaces = 2
+        Me.ud_minLoadFractionHR2.Enabled = False
+        Me.ud_minLoadFractionHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_minLoadFractionHR2.Location = New System.Drawing.Point(270, 177)
+        Me.ud_minLoadFractionHR2.Name = "ud_minLoadFractionHR2"
+        Me.ud_minLoadFractionHR2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_minLoadFractionHR2.TabIndex = 52
+        Me.ud_minLoadFractionHR2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_minLoadFractionHR2.Value = New Decimal(New Integer() {10, 0, 0, 0})
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(6, 104)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(291, 18)
+        Me.Label9.TabIndex = 45
+        Me.Label9.Text = "Load profile with ambient temperature"
+        Me.ck_2HR.AutoSize = True
+        Me.ck_2HR.Enabled = False
+        Me.ck_2HR.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ck_2HR.Location = New System.Drawing.Point(6, 7)
+        Me.ck_2HR.Name = "ck_2HR"
+        Me.ck_2HR.Size = New System.Drawing.Size(239, 22)
+        Me.ck_2HR.TabIndex = 44
+        Me.ck_2HR.Text = "Nominal Heating Capacity [kW]:"
+        Me.ck_2HR.UseVisualStyleBackColor = True
+        Me.ud_ToutHR2.DecimalPlaces = 2
+        Me.ud_ToutHR2.Enabled = False
+        Me.ud_ToutHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_ToutHR2.Location = New System.Drawing.Point(270, 29)
+        Me.ud_ToutHR2.Maximum = New Decimal(New Integer() {137, 0, 0, 0})
+        Me.ud_ToutHR2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_ToutHR2.Name = "ud_ToutHR2"
+        Me.ud_ToutHR2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_ToutHR2.TabIndex = 31
+        Me.ud_ToutHR2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_ToutHR2.Value = New Decimal(New Integer() {50, 0, 0, 0})
+        Me.ud_Q2HR.DecimalPlaces = 2
+        Me.ud_Q2HR.Enabled = False
+        Me.ud_Q2HR.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_Q2HR.Location = New System.Drawing.Point(270, 5)
+        Me.ud_Q2HR.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
+        Me.ud_Q2HR.Name = "ud_Q2HR"
+        Me.ud_Q2HR.Size = New System.Drawing.Size(114, 24)
+        Me.ud_Q2HR.TabIndex = 42
+        Me.ud_Q2HR.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_Q2HR.Value = New Decimal(New Integer() {15, 0, 0, 0})
+        Me.lbl_ToutHR2.AutoSize = True
+        Me.lbl_ToutHR2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_ToutHR2.Location = New System.Drawing.Point(6, 30)
+        Me.lbl_ToutHR2.Name = "lbl_ToutHR2"
+        Me.lbl_ToutHR2.Size = New System.Drawing.Size(276, 18)
+        Me.lbl_ToutHR2.TabIndex = 29
+        Me.lbl_ToutHR2.Text = "Outlet temperature (secondary fluid) [°C]:"
+        Me.tabMT2Input.Controls.Add(Me.ud_minAmbTempONMT2)
+        Me.tabMT2Input.Controls.Add(Me.lbl_minAmbTempONMT2)
+        Me.tabMT2Input.Controls.Add(Me.pBox_infoLoadMT2)
+        Me.tabMT2Input.Controls.Add(Me.box_LoadProfileMT2)
+        Me.tabMT2Input.Controls.Add(Me.lbl_RefMT2)
+        Me.tabMT2Input.Controls.Add(Me.ud_RefMT2)
+        Me.tabMT2Input.Controls.Add(Me.lbl_minLoadFractionMT2)
+        Me.tabMT2Input.Controls.Add(Me.lbl_TambProgMT2)
+        Me.tabMT2Input.Controls.Add(Me.ud_NomLoadAmbTempMT2)
+        Me.tabMT2Input.Controls.Add(Me.Label11)
+        Me.tabMT2Input.Controls.Add(Me.ud_minLoadAmbTempMT2)
+        Me.tabMT2Input.Controls.Add(Me.lbl_minLoadTMT2)
+        Me.tabMT2Input.Controls.Add(Me.Ud_minLoadFractionMT2)
+        Me.tabMT2Input.Location = New System.Drawing.Point(4, 27)
+        Me.tabMT2Input.Name = "tabMT2Input"
+        Me.tabMT2Input.Padding = New System.Windows.Forms.Padding(3)
+        Me.tabMT2Input.Size = New System.Drawing.Size(402, 202)
+        Me.tabMT2Input.TabIndex = 5
+        Me.tabMT2Input.Text = "MT2"
+        Me.tabMT2Input.UseVisualStyleBackColor = True
+        Me.ud_minAmbTempONMT2.DecimalPlaces = 2
+        Me.ud_minAmbTempONMT2.Enabled = False
+        Me.ud_minAmbTempONMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_minAmbTempONMT2.Location = New System.Drawing.Point(270, 29)
+        Me.ud_minAmbTempONMT2.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_minAmbTempONMT2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_minAmbTempONMT2.Name = "ud_minAmbTempONMT2"
+        Me.ud_minAmbTempONMT2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_minAmbTempONMT2.TabIndex = 54
+        Me.ud_minAmbTempONMT2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_minAmbTempONMT2.Value = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.lbl_minAmbTempONMT2.AutoSize = True
+        Me.lbl_minAmbTempONMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_minAmbTempONMT2.Location = New System.Drawing.Point(6, 31)
+        Me.lbl_minAmbTempONMT2.Name = "lbl_minAmbTempONMT2"
+        Me.lbl_minAmbTempONMT2.Size = New System.Drawing.Size(303, 18)
+        Me.lbl_minAmbTempONMT2.TabIndex = 53
+        Me.lbl_minAmbTempONMT2.Text = "Minimum Ambient temperature MT2 ON [°C]:"
+        Me.pBox_infoLoadMT2.BackColor = System.Drawing.Color.White
+        Me.pBox_infoLoadMT2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
+        Me.pBox_infoLoadMT2.ErrorImage = CType(resources.GetObject("pBox_infoLoadMT2.ErrorImage"), System.Drawing.Image)
+        Me.pBox_infoLoadMT2.Image = CType(resources.GetObject("pBox_infoLoadMT2.Image"), System.Drawing.Image)
+        Me.pBox_infoLoadMT2.InitialImage = CType(resources.GetObject("pBox_infoLoadMT2.InitialImage"), System.Drawing.Image)
+        Me.pBox_infoLoadMT2.Location = New System.Drawing.Point(245, 4)
+        Me.pBox_infoLoadMT2.Name = "pBox_infoLoadMT2"
+        Me.pBox_infoLoadMT2.Size = New System.Drawing.Size(23, 23)
+        Me.pBox_infoLoadMT2.TabIndex = 52
+        Me.pBox_infoLoadMT2.TabStop = False
+        Me.box_LoadProfileMT2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_LoadProfileMT2.Enabled = False
+        Me.box_LoadProfileMT2.FormattingEnabled = True
+        Me.box_LoadProfileMT2.Items.AddRange(New Object() {"Constant", "Linear"})
+        Me.box_LoadProfileMT2.Location = New System.Drawing.Point(270, 54)
+        Me.box_LoadProfileMT2.Name = "box_LoadProfileMT2"
+        Me.box_LoadProfileMT2.Size = New System.Drawing.Size(114, 26)
+        Me.box_LoadProfileMT2.TabIndex = 51
+        Me.lbl_RefMT2.AutoSize = True
+        Me.lbl_RefMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_RefMT2.Location = New System.Drawing.Point(6, 7)
+        Me.lbl_RefMT2.Name = "lbl_RefMT2"
+        Me.lbl_RefMT2.Size = New System.Drawing.Size(250, 18)
+        Me.lbl_RefMT2.TabIndex = 43
+        Me.lbl_RefMT2.Text = "Nominal Refrigerating Capacity [kW]:"
+        Me.ud_RefMT2.DecimalPlaces = 2
+        Me.ud_RefMT2.Enabled = False
+        Me.ud_RefMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_RefMT2.Location = New System.Drawing.Point(270, 5)
+        Me.ud_RefMT2.Maximum = New Decimal(New Integer() {2000, 0, 0, 0})
+        Me.ud_RefMT2.Name = "ud_RefMT2"
+        Me.ud_RefMT2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_RefMT2.TabIndex = 42
+        Me.ud_RefMT2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_RefMT2.Value = New Decimal(New Integer() {15, 0, 0, 0})
+        Me.lbl_minLoadFractionMT2.AutoSize = True
+        Me.lbl_minLoadFractionMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_minLoadFractionMT2.Location = New System.Drawing.Point(6, 131)
+        Me.lbl_minLoadFractionMT2.Name = "lbl_minLoadFractionMT2"
+        Me.lbl_minLoadFractionMT2.Size = New System.Drawing.Size(188, 18)
+        Me.lbl_minLoadFractionMT2.TabIndex = 45
+        Me.lbl_minLoadFractionMT2.Text = "Minimum load Fraction [%]:"
+        Me.lbl_TambProgMT2.AutoSize = True
+        Me.lbl_TambProgMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_TambProgMT2.Location = New System.Drawing.Point(6, 83)
+        Me.lbl_TambProgMT2.Name = "lbl_TambProgMT2"
+        Me.lbl_TambProgMT2.Size = New System.Drawing.Size(284, 18)
+        Me.lbl_TambProgMT2.TabIndex = 44
+        Me.lbl_TambProgMT2.Text = "Ambient temperature at Nominal load [°C]:"
+        Me.ud_NomLoadAmbTempMT2.DecimalPlaces = 2
+        Me.ud_NomLoadAmbTempMT2.Enabled = False
+        Me.ud_NomLoadAmbTempMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_NomLoadAmbTempMT2.Location = New System.Drawing.Point(270, 81)
+        Me.ud_NomLoadAmbTempMT2.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_NomLoadAmbTempMT2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_NomLoadAmbTempMT2.Name = "ud_NomLoadAmbTempMT2"
+        Me.ud_NomLoadAmbTempMT2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_NomLoadAmbTempMT2.TabIndex = 46
+        Me.ud_NomLoadAmbTempMT2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_NomLoadAmbTempMT2.Value = New Decimal(New Integer() {32, 0, 0, 0})
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(6, 56)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(291, 18)
+        Me.Label11.TabIndex = 50
+        Me.Label11.Text = "Load profile with ambient temperature"
+        Me.ud_minLoadAmbTempMT2.DecimalPlaces = 2
+        Me.ud_minLoadAmbTempMT2.Enabled = False
+        Me.ud_minLoadAmbTempMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_minLoadAmbTempMT2.Location = New System.Drawing.Point(270, 105)
+        Me.ud_minLoadAmbTempMT2.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.ud_minLoadAmbTempMT2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_minLoadAmbTempMT2.Name = "ud_minLoadAmbTempMT2"
+        Me.ud_minLoadAmbTempMT2.Size = New System.Drawing.Size(114, 24)
+        Me.ud_minLoadAmbTempMT2.TabIndex = 47
+        Me.ud_minLoadAmbTempMT2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_minLoadAmbTempMT2.Value = New Decimal(New Integer() {4, 0, 0, 0})
+        Me.lbl_minLoadTMT2.AutoSize = True
+        Me.lbl_minLoadTMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_minLoadTMT2.Location = New System.Drawing.Point(6, 107)
+        Me.lbl_minLoadTMT2.Name = "lbl_minLoadTMT2"
+        Me.lbl_minLoadTMT2.Size = New System.Drawing.Size(290, 18)
+        Me.lbl_minLoadTMT2.TabIndex = 49
+        Me.lbl_minLoadTMT2.Text = "Ambient temperature at Minimum load [°C]:"
+        Me.Ud_minLoadFractionMT2.DecimalPlaces = 2
+        Me.Ud_minLoadFractionMT2.Enabled = False
+        Me.Ud_minLoadFractionMT2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.Ud_minLoadFractionMT2.Location = New System.Drawing.Point(270, 129)
+        Me.Ud_minLoadFractionMT2.Name = "Ud_minLoadFractionMT2"
+        Me.Ud_minLoadFractionMT2.Size = New System.Drawing.Size(114, 24)
+        Me.Ud_minLoadFractionMT2.TabIndex = 48
+        Me.Ud_minLoadFractionMT2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.Ud_minLoadFractionMT2.Value = New Decimal(New Integer() {86, 0, 0, 0})
+        Me.ud_TambStep.DecimalPlaces = 1
+        Me.ud_TambStep.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_TambStep.Increment = New Decimal(New Integer() {1, 0, 0, 65536})
+        Me.ud_TambStep.Location = New System.Drawing.Point(191, 8)
+        Me.ud_TambStep.Minimum = New Decimal(New Integer() {1, 0, 0, 65536})
+        Me.ud_TambStep.Name = "ud_TambStep"
+        Me.ud_TambStep.Size = New System.Drawing.Size(48, 24)
+        Me.ud_TambStep.TabIndex = 33
+        Me.ud_TambStep.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_TambStep.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.lbl_TambStep.AutoSize = True
+        Me.lbl_TambStep.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_TambStep.Location = New System.Drawing.Point(103, 10)
+        Me.lbl_TambStep.Name = "lbl_TambStep"
+        Me.lbl_TambStep.Size = New System.Drawing.Size(104, 18)
+        Me.lbl_TambStep.TabIndex = 32
+        Me.lbl_TambStep.Text = "Tamb step [K]:"
+        Me.pbar_Seasonal.Location = New System.Drawing.Point(136, 36)
+        Me.pbar_Seasonal.Name = "pbar_Seasonal"
+        Me.pbar_Seasonal.Size = New System.Drawing.Size(280, 15)
+        Me.pbar_Seasonal.Style = System.Windows.Forms.ProgressBarStyle.Continuous
+        Me.pbar_Seasonal.TabIndex = 26
+        Me.ud_scCond.DecimalPlaces = 2
+        Me.ud_scCond.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_scCond.Location = New System.Drawing.Point(312, 349)
+        Me.ud_scCond.Name = "ud_scCond"
+        Me.ud_scCond.Size = New System.Drawing.Size(100, 24)
+        Me.ud_scCond.TabIndex = 23
+        Me.ud_scCond.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_scCond.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        Me.ud_apGC.DecimalPlaces = 2
+        Me.ud_apGC.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_apGC.Location = New System.Drawing.Point(102, 325)
+        Me.ud_apGC.Name = "ud_apGC"
+        Me.ud_apGC.Size = New System.Drawing.Size(100, 24)
+        Me.ud_apGC.TabIndex = 22
+        Me.ud_apGC.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_apGC.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        Me.ud_apCond.DecimalPlaces = 2
+        Me.ud_apCond.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_apCond.Location = New System.Drawing.Point(312, 325)
+        Me.ud_apCond.Name = "ud_apCond"
+        Me.ud_apCond.Size = New System.Drawing.Size(100, 24)
+        Me.ud_apCond.TabIndex = 21
+        Me.ud_apCond.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_apCond.Value = New Decimal(New Integer() {3, 0, 0, 0})
+        Me.lbl_scCond.AutoSize = True
+        Me.lbl_scCond.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_scCond.Location = New System.Drawing.Point(217, 351)
+        Me.lbl_scCond.Name = "lbl_scCond"
+        Me.lbl_scCond.Size = New System.Drawing.Size(114, 18)
+        Me.lbl_scCond.TabIndex = 20
+        Me.lbl_scCond.Text = "DTsc Cond. [K]:"
+        Me.lbl_apGC.AutoSize = True
+        Me.lbl_apGC.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_apGC.Location = New System.Drawing.Point(7, 327)
+        Me.lbl_apGC.Name = "lbl_apGC"
+        Me.lbl_apGC.Size = New System.Drawing.Size(97, 18)
+        Me.lbl_apGC.TabIndex = 19
+        Me.lbl_apGC.Text = "DTap GC [K]:"
+        Me.lbl_apCond.AutoSize = True
+        Me.lbl_apCond.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_apCond.Location = New System.Drawing.Point(217, 327)
+        Me.lbl_apCond.Name = "lbl_apCond"
+        Me.lbl_apCond.Size = New System.Drawing.Size(114, 18)
+        Me.lbl_apCond.TabIndex = 18
+        Me.lbl_apCond.Text = "DTap Cond. [K]:"
+        Me.box_refCity.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_refCity.DropDownWidth = 175
+        Me.box_refCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.box_refCity.FormattingEnabled = True
+        Me.box_refCity.Location = New System.Drawing.Point(301, 7)
+        Me.box_refCity.Name = "box_refCity"
+        Me.box_refCity.Size = New System.Drawing.Size(115, 26)
+        Me.box_refCity.TabIndex = 17
+        Me.lbl_refCity.AutoSize = True
+        Me.lbl_refCity.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_refCity.Location = New System.Drawing.Point(244, 9)
+        Me.lbl_refCity.Name = "lbl_refCity"
+        Me.lbl_refCity.Size = New System.Drawing.Size(69, 18)
+        Me.lbl_refCity.TabIndex = 16
+        Me.lbl_refCity.Text = "Location:"
+        ChartArea1.AxisX.Crossing = -1.7976931348623157E+308R
+        ChartArea1.AxisX.Interval = 1000.0R
+        ChartArea1.AxisX.MajorGrid.Enabled = False
+        ChartArea1.AxisX.Maximum = 8760.0R
+        ChartArea1.AxisX.Minimum = 0R
+        ChartArea1.AxisX.Title = "Time [h]"
+        ChartArea1.AxisY.Crossing = -1.7976931348623157E+308R
+        ChartArea1.AxisY.Interval = 10.0R
+        ChartArea1.AxisY.MajorGrid.Enabled = False
+        ChartArea1.AxisY.MajorGrid.Interval = 10.0R
+        ChartArea1.AxisY.Maximum = 40.0R
+        ChartArea1.AxisY.Minimum = -20.0R
+        ChartArea1.AxisY.Title = "Tamb [°C]"
+        ChartArea1.Name = "ChartArea1"
+        ChartArea1.Position.Auto = False
+        ChartArea1.Position.Height = 94.0!
+        ChartArea1.Position.Width = 90.0!
+        ChartArea1.Position.X = 3.0!
+        ChartArea1.Position.Y = 3.0!
+        Me.Tseas_chart.ChartAreas.Add(ChartArea1)
+        Legend1.Docking = System.Windows.Forms.DataVisualization.Charting.Docking.Bottom
+        Legend1.Enabled = False
+        Legend1.LegendStyle = System.Windows.Forms.DataVisualization.Charting.LegendStyle.Row
+        Legend1.Name = "Legend1"
+        Me.Tseas_chart.Legends.Add(Legend1)
+        Me.Tseas_chart.Location = New System.Drawing.Point(6, 419)
+        Me.Tseas_chart.Name = "Tseas_chart"
+        Me.Tseas_chart.Palette = System.Windows.Forms.DataVisualization.Charting.ChartColorPalette.SemiTransparent
+        Me.Tseas_chart.Size = New System.Drawing.Size(410, 251)
+        Me.Tseas_chart.TabIndex = 15
+        Me.Tseas_chart.Text = "Chart1"
+        Me.ud_T3.DecimalPlaces = 2
+        Me.ud_T3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_T3.Location = New System.Drawing.Point(102, 397)
+        Me.ud_T3.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_T3.Name = "ud_T3"
+        Me.ud_T3.Size = New System.Drawing.Size(100, 24)
+        Me.ud_T3.TabIndex = 13
+        Me.ud_T3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_T3.Value = New Decimal(New Integer() {29, 0, 0, 0})
+        Me.ud_T3.Visible = False
+        Me.cmd_StartSeasCalc.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.cmd_StartSeasCalc.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.cmd_StartSeasCalc.FlatAppearance.BorderColor = System.Drawing.Color.SteelBlue
+        Me.cmd_StartSeasCalc.FlatAppearance.BorderSize = 2
+        Me.cmd_StartSeasCalc.FlatAppearance.MouseDownBackColor = System.Drawing.SystemColors.GradientActiveCaption
+        Me.cmd_StartSeasCalc.FlatAppearance.MouseOverBackColor = System.Drawing.SystemColors.GradientInactiveCaption
+        Me.cmd_StartSeasCalc.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmd_StartSeasCalc.Location = New System.Drawing.Point(6, 4)
+        Me.cmd_StartSeasCalc.Name = "cmd_StartSeasCalc"
+        Me.cmd_StartSeasCalc.Size = New System.Drawing.Size(92, 57)
+        Me.cmd_StartSeasCalc.TabIndex = 1
+        Me.cmd_StartSeasCalc.TabStop = False
+        Me.cmd_StartSeasCalc.Text = "Start Seasonal Calculation"
+        Me.cmd_StartSeasCalc.UseVisualStyleBackColor = False
+        Me.ud_T2.DecimalPlaces = 2
+        Me.ud_T2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_T2.Location = New System.Drawing.Point(312, 373)
+        Me.ud_T2.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_T2.Name = "ud_T2"
+        Me.ud_T2.Size = New System.Drawing.Size(100, 24)
+        Me.ud_T2.TabIndex = 12
+        Me.ud_T2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_T2.Value = New Decimal(New Integer() {17, 0, 0, 0})
+        Me.ud_T2.Visible = False
+        Me.ud_T1.DecimalPlaces = 2
+        Me.ud_T1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_T1.Location = New System.Drawing.Point(102, 373)
+        Me.ud_T1.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
+        Me.ud_T1.Name = "ud_T1"
+        Me.ud_T1.Size = New System.Drawing.Size(100, 24)
+        Me.ud_T1.TabIndex = 11
+        Me.ud_T1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.ud_T1.Value = New Decimal(New Integer() {4, 0, 0, 0})
+        Me.ud_T1.Visible = False
+        Me.lbl_T2.AutoSize = True
+        Me.lbl_T2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_T2.Location = New System.Drawing.Point(217, 376)
+        Me.lbl_T2.Name = "lbl_T2"
+        Me.lbl_T2.Size = New System.Drawing.Size(58, 18)
+        Me.lbl_T2.TabIndex = 10
+        Me.lbl_T2.Text = "T2 [°C]:"
+        Me.lbl_T2.Visible = False
+        Me.lbl_T3.AutoSize = True
+        Me.lbl_T3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_T3.Location = New System.Drawing.Point(7, 398)
+        Me.lbl_T3.Name = "lbl_T3"
+        Me.lbl_T3.Size = New System.Drawing.Size(58, 18)
+        Me.lbl_T3.TabIndex = 9
+        Me.lbl_T3.Text = "T3 [°C]:"
+        Me.lbl_T3.Visible = False
+        Me.lbl_T1.AutoSize = True
+        Me.lbl_T1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_T1.Location = New System.Drawing.Point(7, 376)
+        Me.lbl_T1.Name = "lbl_T1"
+        Me.lbl_T1.Size = New System.Drawing.Size(58, 18)
+        Me.lbl_T1.TabIndex = 8
+        Me.lbl_T1.Text = "T1 [°C]:"
+        Me.lbl_T1.Visible = False
+        Me.lbl_ctrlHP.AutoSize = True
+        Me.lbl_ctrlHP.Location = New System.Drawing.Point(7, 300)
+        Me.lbl_ctrlHP.Name = "lbl_ctrlHP"
+        Me.lbl_ctrlHP.Size = New System.Drawing.Size(243, 18)
+        Me.lbl_ctrlHP.TabIndex = 7
+        Me.lbl_ctrlHP.Text = "High Pressure Control Strategy"
+        Me.lbl_PIdiagram.AutoSize = True
+        Me.lbl_PIdiagram.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.lbl_PIdiagram.Location = New System.Drawing.Point(886, 0)
+        Me.lbl_PIdiagram.Name = "lbl_PIdiagram"
+        Me.lbl_PIdiagram.Size = New System.Drawing.Size(102, 18)
+        Me.lbl_PIdiagram.TabIndex = 43
+        Me.lbl_PIdiagram.Text = "P&&I Diagram"
+        Me.lbl_appEnvelope.AutoSize = True
+        Me.lbl_appEnvelope.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.lbl_appEnvelope.Location = New System.Drawing.Point(449, 323)
+        Me.lbl_appEnvelope.Name = "lbl_appEnvelope"
+        Me.lbl_appEnvelope.Size = New System.Drawing.Size(164, 18)
+        Me.lbl_appEnvelope.TabIndex = 42
+        Me.lbl_appEnvelope.Text = "Application Envelope"
+        Me.pBox_AppEnvelope.Location = New System.Drawing.Point(443, 331)
+        Me.pBox_AppEnvelope.Name = "pBox_AppEnvelope"
+        Me.pBox_AppEnvelope.Size = New System.Drawing.Size(430, 372)
+        Me.pBox_AppEnvelope.TabIndex = 41
+        Me.pBox_AppEnvelope.TabStop = False
+        Me.gBox_GCooler.BackColor = System.Drawing.Color.Transparent
+        Me.gBox_GCooler.Controls.Add(Me.lbl_MTExcessControl)
+        Me.gBox_GCooler.Controls.Add(Me.box_MTExcessControl)
+        Me.gBox_GCooler.Controls.Add(Me.lbl_operatingmode)
+        Me.gBox_GCooler.Controls.Add(Me.pBox_InfoEvaMT)
+        Me.gBox_GCooler.Controls.Add(Me.ck_suggestP)
+        Me.gBox_GCooler.Controls.Add(Me.lbl_THD)
+        Me.gBox_GCooler.Controls.Add(Me.lbl_pHD)
+        Me.gBox_GCooler.Controls.Add(Me.ud_THD)
+        Me.gBox_GCooler.Controls.Add(Me.box_GCtype)
+        Me.gBox_GCooler.Controls.Add(Me.ud_pHD)
+        Me.gBox_GCooler.Controls.Add(Me.ud_pMax)
+        Me.gBox_GCooler.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.gBox_GCooler.ForeColor = System.Drawing.Color.Black
+        Me.gBox_GCooler.Location = New System.Drawing.Point(6, 53)
+        Me.gBox_GCooler.Name = "gBox_GCooler"
+        Me.gBox_GCooler.Size = New System.Drawing.Size(430, 88)
+        Me.gBox_GCooler.TabIndex = 39
+        Me.gBox_GCooler.TabStop = False
+        Me.gBox_GCooler.Text = "Gas Cooler"
+        Me.lbl_MTExcessControl.AutoSize = True
+        Me.lbl_MTExcessControl.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lbl_MTExcessControl.Location = New System.Drawing.Point(6, 41)
+        Me.lbl_MTExcessControl.Name = "lbl_MTExcessControl"
+        Me.lbl_MTExcessControl.Size = New System.Drawing.Size(265, 18)
+        Me.lbl_MTExcessControl.TabIndex = 53
+        Me.lbl_MTExcessControl.Text = "Management of Capacity Excess (HR):"
+        Me.lbl_MTExcessControl.Visible = False
+        Me.box_MTExcessControl.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_MTExcessControl.Enabled = False
+        Me.box_MTExcessControl.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.box_MTExcessControl.FormattingEnabled = True
+        Me.box_MTExcessControl.Items.AddRange(New Object() {"None", "Auxiliary Evaporator (MT level)", "GC outlet temperature regulation"})
+        Me.box_MTExcessControl.Location = New System.Drawing.Point(9, 59)
+        Me.box_MTExcessControl.Name = "box_MTExcessControl"
+        Me.box_MTExcessControl.Size = New System.Drawing.Size(209, 26)
+        Me.box_MTExcessControl.TabIndex = 52
+        Me.box_MTExcessControl.Visible = False
+        Me.lbl_operatingmode.AutoSize = True
+        Me.lbl_operatingmode.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_operatingmode.Location = New System.Drawing.Point(6, 66)
+        Me.lbl_operatingmode.Name = "lbl_operatingmode"
+        Me.lbl_operatingmode.Size = New System.Drawing.Size(118, 18)
+        Me.lbl_operatingmode.TabIndex = 48
+        Me.lbl_operatingmode.Text = "Operating Mode:"
+        Me.lbl_operatingmode.Visible = False
+        Me.pBox_InfoEvaMT.BackColor = System.Drawing.Color.White
+        Me.pBox_InfoEvaMT.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
+        Me.pBox_InfoEvaMT.ErrorImage = CType(resources.GetObject("pBox_InfoEvaMT.ErrorImage"), System.Drawing.Image)
+        Me.pBox_InfoEvaMT.Image = CType(resources.GetObject("pBox_InfoEvaMT.Image"), System.Drawing.Image)
+        Me.pBox_InfoEvaMT.InitialImage = CType(resources.GetObject("pBox_InfoEvaMT.InitialImage"), System.Drawing.Image)
+        Me.pBox_InfoEvaMT.Location = New System.Drawing.Point(224, 59)
+        Me.pBox_InfoEvaMT.Name = "pBox_InfoEvaMT"
+        Me.pBox_InfoEvaMT.Size = New System.Drawing.Size(23, 23)
+        Me.pBox_InfoEvaMT.TabIndex = 51
+        Me.pBox_InfoEvaMT.TabStop = False
+        Me.pBox_InfoEvaMT.Visible = False
+        Me.ck_suggestP.AutoSize = True
+        Me.ck_suggestP.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ck_suggestP.Location = New System.Drawing.Point(242, 18)
+        Me.ck_suggestP.Name = "ck_suggestP"
+        Me.ck_suggestP.Size = New System.Drawing.Size(229, 22)
+        Me.ck_suggestP.TabIndex = 41
+        Me.ck_suggestP.Text = "Suggest Gas Cooler Pressure"
+        Me.ck_suggestP.UseVisualStyleBackColor = True
+        Me.box_GCtype.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_GCtype.Enabled = False
+        Me.box_GCtype.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.box_GCtype.FormattingEnabled = True
+        Me.box_GCtype.Items.AddRange(New Object() {"Air-Cooled", "Evaporative"})
+        Me.box_GCtype.Location = New System.Drawing.Point(178, 40)
+        Me.box_GCtype.Name = "box_GCtype"
+        Me.box_GCtype.Size = New System.Drawing.Size(120, 26)
+        Me.box_GCtype.TabIndex = 47
+        Me.box_GCtype.Visible = False
+        Me.gBox_FGas.BackColor = System.Drawing.Color.Transparent
+        Me.gBox_FGas.Controls.Add(Me.lbl_entrRatio)
+        Me.gBox_FGas.Controls.Add(Me.ud_entrRatio)
+        Me.gBox_FGas.Controls.Add(Me.ck_Ejector)
+        Me.gBox_FGas.Controls.Add(Me.box_FGBIHE)
+        Me.gBox_FGas.Controls.Add(Me.ck_FGBIHE)
+        Me.gBox_FGas.Controls.Add(Me.ck_extLiqSC)
+        Me.gBox_FGas.Controls.Add(Me.ud_extLiqSC)
+        Me.gBox_FGas.Controls.Add(Me.box_FGas)
+        Me.gBox_FGas.Controls.Add(Me.ck_FGas)
+        Me.gBox_FGas.Controls.Add(Me.ud_FgbOH)
+        Me.gBox_FGas.Controls.Add(Me.lbl_pMD)
+        Me.gBox_FGas.Controls.Add(Me.lbl_FgbOH)
+        Me.gBox_FGas.Controls.Add(Me.ud_pMD)
+        Me.gBox_FGas.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.gBox_FGas.ForeColor = System.Drawing.Color.Black
+        Me.gBox_FGas.Location = New System.Drawing.Point(443, 0)
+        Me.gBox_FGas.Name = "gBox_FGas"
+        Me.gBox_FGas.Size = New System.Drawing.Size(430, 141)
+        Me.gBox_FGas.TabIndex = 38
+        Me.gBox_FGas.TabStop = False
+        Me.gBox_FGas.Text = "Flash Gas Tank"
+        Me.lbl_entrRatio.AutoSize = True
+        Me.lbl_entrRatio.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.lbl_entrRatio.Location = New System.Drawing.Point(293, 63)
+        Me.lbl_entrRatio.Name = "lbl_entrRatio"
+        Me.lbl_entrRatio.Size = New System.Drawing.Size(73, 18)
+        Me.lbl_entrRatio.TabIndex = 49
+        Me.lbl_entrRatio.Text = "Fixed ω [-]"
+        Me.ToolTip1.SetToolTip(Me.lbl_entrRatio, "Use a fixed value of entrainment ratio instead of a integrated performance curve " & _
+        "if ω is different from 0")
+        Me.lbl_entrRatio.Visible = False
+        Me.ud_entrRatio.DecimalPlaces = 3
+        Me.ud_entrRatio.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_entrRatio.Increment = New Decimal(New Integer() {5, 0, 0, 196608})
+        Me.ud_entrRatio.Location = New System.Drawing.Point(361, 61)
+        Me.ud_entrRatio.Maximum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.ud_entrRatio.Name = "ud_entrRatio"
+        Me.ud_entrRatio.Size = New System.Drawing.Size(57, 24)
+        Me.ud_entrRatio.TabIndex = 48
+        Me.ud_entrRatio.Visible = False
+        Me.ck_Ejector.AutoSize = True
+        Me.ck_Ejector.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ck_Ejector.Location = New System.Drawing.Point(297, 40)
+        Me.ck_Ejector.Name = "ck_Ejector"
+        Me.ck_Ejector.Size = New System.Drawing.Size(106, 22)
+        Me.ck_Ejector.TabIndex = 47
+        Me.ck_Ejector.Text = "Add Ejector"
+        Me.ck_Ejector.UseVisualStyleBackColor = True
+        Me.ck_Ejector.Visible = False
+        Me.box_FGBIHE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_FGBIHE.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.box_FGBIHE.FormattingEnabled = True
+        Me.box_FGBIHE.Items.AddRange(New Object() {"High Pressure Line", "Intermediate Pressure Line", "Liquid Line"})
+        Me.box_FGBIHE.Location = New System.Drawing.Point(223, 88)
+        Me.box_FGBIHE.Name = "box_FGBIHE"
+        Me.box_FGBIHE.Size = New System.Drawing.Size(195, 26)
+        Me.box_FGBIHE.TabIndex = 46
+        Me.box_FGBIHE.Visible = False
+        Me.ck_extLiqSC.AutoSize = True
+        Me.ck_extLiqSC.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ck_extLiqSC.Location = New System.Drawing.Point(9, 64)
+        Me.ck_extLiqSC.Name = "ck_extLiqSC"
+        Me.ck_extLiqSC.Size = New System.Drawing.Size(226, 22)
+        Me.ck_extLiqSC.TabIndex = 45
+        Me.ck_extLiqSC.Text = "Add External Liquid Subcooler"
+        Me.ck_extLiqSC.UseVisualStyleBackColor = True
+        Me.ud_extLiqSC.DecimalPlaces = 1
+        Me.ud_extLiqSC.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ud_extLiqSC.Location = New System.Drawing.Point(223, 64)
+        Me.ud_extLiqSC.Name = "ud_extLiqSC"
+        Me.ud_extLiqSC.Size = New System.Drawing.Size(57, 24)
+        Me.ud_extLiqSC.TabIndex = 44
+        Me.ud_extLiqSC.Value = New Decimal(New Integer() {10, 0, 0, 0})
+        Me.ud_extLiqSC.Visible = False
+        Me.box_FGas.BackColor = System.Drawing.SystemColors.Window
+        Me.box_FGas.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_FGas.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.box_FGas.FormattingEnabled = True
+        Me.box_FGas.Items.AddRange(New Object() {"FGB (Flash Gas Bypass)", "Eco (Parallel Compression)", "Eco + FGB"})
+        Me.box_FGas.Location = New System.Drawing.Point(223, 12)
+        Me.box_FGas.Name = "box_FGas"
+        Me.box_FGas.Size = New System.Drawing.Size(195, 26)
+        Me.box_FGas.TabIndex = 42
+        Me.ck_FGas.AutoSize = True
+        Me.ck_FGas.Checked = False
+        Me.ck_FGas.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.ck_FGas.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.ck_FGas.Location = New System.Drawing.Point(9, 18)
+        Me.ck_FGas.Name = "ck_FGas"
+        Me.ck_FGas.Size = New System.Drawing.Size(164, 22)
+        Me.ck_FGas.TabIndex = 41
+        Me.ck_FGas.Text = "Add Flash Gas Tank"
+        Me.ck_FGas.UseVisualStyleBackColor = True
+        Me.gBox_PSupply.BackColor = System.Drawing.Color.Transparent
+        Me.gBox_PSupply.Controls.Add(Me.box_PS)
+        Me.gBox_PSupply.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.gBox_PSupply.ForeColor = System.Drawing.Color.Black
+        Me.gBox_PSupply.Location = New System.Drawing.Point(6, 0)
+        Me.gBox_PSupply.Name = "gBox_PSupply"
+        Me.gBox_PSupply.Size = New System.Drawing.Size(210, 53)
+        Me.gBox_PSupply.TabIndex = 37
+        Me.gBox_PSupply.TabStop = False
+        Me.gBox_PSupply.Text = "Power Supply"
+        Me.box_PS.BackColor = System.Drawing.SystemColors.Window
+        Me.box_PS.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.box_PS.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        Me.box_PS.FormattingEnabled = True
+        Me.box_PS.Location = New System.Drawing.Point(77, 22)
+        Me.box_PS.Name = "box_PS"
+        Me.box_PS.Size = New System.Drawing.Size(125, 26)
+        Me.box_PS.TabIndex = 7
+        Me.pBox_System.InitialImage = Nothing
+        Me.pBox_System.Location = New System.Drawing.Point(880, 8)
+        Me.pBox_System.Name = "pBox_System"
+        Me.pBox_System.Size = New System.Drawing.Size(430, 695)
+        Me.pBox_System.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.pBox_System.TabIndex = 40
+        Me.pBox_System.TabStop = False
+        Me.tabSelection.AutoScroll = True
+        Me.tabSelection.BackColor = System.Drawing.Color.White
+        Me.tabSelection.Controls.Add(Me.lbl_info)
+        Me.tabSelection.Controls.Add(Me.cmd_Sel2)
+        Me.tabSelection.Controls.Add(Me.cmd_Sel1)
+        Me.tabSelection.Controls.Add(Me.tblSel1)
+        Me.tabSelection.Location = New System.Drawing.Point(4, 27)
+        Me.tabSelection.Name = "tabSelection"
+        Me.tabSelection.Size = New System.Drawing.Size(1327, 707)
+        Me.tabSelection.TabIndex = 2
+        Me.tabSelection.Text = "Selection"
+        Me.lbl_info.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.lbl_info.AutoSize = True
+        Me.lbl_info.ForeColor = System.Drawing.Color.Red
+        Me.lbl_info.Location = New System.Drawing.Point(30, 682)
+        Me.lbl_info.Name = "lbl_info"
+        Me.lbl_info.Size = New System.Drawing.Size(450, 18)
+        Me.lbl_info.TabIndex = 10
+        Me.lbl_info.Text = "NOTE: Use ""Check Calculation Function"" to improve your selection"
+        Me.cmd_Sel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmd_Sel2.BackColor = System.Drawing.Color.SteelBlue
+        Me.cmd_Sel2.FlatAppearance.BorderColor = System.Drawing.Color.SteelBlue
+        Me.cmd_Sel2.FlatAppearance.MouseDownBackColor = System.Drawing.Color.SteelBlue
+        Me.cmd_Sel2.FlatAppearance.MouseOverBackColor = System.Drawing.Color.LightSteelBlue
+        Me.cmd_Sel2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmd_Sel2.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
+        Me.cmd_Sel2.ForeColor = System.Drawing.Color.White
+        Me.cmd_Sel2.Location = New System.Drawing.Point(1097, 672)
+        Me.cmd_Sel2.Name = "cmd_Sel2"
+        Me.cmd_Sel2.Size = New System.Drawing.Size(211, 27)
+        Me.cmd_Sel2.TabIndex = 9
+        Me.cmd_Sel2.Text = "Show Selection 2"
+        Me.cmd_Sel2.UseVisualStyleBackColor = False
+        Me.cmd_Sel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmd_Sel1.BackColor = System.Drawing.Color.SteelBlue
+        Me.cmd_Sel1.FlatAppearance.BorderColor = System.Drawing.Color.SteelBlue
+        Me.cmd_Sel1.FlatAppearance.MouseDownBackColor = System.Drawing.Color.SteelBlue
+        Me.cmd_Sel1.FlatAppearance.MouseOverBackColor = System.Drawing.Color.LightSteelBlue
+        Me.cmd_Sel1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmd_Sel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
+        Me.cmd_Sel1.ForeColor = System.Drawing.Color.White
+        Me.cmd_Sel1.Location = New System.Drawing.Point(880, 672)
+        Me.cmd_Sel1.Name = "cmd_Sel1"
+        Me.cmd_Sel1.Size = New System.Drawing.Size(211, 27)
+        Me.cmd_Sel1.TabIndex = 8
+        Me.cmd_Sel1.Text = "Show Selection 1"
+        Me.cmd_Sel1.UseVisualStyleBackColor = False
+        Me.tblSel1.AllowUserToAddRows = False
+        Me.tblSel1.AllowUserToDeleteRows = False
+        Me.tblSel1.AllowUserToResizeRows = False
+        Me.tblSel1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tblSel1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.tblSel1.BackgroundColor = System.Drawing.Color.White
+        Me.tblSel1.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.tblSel1.CellBorderStyle = System.Windows.Forms.DataGridViewCellBorderStyle.SingleHorizontal
+        Me.tblSel1.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.LightBlue
+        DataGridViewCellStyle1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        DataGridViewCellStyle1.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle1.SelectionBackColor = System.Drawing.Color.LightBlue
+        DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.tblSel1.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
+        Me.tblSel1.ColumnHeadersVisible = False
+        Me.tblSel1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.dSel1, Me.dSel2, Me.dSel3, Me.dsel4, Me.dsel5})
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle2.BackColor = System.Drawing.Color.White
+        DataGridViewCellStyle2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
+        DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.White
+        DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.tblSel1.DefaultCellStyle = DataGridViewCellStyle2
+        Me.tblSel1.EnableHeadersVisualStyles = False
+        Me.tblSel1.GridColor = System.Drawing.Color.SteelBlue
+        Me.tblSel1.Location = New System.Drawing.Point(6, 7)
+        Me.tblSel1.Name = "tblSel1"
+        Me.tblSel1.ReadOnly = True
+        Me.tblSel1.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+
+    End Sub
+End Class

@@ -1,0 +1,62 @@
+Partial Class frm_Main
+    Inherits System.Windows.Forms.Form
+
+
+    Friend WithEvents Tcond As DataGridViewTextBoxColumn
+    Friend WithEvents Pgc As DataGridViewTextBoxColumn
+    Friend WithEvents Pmd As DataGridViewTextBoxColumn
+    Friend WithEvents Transcritical As DataGridViewTextBoxColumn
+    Friend WithEvents ECOStatus As DataGridViewTextBoxColumn
+    Friend WithEvents QMT As DataGridViewTextBoxColumn
+    Friend WithEvents QMTtarget As DataGridViewTextBoxColumn
+    Friend WithEvents MTLoadMatch As DataGridViewTextBoxColumn
+    Friend WithEvents QMT2 As DataGridViewTextBoxColumn
+    Friend WithEvents QMT2target As DataGridViewTextBoxColumn
+    Friend WithEvents MT2LoadMatch As DataGridViewTextBoxColumn
+    Friend WithEvents EVA_aux As DataGridViewTextBoxColumn
+    Friend WithEvents QLT As DataGridViewTextBoxColumn
+    Friend WithEvents QLTtarget As DataGridViewTextBoxColumn
+    Friend WithEvents LTLoadMatch As DataGridViewTextBoxColumn
+    Friend WithEvents QAC As DataGridViewTextBoxColumn
+    Friend WithEvents QACTarget As DataGridViewTextBoxColumn
+    Friend WithEvents QACLoadMatch As DataGridViewTextBoxColumn
+    Friend WithEvents Pads As DataGridViewTextBoxColumn
+    Friend WithEvents COP As DataGridViewTextBoxColumn
+    Friend WithEvents COPsys As DataGridViewTextBoxColumn
+    Friend WithEvents QGC As DataGridViewTextBoxColumn
+    Friend WithEvents QHR1 As DataGridViewTextBoxColumn
+    Friend WithEvents QHR1Target As DataGridViewTextBoxColumn
+    Friend WithEvents QHR1LoadMatch As DataGridViewTextBoxColumn
+    Friend WithEvents QHR2 As DataGridViewTextBoxColumn
+    Friend WithEvents QHR2Target As DataGridViewTextBoxColumn
+    Friend WithEvents QHR2LoadMatch As DataGridViewTextBoxColumn
+    Friend WithEvents mTOT As DataGridViewTextBoxColumn
+    Friend WithEvents Info As DataGridViewTextBoxColumn
+    Friend WithEvents BilancioPP As DataGridViewTextBoxColumn
+    Friend WithEvents MT_ora As DataGridViewTextBoxColumn
+    Friend WithEvents MT_Tamb As DataGridViewTextBoxColumn
+    Friend WithEvents MT_TGCTcond As DataGridViewTextBoxColumn
+    Friend WithEvents MT_Tcond As DataGridViewTextBoxColumn
+    Friend WithEvents MT_Pgc As DataGridViewTextBoxColumn
+    Friend WithEvents MT_Pmd As DataGridViewTextBoxColumn
+    Friend WithEvents MT_Transcritical As DataGridViewTextBoxColumn
+    Friend WithEvents MT_ECOStatus As DataGridViewTextBoxColumn
+    Friend WithEvents MT_QMT As DataGridViewTextBoxColumn
+    Friend WithEvents MT_Pads As DataGridViewTextBoxColumn
+    Friend WithEvents MT_COP As DataGridViewTextBoxColumn
+    Friend WithEvents MT_SHmix As DataGridViewTextBoxColumn
+    Friend WithEvents MT_TDisch As DataGridViewTextBoxColumn
+    Friend WithEvents MT_mMT As DataGridViewTextBoxColumn
+    Friend WithEvents MT_mFGB As DataGridViewTextBoxColumn
+    Friend WithEvents MT_nFS1 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_nCapa1 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_StepCapa1 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_nVS1 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_f1 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_nFS2 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_nCapa2 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_StepCapa2 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_nVS2 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_f2 As DataGridViewTextBoxColumn
+    Friend WithEvents MT_Bilancio As DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,3 @@
+Public Class frm_infoLoadMT
+
+End Class

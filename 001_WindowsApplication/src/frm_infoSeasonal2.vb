@@ -1,0 +1,3 @@
+Public Class frm_infoSeasonal2
+
+End Class

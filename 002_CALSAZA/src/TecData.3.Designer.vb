@@ -1,0 +1,65 @@
+Partial Class TecData
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_legend As System.Windows.Forms.Label
+    Friend WithEvents lbl_Tamb As System.Windows.Forms.Label
+    Friend WithEvents tblPoly_Custom As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_EvOH1 As System.Windows.Forms.Label
+    Friend WithEvents lbl_CName As System.Windows.Forms.Label
+    Friend WithEvents pBox_AppEnvelope As System.Windows.Forms.PictureBox
+    Friend WithEvents boxMotoreGiuntoCoprigiunto As System.Windows.Forms.ComboBox
+    Friend WithEvents tblMotoreGiuntoCoprigiunto As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_MotoreGiuntoCoprigiunto As System.Windows.Forms.Label
+    Friend WithEvents lbl_F_UM As System.Windows.Forms.Label
+    Friend WithEvents lbl_EvOH_UM As System.Windows.Forms.Label
+    Friend WithEvents lbl_OH_UM As System.Windows.Forms.Label
+    Friend WithEvents lbl_SC_UM As System.Windows.Forms.Label
+    Friend WithEvents tabDrawing As System.Windows.Forms.TabPage
+    Friend WithEvents cmd_Zoom_più As System.Windows.Forms.Button
+    Friend WithEvents cmd_Zoom_meno As System.Windows.Forms.Button
+    Friend WithEvents panel_Drawing As System.Windows.Forms.Panel
+    Friend WithEvents pbox_Drawing As System.Windows.Forms.PictureBox
+    Friend WithEvents cmd_Zoom_std As System.Windows.Forms.Button
+    Friend WithEvents tblLegend As System.Windows.Forms.DataGridView
+    Friend WithEvents tblTec As System.Windows.Forms.DataGridView
+    Friend WithEvents tabSound As System.Windows.Forms.TabPage
+    Friend WithEvents ud_Distance As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lbl_Distance As System.Windows.Forms.Label
+    Friend WithEvents tblSound As System.Windows.Forms.DataGridView
+    Friend WithEvents lbl_Distance_UM As System.Windows.Forms.Label
+    Friend WithEvents pbox_Connect As System.Windows.Forms.PictureBox
+    Friend WithEvents cmd_ConnectionPDF As System.Windows.Forms.Button
+    Friend WithEvents cmd_Export_poly As System.Windows.Forms.Button
+    Friend WithEvents cmd_Export_polyCustom As System.Windows.Forms.Button
+    Friend WithEvents cmd_Export_Perf As System.Windows.Forms.Button
+    Friend WithEvents cmd_Export_Tec As System.Windows.Forms.Button
+    Friend WithEvents cmd_Export_Sound As System.Windows.Forms.Button
+    Friend WithEvents cmd_Export_Coupling As System.Windows.Forms.Button
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents cmd_print As System.Windows.Forms.Button
+    Friend WithEvents cmd_catalog_excel As System.Windows.Forms.Button
+    Friend WithEvents pbar_catalog As System.Windows.Forms.ProgressBar
+    Friend WithEvents lbl_coupling As System.Windows.Forms.Label
+    Friend WithEvents cmd_performance_excel As System.Windows.Forms.Button
+    Friend WithEvents pbar_performance As System.Windows.Forms.ProgressBar
+    Friend WithEvents TabDocumentation As System.Windows.Forms.TabPage
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+
+    Friend WithEvents tabEcoDesign As System.Windows.Forms.TabPage
+    Friend WithEvents lbl_EcoDTitle As System.Windows.Forms.Label
+    Friend WithEvents lbl_EcoDRef As System.Windows.Forms.Label
+    Friend WithEvents lbl_EcoDUnit As System.Windows.Forms.Label
+    Friend WithEvents cmd_calcAllPoly As Button
+    Friend WithEvents pbar_poly As ProgressBar
+    Friend WithEvents lbl_title_Ref As Label
+    Friend WithEvents lbl_conditions_ref As Label
+    Friend WithEvents lbl_cert As Label
+    Friend WithEvents pbox_certification_3 As PictureBox
+    Friend WithEvents pbox_certification_2 As PictureBox
+    Friend WithEvents lbl_cert_title As Label
+    Friend WithEvents pbox_certification_1 As PictureBox
+    Friend WithEvents ck_v9 As CheckBox
+    Friend WithEvents ck_v10 As CheckBox
+End Class

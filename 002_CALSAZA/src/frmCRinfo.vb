@@ -1,0 +1,3 @@
+Public Class frmCRinfo
+
+End Class

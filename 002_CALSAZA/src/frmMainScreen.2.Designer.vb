@@ -1,0 +1,54 @@
+Partial Class frmMainScreen
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_VS As System.Windows.Forms.Label
+    Friend WithEvents lbl_FS As System.Windows.Forms.Label
+    Friend WithEvents lbl_CName As System.Windows.Forms.Label
+    Friend WithEvents box_Eco_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Eco_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Step_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Step_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Eco As System.Windows.Forms.Label
+    Friend WithEvents lbl_Step As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents box_Eco_6 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Step_6 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Comp_6 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd_info_6 As System.Windows.Forms.Button
+    Friend WithEvents ck_C6 As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_Comp_6 As System.Windows.Forms.Label
+    Friend WithEvents ud_VS_6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_FS_6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_F_6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents box_Eco_5 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Step_5 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Comp_5 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd_info_5 As System.Windows.Forms.Button
+    Friend WithEvents ck_C5 As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_Comp_5 As System.Windows.Forms.Label
+    Friend WithEvents ud_VS_5 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_FS_5 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_F_5 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents box_Eco_4 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Step_4 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Comp_4 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd_info_4 As System.Windows.Forms.Button
+    Friend WithEvents ck_C4 As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_Comp_4 As System.Windows.Forms.Label
+    Friend WithEvents ud_VS_4 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_FS_4 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_F_4 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents box_Eco_3 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Step_3 As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Comp_3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd_info_3 As System.Windows.Forms.Button
+    Friend WithEvents ck_C3 As System.Windows.Forms.CheckBox
+    Friend WithEvents lbl_Comp_3 As System.Windows.Forms.Label
+    Friend WithEvents ud_VS_3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_FS_3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_F_3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lbl_Mode As System.Windows.Forms.Label
+    Friend WithEvents box_Mode As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd_avanti As System.Windows.Forms.Button
+    Friend WithEvents cmd_meno As Button
+End Class

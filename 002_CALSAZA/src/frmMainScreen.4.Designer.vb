@@ -1,0 +1,51 @@
+Partial Class frmMainScreen
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents box_Unit As ComboBox
+    Friend WithEvents lbl_Ta As Label
+    Friend WithEvents lbl_Ta_UM As Label
+    Friend WithEvents ud_Ta As NumericUpDown
+    Friend WithEvents tblSelection As DataGridView
+    Friend WithEvents lbl_SEPR As Label
+    Friend WithEvents lbl_note_RSH As Label
+    Friend WithEvents box_pSupDisp As ComboBox
+    Friend WithEvents box_conn_6 As ComboBox
+    Friend WithEvents box_conn_5 As ComboBox
+    Friend WithEvents box_conn_4 As ComboBox
+    Friend WithEvents box_conn_3 As ComboBox
+    Friend WithEvents box_conn_2 As ComboBox
+    Friend WithEvents box_conn_1 As ComboBox
+    Friend WithEvents lbl_conn As Label
+    Friend WithEvents lbl_SC_Eco_UM As Label
+    Friend WithEvents ud_SC_Eco As NumericUpDown
+    Friend WithEvents lbl_SC_Eco As Label
+    Friend WithEvents cmd_SC_Eco As Button
+    Friend WithEvents pBox_info As PictureBox
+    Friend WithEvents mHelp As ToolStripMenuItem
+    Friend WithEvents mOpen As ToolStripMenuItem
+    Friend WithEvents mSave As ToolStripMenuItem
+    Friend WithEvents m_CheckUpdate As ToolStripMenuItem
+    Friend WithEvents mExport As ToolStripMenuItem
+    Friend WithEvents mInfo As ToolStripMenuItem
+    Friend WithEvents box_speedDisp As ComboBox
+    Friend WithEvents ck_SuggestGCP As CheckBox
+    Friend WithEvents box_fanSpeed As ComboBox
+    Friend WithEvents pBox_Erp As PictureBox
+    Friend WithEvents lbl_fanSpeed As Label
+    Friend WithEvents cmd_PrintAllEcoDesignDec As Button
+    Friend WithEvents PrintDocument2 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents lbl_outProd As Label
+    Friend WithEvents lbl_note_TminOil As Label
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents ck_FormerTypes As CheckBox
+    Friend WithEvents tabPI_Env As TabControl
+    Friend WithEvents tabEnvelope As TabPage
+    Friend WithEvents tabPI As TabPage
+    Friend WithEvents pBox_PI As PictureBox
+    Friend WithEvents ck_automaticConn As CheckBox
+    Friend WithEvents mUpdate As ToolStripMenuItem
+    Friend WithEvents mUpdate_v1_13 As ToolStripMenuItem
+    Friend WithEvents mUpdate_v1_14 As ToolStripMenuItem
+    Friend WithEvents cmd_ColdRoom As Button
+    Friend WithEvents mUpdate_v1_15 As ToolStripMenuItem
+End Class

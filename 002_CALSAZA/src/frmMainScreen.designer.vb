@@ -1,0 +1,56 @@
+Partial Class frmMainScreen
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mMenu As System.Windows.Forms.MenuStrip
+    Friend WithEvents mFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mOption As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mUnits As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mInternet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mInt_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mQstMark As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmd_Exit As System.Windows.Forms.Button
+    Friend WithEvents cmd_Calc As System.Windows.Forms.Button
+    Friend WithEvents lbl_Refrigerant As System.Windows.Forms.Label
+    Friend WithEvents lbl_ReferenceT As System.Windows.Forms.Label
+    Friend WithEvents lbl_QTarget As System.Windows.Forms.Label
+    Friend WithEvents box_Refrigerant As System.Windows.Forms.ComboBox
+    Friend WithEvents box_ReferenceT As System.Windows.Forms.ComboBox
+    Friend WithEvents box_Comp_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Comp_1 As System.Windows.Forms.Label
+    Friend WithEvents ud_QTarget As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents cmd_info_2 As System.Windows.Forms.Button
+    Friend WithEvents ud_FS_2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_VS_2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lbl_Comp_2 As System.Windows.Forms.Label
+    Friend WithEvents box_Comp_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd_info_1 As System.Windows.Forms.Button
+    Friend WithEvents ud_FS_1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_VS_1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ck_C2 As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents box_powerSup As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_powerSup As System.Windows.Forms.Label
+    Friend WithEvents opt_Calc_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt_Calc_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents box_Family As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents ud_SC As System.Windows.Forms.NumericUpDown
+    Friend WithEvents box_SC As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Tc As System.Windows.Forms.Label
+    Friend WithEvents ud_Tc As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents box_EvOH As System.Windows.Forms.ComboBox
+    Friend WithEvents ud_EvOH As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_OH As System.Windows.Forms.NumericUpDown
+    Friend WithEvents box_OH As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Te As System.Windows.Forms.Label
+    Friend WithEvents ud_Te As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_F_2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ud_F_1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lbl_F As System.Windows.Forms.Label
+End Class
