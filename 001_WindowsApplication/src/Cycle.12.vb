@@ -2,13 +2,6 @@ Imports System.Math
 
 Partial Public Class Cycle
 
-    Public Property Boost As Booster
-    Public Property Eco As Eco
-    Public Property pMD As Double
-    Public Property pHD As Double
-    Public Property THD As Double
-    Public Property TK_Application As Boolean
-    Public Property Ejector As Boolean
 
     Public Function MaxMassFlow_ECO(ByRef p As List(Of WorkingPoint), ByRef Comp As List(Of Compressor)) As Double    'per x = 0
 

@@ -11,7 +11,6 @@ Partial Public Class frmMainScreen
     ''' <summary>
     ''' Holds the space-separated tokens of the chosen step text.
     ''' </summary>
-    Public scelta_stepValue As Object()
 
 #End Region
 

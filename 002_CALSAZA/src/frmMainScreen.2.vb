@@ -59,7 +59,6 @@ Partial Public Class frmMainScreen
     ''' <summary>
     ''' Declared without a type, so the three elements are Object.
     ''' </summary>
-    Public scelta_stepValue(2)
     Public contaCompName As Integer = 1
     Public isRSH As Boolean = False
     Public gbIsCertASERCOM As Boolean = False
