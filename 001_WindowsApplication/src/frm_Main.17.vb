@@ -784,7 +784,7 @@ Partial Public Class frm_Main
         Me.box_FGas.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.box_FGas.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
         Me.box_FGas.FormattingEnabled = True
-        Me.box_FGas.Items.AddRange(New Object() {"FGB (Flash Gas Bypass)", "Eco (Parallel Compression)", "Eco + FGB"})
+        Me.box_FGas.Items.AddRange(New Object() {"FGB (Flash Gas Bypass)", "Eco (Parallel Compression)", "Eco + FGB", "Critical (Low Temperature only)"})
         Me.box_FGas.Location = New System.Drawing.Point(223, 12)
         Me.box_FGas.Name = "box_FGas"
         Me.box_FGas.Size = New System.Drawing.Size(195, 26)

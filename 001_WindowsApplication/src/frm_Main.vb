@@ -79,13 +79,12 @@ Partial Public Class frm_Main
     ''' larger count throws OverflowException: assigning 40000 fails, while 32767 fits.
     ''' </summary>
     Dim numeropuntigrafico As Int16
-    Public gbUM As UMList
+    Public gbUM As New UMList
 
     ''' <summary>
-    ''' One Dim declares all three lists. Each starts as Nothing and must be created on its own
-    ''' before Add or indexing.
+    ''' The three lists are created here, so UMExport can fill them during Load.
     ''' </summary>
-    Dim gbTempUM, gbTempMinUM, gbTempMaxUM As List(Of Double)
+    Dim gbTempUM As New List(Of Double), gbTempMinUM As New List(Of Double), gbTempMaxUM As New List(Of Double)
 
     Public modUM As Boolean
 
