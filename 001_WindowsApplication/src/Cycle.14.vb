@@ -950,6 +950,8 @@ Partial Public Class Cycle
             xEntrRatio = value
         End Set
     End Property
+    ''' <summary>MT racks with no frequency set by the calculation: AggiornaInput keeps the user's MT frequencies</summary>
+    Public Property NPRacks As Boolean
 
     ''' <summary>
     ''' ReDim gives new, all-False configuration flags, so no level, booster or Eco is active until

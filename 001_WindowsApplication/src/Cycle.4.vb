@@ -21,7 +21,7 @@ Partial Public Class Cycle
     ''' every name looked up must be present or the indexer throws.
     ''' </summary>
     Public Function id(ByRef W As List(Of WorkingPoint), s As String) As Integer
-        Return W.FindIndex(Function(ByVal p As WorkingPoint) p.Name = s)
+        Return W.FindIndex(Function(ByVal p As WorkingPoint) p.OP = s)
     End Function
 
     ''' <summary>

@@ -29,7 +29,7 @@ Partial Public Class Cycle
         pev = p(id(p, "7'")).p
         pc = p(id(p, "3")).p
 
-        If Not Me.C(3) Then
+        If Not Me.Config(3) Then
             thev1 = p(id(p, "1")).D
         Else
             thev1 = p(id(p, "MT1.1")).D
@@ -70,7 +70,7 @@ Partial Public Class Cycle
 
         sommaFS = 0
 
-        If Me.C(3) Then
+        If Me.Config(3) Then
             calcptr = p(id(p, "MT1.1"))
         Else
             calcptr = p(id(p, "1"))
@@ -246,7 +246,7 @@ Partial Public Class Cycle
 
                 thec = collettore1.D
 
-                If Not Me.C(3) AndAlso Not Me.C(0) Then
+                If Not Me.Config(3) AndAlso Not Me.Config(0) Then
                     collettore2 = p(id(p, "1"))
                     thev1 = p(id(p, "1")).D
                 Else
@@ -655,7 +655,7 @@ Partial Public Class Cycle
         If Me.FGBOHConfig = 2 OrElse Me.FGBOHConfig = 3 Then
             hcalc = x4 * p(id(p, "10")).H + (1 - x4) * p(id(p, "7'")).H
         Else
-            If Me.C(5) Then
+            If Me.Config(5) Then
                 If Me.xB.isDOT Then
                     collettore2 = p(id(p, "LT2'"))
                 Else
@@ -686,7 +686,7 @@ Partial Public Class Cycle
         ' MT3 flow only counts when C(1) is set. MT2 and MT3 flows are read once and are not
         ' recomputed in the loop.
         Dim mfSK3 As Double = 0
-        If Me.C(1) Then
+        If Me.Config(1) Then
             mfSK3 = p(id(p, "MT3.1")).m
         End If
         Dim m1 As Double

@@ -241,7 +241,7 @@ Module LibreriaGraficoSeasonal
                             End If
                         End If
                     Case "8'"
-                        If frm_Main.Ciclo.CcEn Then
+                        If frm_Main.Ciclo.Config(3) Then
                             If frm_Main.Ciclo.FGBOHConfig = CondConfig.FGBOH_TWOCONDENSATIONTEMP Then
                                 If frm_Main.Ciclo.Eco.isECOIHE Then
                                     newPointSer.Label = ""
@@ -251,7 +251,7 @@ Module LibreriaGraficoSeasonal
                     Case "LT3", "5'", "3"
                         newPointSer.CustomProperties = "LabelStyle=Left"
                     Case "6"
-                        If frm_Main.Ciclo.OlEn Then
+                        If frm_Main.Ciclo.Config(2) Then
                             ' When 5 and LT3 share an enthalpy the label goes left, otherwise
                             ' below.
                             If Wps(ex_id(Wps, "5")).H = Wps(ex_id(Wps, "LT3")).H Then

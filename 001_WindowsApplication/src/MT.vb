@@ -55,6 +55,27 @@ Public Class MT
             xCN(i) = value
         End Set
     End Property
+    ' Other names the callers use for the compressor index CN(i).
+    Public ReadOnly Property IDComp(ByVal i As Integer) As Integer
+        Get
+            Return xCN(i)
+        End Get
+    End Property
+    Public ReadOnly Property Comp(ByVal i As Integer) As Integer
+        Get
+            Return xCN(i)
+        End Get
+    End Property
+    Public ReadOnly Property Compressor(ByVal i As Integer) As Integer
+        Get
+            Return xCN(i)
+        End Get
+    End Property
+    Public ReadOnly Property Compressori(ByVal i As Integer) As Integer
+        Get
+            Return xCN(i)
+        End Get
+    End Property
     Public Property FS(ByVal i As Integer) As Integer
         Get
             FS = xFS(i)

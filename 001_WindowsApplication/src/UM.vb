@@ -47,6 +47,12 @@ Public Class UM
             xUnità(i) = value
         End Set
     End Property
+    ''' <summary>The i-th unit label, as Unità(i), so that um(i) reads it.</summary>
+    Default Public ReadOnly Property Item(ByVal i As Integer) As String
+        Get
+            Return xUnità(i)
+        End Get
+    End Property
     Public ReadOnly Property Unità() As String
         Get
             ' Returns the unit label selected by Index. If Index is outside 0 to Count-1, this
@@ -133,7 +139,7 @@ Public Class UMList
 
     Private xUM As New List(Of UM)
 
-    Default Public ReadOnly Property UM(ByVal i As Integer) As UM
+    Default Public ReadOnly Property Item(ByVal i As Integer) As UM
         Get
             Return xUM(i)
         End Get

@@ -9,26 +9,26 @@ Partial Public Class frm_Main
 #Region "Variabili Globali: descrizione"
 
     ' Classe Compressore e WorkingPoint
-    Dim Compressors As New List(Of Compressor)
-    Dim SK_Compressors As New List(Of Compressor)
+    Friend Compressors As New List(Of Compressor)
+    Friend SK_Compressors As New List(Of Compressor)
     Dim Wps_HR As New List(Of WorkingPoint)
 
     ' Classe Cicli per Selezione
-    Dim CicliSel(1) As Cycle
+    Friend CicliSel(1) As Cycle
     Dim WpsSel As New List(Of WorkingPoint)
 
     Dim Page(10) As Integer
-    Dim CicloStampato As New Cycle
+    Friend CicloStampato As New Cycle
     Dim CicloStampatoSeas As New Cycle
-    Dim CustomerLines(2) As String
+    Friend CustomerLines(2) As String
     Public gbHZ As String
     Public gbRef As String
     Public gbMaxFreq As Double = 70
 
 #End Region
 
-    Dim Ciclo As New Cycle
-    Dim WPs As New List(Of WorkingPoint)
+    Friend Ciclo As New Cycle
+    Friend WPs As New List(Of WorkingPoint)
     Public isSK As Boolean = False
 
     Public controllaScambiatori As Boolean = True
@@ -45,7 +45,7 @@ Partial Public Class frm_Main
     Public YearWeatherData(8759) As Decimal
     Public listaCicli As New List(Of Cycle)
     Public infoCicli As New List(Of InfoSeasonal)
-    Dim cicloSeas As New Cycle
+    Friend cicloSeas As New Cycle
     Public listaPunti As New List(Of List(Of WorkingPoint))
     Public isSeasonalCalc As Boolean = False
     Public isCina As Boolean = True
