@@ -195,6 +195,19 @@ Partial Public Class frm_Main
         End If
     End Sub
 
+    ''' <summary>
+    ''' Optimum gas cooler pressure [bar] after Liao et al. (2000), for the evaporating temperature t0
+    ''' and the gas cooler outlet temperature Tgc [°C].
+    ''' </summary>
+    Public Shared Function pOptLiao(ByVal t0 As Double, ByVal Tgc As Double) As Double
+        Return (2.778 - 0.0157 * t0) * Tgc + (0.381 * t0 - 9.34)
+    End Function
+
+    ''' <summary>Inverse of pOptLiao: the gas cooler outlet temperature [°C] for which p [bar] is the optimum.</summary>
+    Public Shared Function TOptLiao(ByVal t0 As Double, ByVal p As Double) As Double
+        Return (p - (0.381 * t0 - 9.34)) / (2.778 - 0.0157 * t0)
+    End Function
+
     Private Sub initSeasonal(Tamb As Double, ByRef ciclo As Cycle, T1 As Double, T2 As Double, T3 As Double, SC_cond As Double, AP_cond As Double, AP_GC As Double, ByRef hHR() As Double, ByRef Check As Integer)
         'AGGIUNTO (27/04/17) -> IMPOSTAZIONE DI PRESSIONE OTTIMALE DI LIAO PER VALORI MAGGIORI
         With ciclo

@@ -467,6 +467,25 @@ Partial Public Class frm_Main
         End With
     End Sub
 
+    ''' <summary>
+    ''' The rule of initPint on the inputs: ud_pMD is kept between minDPint and maxDPint above the highest
+    ''' MT evaporating pressure (MT1 left out in the critical layout, where its t0 follows pMD) and at
+    ''' least minDPint below the high pressure.
+    ''' </summary>
+    Public Sub controlloDPTankEva()
+        Dim pEva As Double = 0
+        If box_FGas.SelectedIndex <> 3 Then pEva = LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_1MT_t0.Value) + 273.15) / 100000
+        If ck_2MT.Checked Then pEva = Math.Max(pEva, LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_2MT_t0.Value) + 273.15) / 100000)
+        If ck_3MT.Checked Then pEva = Math.Max(pEva, LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_3MT_t0.Value) + 273.15) / 100000)
+        Dim pHDcond As Double = gbUM(7).ReverseCustomUM(ud_pHD.Value)
+        If Not opt_TK.Checked Then pHDcond = LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_pHD.Value) + 273.15) / 100000
+
+        Dim pMD As Double = gbUM(7).ReverseCustomUM(ud_pMD.Value)
+        If pEva > 0 Then pMD = Math.Min(Math.Max(pMD, pEva + minDPint), pEva + maxDPint)
+        pMD = Math.Min(pMD, pHDcond - minDPint)
+        ud_pMD.Value = Math.Min(Math.Max(CDec(gbUM(7).CustomUM(pMD)), ud_pMD.Minimum), ud_pMD.Maximum)
+    End Sub
+
     Private Sub initPint(ByRef ciclo As Cycle, Optional Tamb As Double = -999)
 
 

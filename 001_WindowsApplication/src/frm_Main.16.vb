@@ -93,6 +93,28 @@ Partial Public Class frm_Main
     End Sub
 
 
+    ''' <summary>
+    ''' Index in listaCicli, infoCicli and listaPunti of the seasonal step nearest to T [K]. The steps
+    ''' are those of the seasonal loop: minT, then Floor(minT + stepT) + k*stepT above minT, and maxT last.
+    ''' </summary>
+    Public Shared Function getTindex(ByVal T As Decimal, ByVal minT As Decimal, ByVal maxT As Decimal, ByVal stepT As Decimal) As Integer
+        Dim grid As New List(Of Decimal) From {minT}
+        Dim Tk As Decimal = Math.Floor(minT + stepT)
+        While Tk <= minT
+            Tk += stepT
+        End While
+        If minT + stepT > maxT Then Tk = maxT
+        While grid(grid.Count - 1) < maxT
+            grid.Add(Math.Min(Tk, maxT))
+            Tk += stepT
+        End While
+        Dim idx As Integer = 0
+        For k = 1 To grid.Count - 1
+            If Math.Abs(grid(k) - T) < Math.Abs(grid(idx) - T) Then idx = k
+        Next
+        Return idx
+    End Function
+
     Private Sub tbl_Seasonal_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbl_Seasonal_HE.DoubleClick
         ' This is set before the error check, so it stays True even when the hour is rejected
         ' below.

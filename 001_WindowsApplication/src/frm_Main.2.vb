@@ -18,6 +18,8 @@ Partial Public Class frm_Main
     Dim WpsSel As New List(Of WorkingPoint)
 
     Dim Page(10) As Integer
+    ''' <summary>One print area per report section, the sections that Page maps to pages.</summary>
+    Private pXL_Area(10) As RectangleF
     Friend CicloStampato As New Cycle
     Dim CicloStampatoSeas As New Cycle
     Friend CustomerLines(2) As String

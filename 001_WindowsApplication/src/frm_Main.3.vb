@@ -135,6 +135,14 @@ Partial Public Class frm_Main
     ''' cycle in CicloStampato. Every grid is cleared first, so a second call replaces the rows
     ''' rather than adding to them.
     ''' </summary>
+    ''' <summary>
+    ''' x rounded to digits decimals when it is a number; "-" or any other text comes back unchanged.
+    ''' </summary>
+    Public Shared Function RoundS(ByVal x As String, ByVal digits As Integer) As String
+        If IsNumeric(x) Then Return CStr(Math.Round(CDbl(x), digits))
+        Return x
+    End Function
+
     Private Sub GestioneOutput(ByRef CicloOutput As Cycle, ByRef p As List(Of WorkingPoint))
 
         gestisciNomenclaturaUL()

@@ -328,6 +328,17 @@ Partial Public Class frm_Main
         End If
     End Sub
 
+    ''' <summary>
+    ''' ValueChanged of ud_pHD and ud_pMD. In the critical layout (box_FGas 3) the intermediate pressure is
+    ''' brought within the pressure drops allowed (controlloDPTankEva) and the MT evaporating temperature
+    ''' follows it, as box_FGas_SelectedIndexChanged sets it.
+    ''' </summary>
+    Private Sub ud_pHD_ValueChanged(sender As Object, e As EventArgs) Handles ud_pHD.ValueChanged, ud_pMD.ValueChanged
+        If Not Procedi OrElse box_FGas.SelectedIndex <> 3 Then Exit Sub
+        controlloDPTankEva()
+        ud_1MT_t0.Value = gbUM(5).CustomUM(LibreriaRefrigerante.T_D("R744", gbUM(7).ReverseCustomUM(ud_pMD.Value) * 100000) - 273.15)
+    End Sub
+
     Private Sub frm_Main_KeyDown(sender As Object, e As KeyEventArgs)
         If e.KeyCode = Keys.Space Then ' quando premuto space 
             If tabC.SelectedIndex = 0 Then
