@@ -1,11 +1,12 @@
 /* Stand-in for the refrigerant property library ASEREP32.dll (Windows, not available here).
- * LibreriaRefrigerante.vb binds it with Declare statements; Mono maps "ASEREP32.dll" to the
- * libASEREP32.so built from this file (dllmap in the program's .config, see README.md).
+ * LibreriaRefrigerante.vb binds it with Declare statements; for "ASEREP32.dll" Mono probes
+ * libASEREP32.so beside the program, which both .vbproj files build from this file with gcc.
  * It exports only the entry points the programs reach, with the same signatures: ANSI strings,
  * doubles by value, results through pointers, an unsigned short status (0 = success,
- * 2 = unknown fluid or index, 4 = no convergence, 5 = out of bounds, 7 = not two-phase).
+ * 1 = failure, 2 = unknown fluid or index, 4 = no convergence, 5 = out of bounds, 7 = not two-phase).
  * All properties come from one Peng-Robinson equation of state with an ideal-gas cp polynomial,
- * read per fluid from <FluidsA>/<name>.txt (Tc, pc, omega, M, cp0 in J/(mol K)).
+ * read per fluid from <FluidsA>/<name>.txt (Tc, pc, omega, M, cp0 in J/(mol K)); the folder is
+ * the one given to set_fluid_path, else FluidsA beside this library.
  * Units: T in K, p in Pa, h in J/kg, s in J/(kg K), v in m3/kg.
  * Reference state: saturated liquid at 0 degC has h = 200 kJ/kg and s = 1 kJ/(kg K).
  * Build: gcc -O2 -shared -fPIC -fvisibility=hidden -o libASEREP32.so asrep32.c -lm */
