@@ -186,7 +186,7 @@ Public Class ColdRoomList
     Sub New()
         xLista_product = New List(Of ColdRoom)
     End Sub
-    Default Public ReadOnly Property ColdRoom(ByVal i As Integer) As ColdRoom
+    Default Public ReadOnly Property Item(ByVal i As Integer) As ColdRoom
         Get
             Return xLista_product(i)
         End Get

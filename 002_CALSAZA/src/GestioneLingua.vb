@@ -54,7 +54,7 @@ Public Class GestioneLingua
     ''' Default property, so instance(ID) returns the description in the language chosen in
     ''' GetListe.
     ''' </summary>
-    Default Public ReadOnly Property Desc1(ByVal ID As Integer) As String
+    Default Public ReadOnly Property Item(ByVal ID As Integer) As String
         Get
             ' FindIndex returns the first match, so a duplicated lnID always resolves to its
             ' earliest row.

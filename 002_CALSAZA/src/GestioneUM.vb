@@ -19,7 +19,7 @@ Module GestioneUM
                 ' 28 labels, indices 0 to 27, each taken from a UM by list position, so gbUM needs
                 ' at least 16 entries. Each label is the unit current now and does not follow
                 ' later Index changes.
-                ReDim gbUnità(27)
+                ReDim gbUnità(29)
                 gbUnità(0) = gbUM(0).Unità                                       'Working pressure
                 gbUnità(1) = gbUM(0).Unità                                       'Suction pressure
                 gbUnità(2) = gbUM(0).Unità                                       'Condensing pressure
@@ -49,6 +49,8 @@ Module GestioneUM
                 gbUnità(25) = ""                                               'iterazioni
                 gbUnità(26) = gbUM(14).Unità                                     'minimum delta T
                 gbUnità(27) = gbUM(0).Unità                                         ' Discharge Pressure
+                gbUnità(28) = gbUM(5).Unità                                      ' Oil cooler outlet temp. (30 table rows)
+                gbUnità(29) = ""                                                 ' Certified by
 
             Case 1 'SI
                 Call RecuperaUMCustom_SI(gbUM)

@@ -29,7 +29,7 @@ Public Class ListWelrevioModels
     ''' With s = "key", i is matched against model keys, and the call throws if no model has that
     ''' key. Any other value of s treats i as a list position.
     ''' </summary>
-    Default Public ReadOnly Property Model(ByVal i As Integer, Optional ByVal s As String = "index") As WelrevioModel
+    Default Public ReadOnly Property Item(ByVal i As Integer, Optional ByVal s As String = "index") As WelrevioModel
         Get
             If s = "key" Then
                 Return xLista.Item(xLista.FindIndex(Function(x) x.key = i))

@@ -9,7 +9,7 @@ Public Class OilCoolerList
     ''' As the default property, list(i) returns an air cooler. Water coolers are reached only
     ''' through OilCooler_Water.
     ''' </summary>
-    Default Public ReadOnly Property OilCooler_Air(i As Integer) As OilCooler_Air
+    Default Public ReadOnly Property Item(i As Integer) As OilCooler_Air
         Get
             Return xLista_Air(i)
         End Get

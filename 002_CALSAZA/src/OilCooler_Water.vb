@@ -291,6 +291,11 @@ Public Class OilCooler_Water
 
     End Function
 
+    ''' <summary>Portata d'acqua quando la potenza è inferiore a quella già scambiata con la portata minima (WaterFlow = -1): la portata minima ammissibile (m3/h)</summary>
+    Public Function WaterFlow(ByVal ConfigPassi As Integer) As Double
+        WaterFlow = Me.Min_WaterFlow(ConfigPassi)
+    End Function
+
     ''' <summary>
     ''' Runs the full WaterFlow search first, so its results 0 and -1 enter the polynomial as flows.
     ''' A flow of 0 gives Coeff_DP(ConfigPassi, 2)/100, floored at 0.

@@ -28,13 +28,18 @@ Public Class ListWelrevioCompressors
     ''' With any s other than "index", i is a compressor Key. An unknown Key makes FindIndex return
     ''' -1, and the list then throws.
     ''' </summary>
-    Default ReadOnly Property Compressore(ByVal i As Integer, Optional ByVal s As String = "index") As Compressor
+    Default ReadOnly Property Item(ByVal i As Integer, Optional ByVal s As String = "index") As Compressor
         Get
             If s = "index" Then
                 Return xLista(i)
             Else
                 Return xLista(xLista.FindIndex(Function(value) value.Key = i))
             End If
+        End Get
+    End Property
+    ReadOnly Property Coll(ByVal i As Integer, Optional ByVal s As String = "index") As Compressor
+        Get
+            Return Item(i, s)
         End Get
     End Property
 

@@ -466,7 +466,7 @@ Partial Class TecData
             gbPuntoSelezionato.Reset()
             ' The marker is centred on the operating point, because its box starts half a diameter
             ' up and to the left.
-            gbPuntoSelezionato.AddEllipse(PuntoOperatino.X - Size_point_selected / 2, PuntoOperatino.Y - Size_point_selected / 2, Size_point_selected, Size_point_selected)
+            gbPuntoSelezionato.AddEllipse(CSng(PuntoOperatino.X - Size_point_selected / 2), CSng(PuntoOperatino.Y - Size_point_selected / 2), Size_point_selected, Size_point_selected)
 
             Stringformat.Alignment = StringAlignment.Near
 

@@ -310,25 +310,25 @@ Partial Public Class TecData
                                 ' Only numeric entries are checked against the discharge limit.
                                 ' Every block's cell is flagged when that point's discharge
                                 ' temperature is above it.
-                                If IsNumeric(Tab_Var.Item(w).Item(i - j + k)) = True Then
+                                If IsNumeric(Tab_Var(w).Item(i - j + k)) = True Then
 
-                                    objSheet_Catalog.Cells(v, c).Value = Tab_Var.Item(w).Item(i - j + k)
+                                    objSheet_Catalog.Cells(v, c).Value = Tab_Var(w).Item(i - j + k)
                                     c = c + 1
 
                                     If .gbIsAirCondUnit = False Then
                                         ' TdisMax is converted with the same unit entry (5) used
                                         ' for the discharge column header before comparing.
-                                        If CDbl(Tab_Var.Item(5).Item(i - j + k)) > (.gbUM.Item(5).CustomUM(frmMainScreen.Compressori.Item(l, "index").TdisMax)) Then
+                                        If CDbl(Tab_Var(5).Item(i - j + k)) > (.gbUM.Item(5).CustomUM(frmMainScreen.Compressori.Item(l, "index").TdisMax)) Then
                                             objSheet_Catalog.Cells(v, c - 1).Interior.ColorIndex = 37
                                         End If
                                     Else
-                                        If CDbl(Tab_Var.Item(5).Item(i - j + k)) > (.gbUM.Item(5).CustomUM(listawelrevio_catalog.Item(newPerf.Compressor, "index").TdisMax)) Then
+                                        If CDbl(Tab_Var(5).Item(i - j + k)) > (.gbUM.Item(5).CustomUM(listawelrevio_catalog.Item(newPerf.Compressor, "index").TdisMax)) Then
                                             objSheet_Catalog.Cells(v, c - 1).Interior.ColorIndex = 37
                                         End If
                                     End If
 
                                 Else
-                                    objSheet_Catalog.Cells(v, c).Value = Tab_Var.Item(w).Item(i - j + k)
+                                    objSheet_Catalog.Cells(v, c).Value = Tab_Var(w).Item(i - j + k)
                                     c = c + 1
                                 End If
                             Next
@@ -344,21 +344,21 @@ Partial Public Class TecData
                     ' dummy_TC is updated only after the flush, so the flushed blocks are labelled
                     ' with the previous Tc.
                     dummy_TC = cat_TC_Compr(i)
-                    If IsNumeric(Tab_Var.Item(0).Item(i)) = True Then
-                        objSheet_Catalog.Cells(v, c).Value = Tab_Var.Item(0).Item(i)
+                    If IsNumeric(Tab_Var(0).Item(i)) = True Then
+                        objSheet_Catalog.Cells(v, c).Value = Tab_Var(0).Item(i)
 
                         If .gbIsAirCondUnit = False Then
-                            If CDbl(Tab_Var.Item(5).Item(i)) > (.gbUM.Item(5).CustomUM(frmMainScreen.Compressori.Item(l, "index").TdisMax)) Then
+                            If CDbl(Tab_Var(5).Item(i)) > (.gbUM.Item(5).CustomUM(frmMainScreen.Compressori.Item(l, "index").TdisMax)) Then
                                 objSheet_Catalog.Cells(v, c).Interior.ColorIndex = 37
                             End If
                         Else
-                            If CDbl(Tab_Var.Item(5).Item(i)) > (.gbUM.Item(5).CustomUM(listawelrevio_catalog.Item(newPerf.Compressor, "index").TdisMax)) Then
+                            If CDbl(Tab_Var(5).Item(i)) > (.gbUM.Item(5).CustomUM(listawelrevio_catalog.Item(newPerf.Compressor, "index").TdisMax)) Then
                                 objSheet_Catalog.Cells(v, c).Interior.ColorIndex = 37
                             End If
                         End If
 
                     Else
-                        objSheet_Catalog.Cells(v, c).Value = Tab_Var.Item(0).Item(i)
+                        objSheet_Catalog.Cells(v, c).Value = Tab_Var(0).Item(i)
                     End If
 
                 Next
@@ -373,19 +373,19 @@ Partial Public Class TecData
                     c = c + 1
 
                     For k = 0 To j - 1
-                        If IsNumeric(Tab_Var.Item(w).Item(i - j + k)) = True Then
-                            objSheet_Catalog.Cells(v, c).Value = Tab_Var.Item(w).Item(i - j + k)
+                        If IsNumeric(Tab_Var(w).Item(i - j + k)) = True Then
+                            objSheet_Catalog.Cells(v, c).Value = Tab_Var(w).Item(i - j + k)
                             c = c + 1
 
                             If .gbIsAirCondUnit = False Then
-                                If CDbl(Tab_Var.Item(5).Item(i - j + k)) > (.gbUM.Item(5).CustomUM(frmMainScreen.Compressori.Item(l, "index").TdisMax)) Then
+                                If CDbl(Tab_Var(5).Item(i - j + k)) > (.gbUM.Item(5).CustomUM(frmMainScreen.Compressori.Item(l, "index").TdisMax)) Then
                                     objSheet_Catalog.Cells(v, c - 1).Interior.ColorIndex = 37
                                 End If
                             Else
 
                             End If
                         Else
-                            objSheet_Catalog.Cells(v, c).Value = Tab_Var.Item(w).Item(i - j + k)
+                            objSheet_Catalog.Cells(v, c).Value = Tab_Var(w).Item(i - j + k)
                             c = c + 1
                         End If
                     Next

@@ -127,7 +127,7 @@ Partial Public Class TecData
                                     ' character, so "(S" falls in the scroll group. E, R, T and U
                                     ' leave the connection unchanged, and a one-character name
                                     ' throws here.
-                                    Select Case .Compressori(SingleComp.Compressor, "index").CName.ToString(1)
+                                    Select Case .Compressori(SingleComp.Compressor, "index").CName.Chars(1)
                                         Case "A", "B", "C", "D", "F", "Q"
                                             If .gbUM(16).Unità = "60 Hz" AndAlso Not .Compressori.ModelDef = 120 Then
                                                 SingleComp.MotorConnessione = "DOL UL"
@@ -169,7 +169,7 @@ Partial Public Class TecData
                                 Case "2"
                                     SingleComp.MotorConnessione = "PWS" 'posizione terzo elemento
                                 Case "("
-                                    Select Case .gbUnitàCondensantiAria.Compressori(SingleComp.Compressor, "index").CName.ToString(1)
+                                    Select Case .gbUnitàCondensantiAria.Compressori(SingleComp.Compressor, "index").CName.Chars(1)
                                         Case "A", "B", "C", "D", "F", "Q"
                                             SingleComp.MotorConnessione = "DOL-STAR" 'posizione centrale
                                         Case "S", "V", "W", "Z" 'compressori SEMI-HERMETIC (scroll)

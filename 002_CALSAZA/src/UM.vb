@@ -4,6 +4,7 @@ Imports System.Data.OleDb
 ''' a base value converts as value * Fx + Fp.
 ''' </summary>
 Public Class UM
+    Public Const MECHANICAL_POWER As Integer = 1, TEMPERATURE As Integer = 5, TEMPERATURE_DIFF As Integer = 6 ' indices into gbUM
     Private xkey As Integer                 ' Etichetta di identificazione
     Private xUnitàBase As String
     Private xlblDescription As String
@@ -60,6 +61,13 @@ Public Class UM
     Public ReadOnly Property Unità() As String
         Get
             Return xUnità(Index)
+        End Get
+    End Property
+
+    ''' <summary>Name of the k-th unit of this quantity (list(k)).</summary>
+    Default Public ReadOnly Property Item(ByVal k As Integer) As String
+        Get
+            Return xUnità(k)
         End Get
     End Property
 

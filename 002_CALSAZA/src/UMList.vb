@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Public Class UMList
     Private xUM As New List(Of UM)
 
-    Default Public ReadOnly Property UM(ByVal i As Integer) As UM
+    Default Public ReadOnly Property Item(ByVal i As Integer) As UM
         Get
             Return xUM(i)
         End Get

@@ -8,6 +8,7 @@ Partial Public Class frmMainScreen
 
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Dim i As Integer ' shared by the loops below and read after them
 
         Dim yposOh As Integer
         Dim lenght1PageDatiTrattore As Single
@@ -600,7 +601,7 @@ Partial Public Class frmMainScreen
                             e.Graphics.DrawLine(MyPen2, MyLeft2, CInt(YposSystem - 0.25 * dim_font11), MyRight2, CInt(YposSystem - 0.25 * dim_font11))
                         Else
                             If linea_P1P2P3 Then
-                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                             End If
                         End If
                         sizeTesto = Size.Round(e.Graphics.MeasureString(tblPerformance.Rows(i).HeaderCell.Value, MyFont14, New Size(Integer.MaxValue, Integer.MaxValue), StringFormat.GenericTypographic))
@@ -617,12 +618,12 @@ Partial Public Class frmMainScreen
                         YposSystem -= dim_font11 * CInt(testoAcapo(i)) * 0.8
                         If i = 15 Then
 
-                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
 
                             If box_AdditionalOilCooler.SelectedIndex = 1 And Ciclo.PTotalComp.OilCoolingCapacity_FS > 0 Then
                                 YposSystem += dim_font11
 
-                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
 
                                 sizeTesto = Size.Round(e.Graphics.MeasureString(gbDizionario.Desc2(98) & ", " & gbDizionario.Desc2(264), MyFont14, New Size(Integer.MaxValue, Integer.MaxValue), StringFormat.GenericTypographic))
                                 testoAcapo(tblPerformance.Rows.Count) = sizeTesto.Width > MyProdInfoHalf1 - MyLeft2
@@ -636,7 +637,7 @@ Partial Public Class frmMainScreen
                     ElseIf i = 9 Then
                         If Ciclo.PTotalComp.WithMotor = True Then
                             YposSystem += dim_font11
-                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
 
                             sizeTesto = Size.Round(e.Graphics.MeasureString(gbDizionario.Desc2(3008), MyFont14, New Size(Integer.MaxValue, Integer.MaxValue), StringFormat.GenericTypographic))
                             testoAcapo(i) = sizeTesto.Width > MyProdInfoHalf1 - MyLeft2
@@ -654,7 +655,7 @@ Partial Public Class frmMainScreen
                     ElseIf i = 17 Then
                         If ecodesignEnVisible Then
                             YposSystem += dim_font11
-                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                             sizeTesto = Size.Round(e.Graphics.MeasureString(tblPerformance.Rows(i).HeaderCell.Value, MyFont14, New Size(Integer.MaxValue, Integer.MaxValue), StringFormat.GenericTypographic))
                             testoAcapo(i) = sizeTesto.Width > MyProdInfoHalf1 - MyLeft2
                             e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
@@ -670,7 +671,7 @@ Partial Public Class frmMainScreen
                     ElseIf i = 24 Or i = 29 Then
                         If ((i = 29 And ecodesignEnVisible) Or (i = 24 And Not ecodesignEnVisible)) And numColonne = 1 Then
                             YposSystem += dim_font11
-                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                            e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                             sizeTesto = Size.Round(e.Graphics.MeasureString(tblPerformance.Rows(i).HeaderCell.Value, MyFont14, New Size(Integer.MaxValue, Integer.MaxValue), StringFormat.GenericTypographic))
                             testoAcapo(i) = sizeTesto.Width > MyProdInfoHalf1 - MyLeft2
                             e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
@@ -680,7 +681,7 @@ Partial Public Class frmMainScreen
                         Else
                             YposSystem += dim_font11
                             If linea_P1P2P3 Then
-                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                             End If
                             sizeTesto = Size.Round(e.Graphics.MeasureString(tblPerformance.Rows(i).HeaderCell.Value, MyFont14, New Size(Integer.MaxValue, Integer.MaxValue), StringFormat.GenericTypographic))
                             testoAcapo(i) = sizeTesto.Width > MyProdInfoHalf1 - MyLeft2
@@ -696,7 +697,7 @@ Partial Public Class frmMainScreen
                         End If
                     ElseIf i = 11 Then
                         YposSystem += dim_font11
-                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                         sizeTesto = Size.Round(e.Graphics.MeasureString(tblPerformance.Rows(i).HeaderCell.Value, MyFont14, New Size(Integer.MaxValue, Integer.MaxValue), StringFormat.GenericTypographic))
                         testoAcapo(i) = sizeTesto.Width > MyProdInfoHalf1 - MyLeft2
                         e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
@@ -1042,7 +1043,7 @@ Partial Public Class frmMainScreen
                                     e.Graphics.DrawLine(MyPen2, MyLeft2, CInt(YposSystem - 0.25 * dim_font11 * (1 + CInt(MyTemp))), MyRight2, CInt(YposSystem - 0.25 * dim_font11 * (1 + CInt(MyTemp))))
                                 Else
                                     If linea_P1P2P3 Then
-                                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                     End If
                                 End If
                                 e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
@@ -1055,10 +1056,10 @@ Partial Public Class frmMainScreen
                                 YposSystem -= dim_font11 * CInt(testoAcapo(i)) * 0.8
                                 If i = 15 Then
 
-                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                     If box_AdditionalOilCooler.SelectedIndex = 1 And Ciclo.PTotalComp.OilCoolingCapacity_FS > 0 Then
                                         YposSystem += dim_font11
-                                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                         e.Graphics.DrawString(StringACapo(gbDizionario.Desc2(98) & ", " & gbDizionario.Desc2(264), maxCaratteri, MyFont14, testoAcapo(tblPerformance.Rows.Count)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
                                         e.Graphics.DrawString(ud_maxTdis.Value, MyFont14, Brushes.Black, prestazione, YposSystem - CInt(testoAcapo(tblPerformance.Rows.Count)) * 0.5 * dim_font11, MyFormat)
                                         e.Graphics.DrawString(gbUM(5).Unità, MyFont14, Brushes.Black, (MyProdInfoHalf1 + MyProdInfoHalf2) / 2, YposSystem - CInt(testoAcapo(tblPerformance.Rows.Count)) * 0.5 * dim_font11, MyFormat2)
@@ -1068,7 +1069,7 @@ Partial Public Class frmMainScreen
                             ElseIf i = 9 Then
                                 If Ciclo.PTotalComp.WithMotor = True Then
                                     YposSystem += dim_font11
-                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                     e.Graphics.DrawString(StringACapo(gbDizionario.Desc2(3008), maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
 
                                     e.Graphics.DrawString(tblPerformance(0, i).Value, MyFont14, Brushes.Black, (MyProdInfoHalf1 + MyProdInfoHalf2) / 2, YposSystem - CInt(testoAcapo(i)) * 0.5 * dim_font11, MyFormat2)
@@ -1083,7 +1084,7 @@ Partial Public Class frmMainScreen
                             ElseIf i = 17 Then
                                 If ecodesignEnVisible Then
                                     YposSystem += dim_font11
-                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                     e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
                                     e.Graphics.DrawString(tblPerformance(0, i).Value, MyFont14, Brushes.Black, (MyProdInfoHalf1 + MyProdInfoHalf2) / 2, YposSystem - CInt(testoAcapo(i)) * 0.5 * dim_font11, MyFormat2)
                                     If tblPerformance(1, i).Value = gbDizionario.Desc2(2116) & " " Then
@@ -1097,7 +1098,7 @@ Partial Public Class frmMainScreen
                             ElseIf i = 24 Or i = 29 Then
                                 If ((i = 29 And ecodesignEnVisible) Or (i = 24 And Not ecodesignEnVisible)) And numColonne = 1 Then
                                     YposSystem += dim_font11
-                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                    e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                     e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
                                     e.Graphics.DrawString(tblPerformance(0, i).Value, MyFont14, Brushes.Black, (MyProdInfoHalf1 + MyProdInfoHalf2) / 2, YposSystem - CInt(testoAcapo(i)) * 0.5 * dim_font11, MyFormat2)
                                     e.Graphics.DrawString(tblPerformance(1, i).Value.ToString.Split(" ")(0), MyFont14, Brushes.Black, prestazione, YposSystem - CInt(testoAcapo(i)) * 0.5 * dim_font11, MyFormat)
@@ -1105,7 +1106,7 @@ Partial Public Class frmMainScreen
                                 Else
                                     YposSystem += dim_font11
                                     If linea_P1P2P3 Then
-                                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                        e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                     End If
                                     e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
                                     e.Graphics.DrawString(tblPerformance(0, i).Value, MyFont14, Brushes.Black, (MyProdInfoHalf1 + MyProdInfoHalf2) / 2, YposSystem - CInt(testoAcapo(i)) * 0.5 * dim_font11, MyFormat2)
@@ -1119,7 +1120,7 @@ Partial Public Class frmMainScreen
                                 End If
                             ElseIf i = 11 Then
                                 YposSystem += dim_font11
-                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1, MyRight2, YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1)
+                                e.Graphics.DrawLine(Pens.LightSteelBlue, MyLeft2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1), MyRight2, CSng(YposSystem - dim_font11 * CInt(testoAcapo(i - 1)) * 0.1))
                                 e.Graphics.DrawString(StringACapo(tblPerformance.Rows(i).HeaderCell.Value, maxCaratteri, MyFont14, testoAcapo(i)), MyFont14, Brushes.Black, MyLeft2, YposSystem)
                                 e.Graphics.DrawString(tblPerformance(0, i).Value, MyFont14, Brushes.Black, (MyProdInfoHalf1 + MyProdInfoHalf2) / 2, YposSystem - CInt(testoAcapo(i)) * 0.5 * dim_font11, MyFormat2)
                                 If tblPerformance(1, i).Value = gbDizionario.Desc2(2116) & " " Then

@@ -483,7 +483,7 @@ Partial Public Class frmMainScreen
                     ' Names starting with "$" are listed only when Show_compTeko is set, and are
                     ' shown as the text after "$-". Such names must contain "$-" for the element
                     ' at index 1 to exist.
-                    If Compressori(i, "index").CName.ToString(0) <> "$" Then
+                    If Compressori(i, "index").CName.Chars(0) <> "$" Then
                         box_Comp_1.Items.Add(Compressori(i, "index").CName)
                         box_Comp_2.Items.Add(Compressori(i, "index").CName)
                         box_Comp_3.Items.Add(Compressori(i, "index").CName)

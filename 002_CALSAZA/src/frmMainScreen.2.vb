@@ -7,14 +7,14 @@ Imports CALSAZA.clsCRDatiProgetto
 Partial Public Class frmMainScreen
     Inherits Form
 
-    Public Ciclo As PerformanceTOT = New PerformanceTOT
+    Public Shared Ciclo As PerformanceTOT = New PerformanceTOT
     Public Famiglie As ListWelrevioModels = New ListWelrevioModels
     Dim Refrigeranti As ListWelrevioRefrigerants = New ListWelrevioRefrigerants
     Public Compressori As ListWelrevioCompressors = New ListWelrevioCompressors
     Public SeparatoriOlio As OilSeparatorList = New OilSeparatorList
-    Public RaffreddatoriOlio As OilCoolerList = New OilCoolerList
+    Public Shared RaffreddatoriOlio As OilCoolerList = New OilCoolerList
     Public ProdottiColdRoom As ColdRoomList = New ColdRoomList
-    Public gbUM As UMList = New UMList
+    Public Shared gbUM As UMList = New UMList
     Public gbUM_SI As UMList = New UMList
     Public gbUM_IP As UMList = New UMList
     Public gbText As LinguaList = New LinguaList
@@ -24,7 +24,7 @@ Partial Public Class frmMainScreen
     Public gbFSMemory() As Double = New Double(5) {}
     Public gbVSMemory() As Double = New Double(5) {}
     Public gbEcoMemory() As Double = New Double(5) {}
-    Public gbDizionario As GestioneLingua = New GestioneLingua
+    Public Shared gbDizionario As GestioneLingua = New GestioneLingua
     Friend WithEvents mListaLingue As List(Of ToolStripMenuItem) = New List(Of ToolStripMenuItem)
     Public gbSbloccaCampo As Boolean = False
     Public gbSbloccaMRA As Boolean = False

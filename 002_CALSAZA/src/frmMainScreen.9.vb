@@ -380,7 +380,7 @@ Partial Public Class frmMainScreen
         ' Reset reuses the path that the Paint handler draws, so the old point disappears. The
         ' circle is 5 pixels wide and centred, so a point at (100, 200) gives a box starting
         ' at (97.5, 197.5).
-        gbPuntoSelezionato.AddEllipse(m_PuntoSelezionato.X - width / 2, m_PuntoSelezionato.Y - width / 2, width, width)
+        gbPuntoSelezionato.AddEllipse(CSng(m_PuntoSelezionato.X - width / 2), CSng(m_PuntoSelezionato.Y - width / 2), width, width)
     End Sub
 
 

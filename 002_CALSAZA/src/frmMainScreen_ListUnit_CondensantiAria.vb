@@ -67,7 +67,12 @@ Public Class ListaUnitàCondensantiAria
             xPercorso = value
         End Set
     End Property
-    Default Public ReadOnly Property UnitàAria(ByVal i As Integer) As AirCondensingUnit
+    Default Public ReadOnly Property Item(ByVal i As Integer) As AirCondensingUnit
+        Get
+            Return xLista(i)
+        End Get
+    End Property
+    Public ReadOnly Property Coll(ByVal i As Integer) As AirCondensingUnit
         Get
             Return xLista(i)
         End Get

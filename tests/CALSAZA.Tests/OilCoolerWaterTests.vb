@@ -1,0 +1,22 @@
+Public Class OilCoolerWaterTests
+
+    ' Water oil cooler of frm_OilCoolerScreen: when the duty is below what the minimum water flow
+    ' already exchanges, WaterFlow(Q, ...) answers -1 and the flow per unit is the one-argument
+    ' WaterFlow of the pass configuration, i.e. its minimum admissible flow.
+    <Fact>
+    Public Sub DutyBelowMinimumFlowTakesTheMinimumWaterFlow()
+        Dim c As New OilCooler_Water
+        For p As Integer = 0 To 1
+            c.Min_WaterFlow(p) = 200 + 100 * p
+            c.Max_WaterFlow(p) = 1000
+            c.Coeff_mQoil(p) = 0.1
+            c.Coeff_hH2O(p, 0) = 2000
+            c.Coeff_hOil(p, 0) = 500
+        Next
+        ' About 185 is exchanged already at the minimum flow; 100 is below it.
+        Assert.Equal(-1.0, c.WaterFlow(100, 30, 80, 79, 900, 0))
+        Assert.Equal(200.0, c.WaterFlow(0))
+        Assert.Equal(300.0, c.WaterFlow(1))
+    End Sub
+
+End Class
