@@ -79,7 +79,7 @@ Public Class Performance
         Get
             Dim s() As String = Split(MotorAlimentazione, "/")
             If s.Length < 3 Then Return MotorDescription
-            Return s(0) & "V/" & s(1) & "ph/" & s(2) & "Hz " & MotorConnessione
+            Return Trim(s(0) & "V/" & s(1) & "ph/" & s(2) & "Hz " & MotorConnessione)
         End Get
     End Property
 
@@ -260,11 +260,12 @@ Public Class Performance
         Pgc = SatPressure(Tc)
     End Sub
 
-    ''' <summary>Pressure in bar whose dew temperature (ReferanceT 0, or no glide) or mean of dew and bubble temperature (ReferanceT 1) is T °C.</summary>
+    ''' <summary>Pressure in bar whose dew temperature (ReferanceT 0, or no glide: bubble and dew pressure equal) or mean of dew and bubble temperature (ReferanceT 1) is T °C.</summary>
     Private Function SatPressure(T As Double) As Double
         Dim pD As Double = LibreriaRefrigerante.p_D(Refrigerant, T + 273.15)
-        If ReferanceT = 0 OrElse Not LibreriaRefrigerante.CheckGlide(Refrigerant) Then Return pD / 100000
+        If ReferanceT = 0 Then Return pD / 100000
         Dim lo As Double = pD, hi As Double = LibreriaRefrigerante.p_B(Refrigerant, T + 273.15), pm As Double
+        If hi - lo < 1 Then Return pD / 100000
         For k As Integer = 1 To 40
             pm = (lo + hi) / 2
             If (LibreriaRefrigerante.T_D(Refrigerant, pm) + LibreriaRefrigerante.T_B(Refrigerant, pm)) / 2 - 273.15 > T Then hi = pm Else lo = pm
