@@ -324,8 +324,8 @@ Public Class Performance
 
     ''' <summary>
     ''' Computes the cycle and every result of both shares. The catalogue polynomials hold at the
-    ''' reference suction state (t0 + OH_Ref, or Tasp_Ref when OH_Ref is 999) with saturated
-    ''' liquid: the mass flow is converted to the actual suction density and the capacities use the
+    ''' reference suction state (t0 + OH_Ref, or Tasp_Ref when OH_Ref is 999) and reference liquid
+    ''' (Tliq_Ref, or SC_Ref): the mass flow is converted to the actual suction density and the capacities use the
     ''' actual enthalpies; power input is taken as the polynomial gives it. Then the frequency /
     ''' speed, step (RSH) and economiser corrections, the discharge state from the energy balance
     ''' and the motor current. igc = 1 marks the Pgc-driven polynomial grids, where the capacities
@@ -356,6 +356,13 @@ Public Class Performance
         mRef = c.MassFlow(p0, pc)
         P0w = c.PowerInput(p0, pc)
         If c.OH_Ref <> 999 Then tRef = t0 + c.OH_Ref Else tRef = c.Tasp_Ref
+        If c.Type = "SK" Then
+            'MassFlow divides the capacity by the rise from saturated liquid: refer it to the catalogue liquid (Tliq_Ref, or SC_Ref; 999 = not given)
+            Dim hRef As Double = LibreriaRefrigerante.h_Tp(r, tRef + 273.15, p0 * 100000)
+            Dim tBub As Double = LibreriaRefrigerante.T_B(r, pc * 100000) - 273.15
+            Dim hLRef As Double = hLiquid(If(c.Tliq_Ref <> 999, c.Tliq_Ref, tBub - If(c.SC_Ref <> 999, c.SC_Ref, 0)), pc)
+            mRef = mRef * (hRef - hLiquid(tBub, pc)) / (hRef - hLRef)
+        End If
         mAct = mRef * LibreriaRefrigerante.v_Tp(r, tRef + 273.15, p0 * 100000) * xDensity
 
         'economiser: liquid subcooled to TEco_Sat + approach by flashing a side flow at the intermediate pressure

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Rating through Performance / PerformanceTOT with compressors built here (SK, R744, no motor,
 ''' envelope Te -50..-10 °C, Tc -20..10 °C) and put into a ListWelrevioCompressors.
@@ -7,7 +5,7 @@ Imports System.Reflection
 Public Class PerformanceTests
 
     Private Shared Function MakeComp(name As String, q() As Double, p() As Double) As Compressor
-        Dim c As New Compressor With {.CName = name, .Type = "SK", .Refrigerant = "R744", .OH_Ref = 10, .Tasp_Ref = 999}
+        Dim c As New Compressor With {.CName = name, .Type = "SK", .Refrigerant = "R744", .OH_Ref = 10, .Tasp_Ref = 999, .SC_Ref = 0, .Tliq_Ref = 999}
         ReDim Preserve q(9) : ReDim Preserve p(9)
         c.PolyQ = q : c.PolyP = p
         c.Te_limit = New Double() {-50, -50, -10, -10, 0, 0, 0, 0}
@@ -18,8 +16,8 @@ Public Class PerformanceTests
     Private Shared Function MakeList(ParamArray comps() As Compressor) As ListWelrevioCompressors
         Dim l As New ListWelrevioCompressors
         Dim t As Type = GetType(ListWelrevioCompressors)
-        CType(t.GetField("xLista", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(l), List(Of Compressor)).AddRange(comps)
-        t.GetField("xCount", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(l, comps.Length)
+        CType(t.GetField("xLista", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(l), List(Of Compressor)).AddRange(comps)
+        t.GetField("xCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(l, comps.Length)
         Return l
     End Function
 
