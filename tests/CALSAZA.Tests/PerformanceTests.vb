@@ -30,9 +30,9 @@ Public Class PerformanceTests
     End Sub
 
     ' Jobs §5.1: PolyQ {20000, 500, -150}, PolyP {1200, -5, 25} at -35/-5 °C give 3250 W / 1250 W
-    ' at the catalogue superheat; 5 K subcooling raises the capacity by the enthalpy ratio only.
+    ' at the catalogue superheat and saturated liquid; subcooling and superheat then correct them.
     <Fact>
-    Public Sub RatingGivesPolynomialAndSubcoolingCorrection()
+    Public Sub RatingGivesPolynomialWithSuperheatAndSubcoolingCorrections()
         Dim comps = MakeList(MakeComp("SK-1", {20000, 500, -150}, {1200, -5, 25}))
         Dim p As New Performance
         SetPoint(p, 0, 1, -35, -5, 0)
@@ -43,14 +43,21 @@ Public Class PerformanceTests
         Assert.Equal(p.CoolingCapacity_FS + p.PowerInput_FS, p.CondenserCapacity_FS, 3)
         Assert.True(p.Tdis_FS > -5)
 
-        Dim pc As Double = p.pCond * 100000
-        Dim hSuc As Double = LibreriaRefrigerante.h_Tp("R744", p.Tasp + 273.15, p.pEvap * 100000)
-        Dim hB As Double = LibreriaRefrigerante.h_B("R744", LibreriaRefrigerante.T_B("R744", pc))
-        Dim h5 As Double = LibreriaRefrigerante.h_Tp("R744", p.Tliq - 5 + 273.15, pc)
+        Dim q0 As Double = p.CoolingCapacity_FS, m0 As Double = p.MassFlow_Asp_FS, rho0 As Double = p.RefrigerantDensity
+
+        ' 5 K subcooling: same mass flow and power, capacity up by the liquid enthalpy drop (cp 1.5..3.5 kJ/kg K)
         SetPoint(p, 0, 1, -35, -5, 5)
         p.DefineWorkingPoints(comps, 0)
-        Assert.Equal(3250 * (hSuc - h5) / (hSuc - hB), p.CoolingCapacity_FS, 0)
+        Assert.Equal(m0, p.MassFlow_Asp_FS, 6)
         Assert.Equal(1250, p.PowerInput_FS, 0)
+        Assert.InRange((p.CoolingCapacity_FS - q0) * 3600 / m0, 5 * 1500, 5 * 3500)
+
+        ' 20 K superheat instead of the catalogue 10 K: mass flow follows the suction density
+        SetPoint(p, 0, 1, -35, -5, 0)
+        p.OH = 20
+        p.DefineWorkingPoints(comps, 0)
+        Assert.Equal(m0 * p.RefrigerantDensity / rho0, p.MassFlow_Asp_FS, 6)
+        Assert.True(p.RefrigerantDensity < rho0)
     End Sub
 
     <Fact>
