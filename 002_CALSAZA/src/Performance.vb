@@ -422,20 +422,22 @@ Public Class Performance
             xCOP(k) = 0 : xMAsp(k) = 0 : xMMand(k) = 0 : xTdis(k) = Double.NaN : xErrI(k) = 0
             If n <= 0 Then Continue For
 
-            'speed: FS runs at the motor frequency (open drives at the given speed), VS at Frequency
-            If xWithMotor Then
+            'frequency (Hz): FS at the motor's, VS at Frequency; speed (rpm) for open drives and
+            'for motor compressors rated by speed: Frequency, FS of a motor compressor at NomSpeed
+            If c.FreqEnable OrElse (xWithMotor AndAlso Not c.SpeedEnable) Then
                 If k = 1 Then f = Frequency Else If motorOK Then f = 50 * c.MotorFactor() Else f = 50
                 If c.FreqEnable Then
                     fq = c.FrequencyFactorQ(p0, pc, f) : fp = c.FrequencyFactorP(p0, pc, f)
                 Else
                     fq = f / 50 : fp = fq
                 End If
+                If k = 0 Then f = -1
             Else
-                Dim spd As Double = If(Frequency > 0, Frequency, c.NomSpeed)
+                If k = 1 OrElse Not xWithMotor Then f = If(Frequency > 0, Frequency, c.NomSpeed) Else f = c.NomSpeed * If(motorOK, c.MotorFactor(), 1)
                 If c.SpeedEnable Then
-                    fq = c.SpeedFactorQ(p0, pc, spd) : fp = c.SpeedFactorP(p0, pc, spd)
+                    fq = c.SpeedFactorQ(p0, pc, f) : fp = c.SpeedFactorP(p0, pc, f)
                 ElseIf c.NomSpeed > 0 Then
-                    fq = spd / c.NomSpeed : fp = fq
+                    fq = f / c.NomSpeed : fp = fq
                 End If
             End If
 
@@ -454,7 +456,7 @@ Public Class Performance
             If Mode = 0 Then xCOP(k) = xCool(k) / xPow(k) Else xCOP(k) = xCond(k) / xPow(k)
             If motorOK Then
                 Dim err As Integer = 0
-                xCurr(k) = n * c.Current(Pw / 1000, motorDesc, p0, pc, err, Compressor, isEco, If(k = 1, f, -1))
+                xCurr(k) = n * c.Current(Pw / 1000, motorDesc, p0, pc, err, Compressor, isEco, f)
                 xErrI(k) = err
             End If
             If xCool(k) <= 0 AndAlso igc = 0 AndAlso ErrorCode = "" Then ErrorCode = "2"
