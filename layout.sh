@@ -1,10 +1,20 @@
 #!/usr/bin/env bash
-# Lays out the user data that the installer puts into CommonDocuments\PRIBEVIO-CO2\ (under Mono: /PRIBEVIO-CO2/),
-# from the folders that ship with each part. Files already there (e.g. settings the user changed) are kept.
+# Lays out what an installer would: the user data of CommonDocuments\PRIBEVIO-CO2\ (under Mono: /PRIBEVIO-CO2/), from
+# the folders that ship with each part (files already there, e.g. settings the user changed, are kept).
+# Arguments: program folders whose pictures are opened by GDI+ (Image.FromFile, New Bitmap): GDI+ under Mono does not
+# map the code's backslash paths (MONO_IOMAP covers only managed file access), so for each picture under DIR/figures a
+# link named "DIR\figures\...\name" is laid beside DIR, the name that StartupPath & "\figures\..." gives on Linux.
 set -u
 cd "$(dirname "$0")"
 mkdir -p /PRIBEVIO-CO2
 for d in 001_WindowsApplication/userdata 002_CALSAZA/userdata; do
   [ -d "$d" ] && cp -rn "$d"/. /PRIBEVIO-CO2/
+done
+for dir in "$@"; do
+  dir=$(cd "$dir" && pwd)
+  [ -d "$dir/figures" ] || continue
+  (cd "$dir" && find figures -type f) | while read -r f; do
+    ln -sfn "$dir/$f" "$(dirname "$dir")/$(basename "$dir")\\${f//\//\\}"
+  done
 done
 exit 0
