@@ -61,6 +61,185 @@ Public Class ListWelrevioCompressors
     End Function
 
     ''' <summary>
+    ''' Rebuilds the list from frdata.fdb in percorso: the compressors of the family's table
+    ''' (model.table, rows with mdd_key = model.key) that have a tblCapLists row for the
+    ''' refrigerant. tblCapLists gives the reference conditions, economiser, certifications and
+    ''' the keys of the EN12900 polynomials (tblPerformance), of the envelopes (tblLimits, one row
+    ''' per kind) and of the capacity control (tblCapControl: frequency and speed limits, steps,
+    ''' inverter, and the tblCapCoef keys of the frequency, speed, step and RSH corrections).
+    ''' Motors(0) is the reference motor (mot_key_1, the one the certifications refer to), then
+    ''' every motor mot_key_1 to mot_key_14 follows; a family without motor gets its
+    ''' motor/coupling/guard choices from tblCouplings instead.
+    ''' </summary>
+    Public Sub CreateList(ByVal model As WelrevioModel, ByVal refrigerant As String)
+        Dim T As String = model.table
+        Dim c As Compressor
+        Dim drX As OleDb.OleDbDataReader
+        Dim k, j As Integer
+        Dim oleConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & xPercorso & "frdata.fdb;Jet OLEDB:Database Password=<database-password>;Persist Security Info=False")
+        oleConn.Open()
+        Dim olecmd As New OleDb.OleDbCommand("SELECT " & T & ".key AS comp_key, " & T & ".*, tblCapLists.*, tblPerformance.*, tblCapControl.* FROM ((" & T _
+            & " INNER JOIN tblCapLists ON " & T & ".clist_key = tblCapLists.key) INNER JOIN tblPerformance ON tblCapLists.per_key_1 = tblPerformance.key)" _
+            & " LEFT JOIN tblCapControl ON tblCapLists.ccrc_key_1 = tblCapControl.key WHERE " & T & ".mdd_key = ? AND tblCapLists.ref_key = ? ORDER BY " & T & ".key", oleConn)
+        olecmd.Parameters.AddWithValue("@mdd_key", model.key)
+        olecmd.Parameters.AddWithValue("@ref_key", xRefrigeranti(refrigerant))
+        Dim oleReader As OleDb.OleDbDataReader = olecmd.ExecuteReader
+        xLista.Clear()
+        Do While oleReader.Read
+            c = New Compressor
+            xLista.Add(c)
+            With c
+                .Key = DtN(oleReader("comp_key"))
+                .CName = oleReader("name").ToString
+                .Refrigerant = refrigerant
+                ' As in createCompressorData, the family decides the polynomial form: SK in
+                ' (t0, tc), TK in (t0, gas-cooler pressure).
+                .Type = If(model.IsSub, "SK", "TK")
+                .WithMotor = model.WithMotor
+                .TdisMax = model.Tdis_max
+                .OH_max = model.OH_max
+                .Displacement = DtN(oleReader("disp"))
+                .PistNum = DtN(oleReader("pist_num"))
+                .NomSpeed = DtN(oleReader("n"))
+                .Speed60Hz = DtN(oleReader("n_60Hz"))
+                ' 999 = not given: Tasp_Ref or OH_Ref, Tliq_Ref or SC_Ref.
+                .Tasp_Ref = DtN(oleReader("tasp_ref"))
+                .OH_Ref = DtN(oleReader("oh_ref"))
+                .SC_Ref = DtN(oleReader("sc_ref"))
+                .Tliq_Ref = DtN(oleReader("tliq_ref"))
+                .EcoEnable = CBool(oleReader("eco"))
+                .CerLimitCk = CBool(oleReader("cer_limit"))
+                For k = 0 To .CertificationCount - 1
+                    .CertificationDesc(k) = oleReader("cert_" & k + 1).ToString
+                    .CertificationLogo(k) = oleReader("logo_" & k + 1).ToString
+                Next
+                For k = 0 To 9
+                    .PolyQ(k) = DtN(oleReader("refCap_C" & k + 1))
+                    .PolyP(k) = DtN(oleReader("powads_C" & k + 1))
+                    .PolyM(k) = DtN(oleReader("massflow_C" & k + 1))
+                Next
+                For k = 0 To 2
+                    .PolyOil(k) = DtN(oleReader("oil_C" & k + 1))
+                Next
+                .MinFrequency = DtN(oleReader("min_frequency"))
+                .MaxFrequency = DtN(oleReader("max_frequency"))
+                .MinSpeed = DtN(oleReader("min_speed"))
+                .MaxSpeed = DtN(oleReader("max_speed"))
+                .GestioneInverter = DtN(oleReader("inverter"))
+                ' Steps as "100,75,50,...": slots 0-5 are plain steps, 6-11 RSH steps.
+                Dim steps() As String = oleReader("steps").ToString.Split(","c)
+                For k = 0 To Math.Min(steps.Length, .StepCount) - 1
+                    .StepValue(k) = Val(steps(k))
+                Next
+            End With
+            LeggiCoef(oleConn, oleReader("frequency_coef_key"), c, "PolyfQ", "PolyfP", "PolyfTdis", "PolyfCurr")
+            LeggiCoef(oleConn, oleReader("speed_coef_key"), c, "PolySpeedQ", "PolySpeedP", "PolySpeedTdis")
+            LeggiCoef(oleConn, oleReader("step75_coef_key"), c, "PolyStepQ_75", "PolyStepP_75", "PolyStepTdis_75")
+            LeggiCoef(oleConn, oleReader("step50_coef_key"), c, "PolyStepQ_50", "PolyStepP_50", "PolyStepTdis_50")
+            LeggiCoef(oleConn, oleReader("step25_coef_key"), c, "PolyStepQ_25", "PolyStepP_25", "PolyStepTdis_25")
+            LeggiCoef(oleConn, oleReader("rsh_coef_key"), c, "PolyRSHQ", "PolyRSHP", "PolyRSHTdis")
+            c.CkFreqEnable()
+            c.CkSpeedEnable()
+
+            ' kind "" is the envelope (Te_limit/Tc_limit); "eco_", "extd_", "eco_extd_", "Cooling_",
+            ' "Inj_", "Green_", "Purple_", "Maroon_" and their "eco_" forms fill Te_<kind>limit.
+            drX = LeggiRighe(oleConn, "SELECT * FROM tblLimits WHERE key = ?", oleReader("lim_key_1"))
+            Do While drX.Read
+                For k = 0 To 7
+                    If Not IsDBNull(drX(Chr(97 + k) & "1_x")) Then
+                        CallByName(c, "Te_" & drX("kind").ToString & "limit", CallType.Let, k, DtN(drX(Chr(97 + k) & "1_x")))
+                        CallByName(c, "Tc_" & drX("kind").ToString & "limit", CallType.Let, k, DtN(drX(Chr(97 + k) & "1_y")))
+                    End If
+                Next
+            Loop
+            drX.Close()
+
+            If model.WithMotor Then
+                For k = 0 To 14
+                    If IsDBNull(oleReader("mot_key_" & Math.Max(k, 1))) Then Continue For
+                    drX = LeggiRighe(oleConn, "SELECT tblMotors.*, tblElconnects.voltage, tblElconnects.phase AS el_phase, tblElconnects.frequency, tblElconnects.start FROM tblMotors INNER JOIN tblElconnects ON tblMotors.elcon_key = tblElconnects.key WHERE tblMotors.key = ?", oleReader("mot_key_" & Math.Max(k, 1)))
+                    If drX.Read Then
+                        c.AddMotor()
+                        With c.Motors(c.MotorCount - 1)
+                            ' Same strings as the family's supplies (ListWelrevioModels).
+                            .Alimentazione = drX("voltage").ToString & "/" & drX("el_phase").ToString & "/" & drX("frequency").ToString
+                            .Connessione = drX("start").ToString
+                            .Description = .Alimentazione & "/" & .Connessione
+                            .NomF = DtN(drX("frequency"))
+                            .NomV = drX("voltage").ToString
+                            .MRA = DtN(drX("MRA"))
+                            For j = 0 To 5
+                                .I_Coef(j) = DtN(drX("AMPERE" & j + 1))
+                                .W_Coef(j) = DtN(drX("KWIN" & j + 1))
+                            Next
+                            For j = 0 To 1
+                                .LRA(j) = DtN(drX("LRA_" & j + 1))
+                                .coeff_IPM(j) = DtN(drX("IPM_" & j + 1))
+                            Next
+                            .ConnectionDraw = drX("conn_draw").ToString
+                            .ConnectionPDF = drX("conn_pdf").ToString
+                        End With
+                        ' The two-motor arrays of CurrentCk/OLDCurrent follow Motors(0) and (1).
+                        If k < 2 Then
+                            c.MRA(k) = DtN(drX("MRA"))
+                            c.NomF(k) = DtN(drX("freq"))
+                            c.NomV(k) = DtN(drX("volt"))
+                            For j = 0 To 5
+                                c.I_Coef(k, j) = DtN(drX("AMPERE" & j + 1))
+                                c.W_Coef(k, j) = DtN(drX("KWIN" & j + 1))
+                            Next
+                        End If
+                    End If
+                    drX.Close()
+                Next
+            Else
+                drX = LeggiRighe(oleConn, "SELECT * FROM tblCouplings WHERE comp_key = ? ORDER BY kw_motor", c.Key)
+                Do While drX.Read
+                    c.AddMotoreGiuntoCoprigiunto()
+                    With c.MotoreGiuntoCoprigiuntoItem(c.MotoreGiuntoCoprigiuntoCount - 1)
+                        .kWMotore = drX("kw_motor").ToString
+                        .AlberoMotore = drX("shaft_motor").ToString
+                        .AlberoComp = drX("shaft_comp").ToString
+                        .Giunto = drX("coupling").ToString
+                        .Coprigiunto = drX("guard").ToString
+                        .Rendimento = DtN(drX("efficiency"))
+                    End With
+                Loop
+                drX.Close()
+            End If
+        Loop
+        oleReader.Close()
+        oleConn.Close()
+        xCount = xLista.Count
+        xRef = refrigerant
+        xIsSubcritical = model.IsSub
+        xModelDef = model.key
+    End Sub
+
+    Private Function LeggiRighe(ByVal conn As OleDb.OleDbConnection, ByVal sql As String, ByVal key As Object) As OleDb.OleDbDataReader
+        Dim cmd As New OleDb.OleDbCommand(sql, conn)
+        cmd.Parameters.AddWithValue("@key", key)
+        Return cmd.ExecuteReader
+    End Function
+
+    ''' <summary>
+    ''' Copies the tblCapCoef row with that key (none when the key is null) into the named
+    ''' polynomials, in the order refCap, powads, tdis, currcon.
+    ''' </summary>
+    Private Sub LeggiCoef(ByVal conn As OleDb.OleDbConnection, ByVal key As Object, ByVal c As Compressor, ByVal ParamArray poly() As String)
+        If IsDBNull(key) Then Exit Sub
+        Dim dr As OleDb.OleDbDataReader = LeggiRighe(conn, "SELECT * FROM tblCapCoef WHERE key = ?", key)
+        If dr.Read Then
+            For n As Integer = 0 To poly.Length - 1
+                For k As Integer = 0 To 9
+                    CallByName(c, poly(n), CallType.Let, k, DtN(dr({"refCap_C", "powads_C", "tdis_C", "currcon_C"}(n) & k + 1)))
+                Next
+            Next
+        End If
+        dr.Close()
+    End Sub
+
+    ''' <summary>
     ''' Narrows each compressor's envelope for the refrigerant and unit family: first the Tc
     ''' maximum, then the Te minimum. Limits left at 0, -100 and +100 mean no change.
     ''' </summary>
