@@ -124,7 +124,7 @@ Partial Public Class TecData
                         _appunti.AddText(coeffz(iz, op) & vbTab)
                     Next
                 Next
-                _appunti.AddText(Lista(k, "index").MotorDescription & vbTab & vbCrLf)
+                _appunti.AddText(If(Lista(k, "index").MotorCount > 0, Lista(k, "index").MotorDescription, "") & vbTab & vbCrLf)
             Next
         End With
 
