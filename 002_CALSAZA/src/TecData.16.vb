@@ -6,7 +6,7 @@ Partial Public Class TecData
     Inherits System.Windows.Forms.Form
 
 #Region "CatalogoPolynomial"
-    Private Sub cmd_CatalogoPoly_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_CatalogoPoly_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_catalog_excel.Click
 
         Dim newPerf As New Performance
         Dim CatalogFrameWork As New LibreriaUtility.Appunti

@@ -130,6 +130,25 @@ Partial Public Class frmMainScreen
                 ud_F_1.Enabled = True
             End If
         Else
+            ApriSelezione(My.Application.openedSelection)
+        End If
+
+        'allineo le varie parti
+        attiva_opzioni_nascoste()
+
+        'Scheda di impianto
+        GestioneGraficoImpianto()
+
+        'inizializzo le coordinate per andare a capo
+        testoAcapo = New BitArray(tblPerformance.Rows.Count + 1, False)
+
+    End Sub
+
+    ''' <summary>
+    ''' Reads a saved selection (.pribevio, see mSave_Click) into the screen: for a file passed on the
+    ''' command line (Load) and for File > Open (mOpen_Click).
+    ''' </summary>
+    Private Sub ApriSelezione(ByVal percorso As String)
             'Carico tutti i dati passati dall'apertura file
             Try
                 'gestione della versione del file di apertura
@@ -141,7 +160,7 @@ Partial Public Class frmMainScreen
                 ' A mismatch only warns, and loading continues.
                 versionGuide = "Welrevio Selection Software - v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor
 
-                r1 = New StreamReader(My.Application.openedSelection)
+                r1 = New StreamReader(percorso)
                 version = r1.ReadLine()
 
                 If versionGuide <> version Then
@@ -479,17 +498,6 @@ Partial Public Class frmMainScreen
             Else
                 ud_F_1.Enabled = True
             End If
-
-        End If
-
-        'allineo le varie parti
-        attiva_opzioni_nascoste()
-
-        'Scheda di impianto
-        GestioneGraficoImpianto()
-
-        'inizializzo le coordinate per andare a capo
-        testoAcapo = New BitArray(tblPerformance.Rows.Count + 1, False)
 
     End Sub
 

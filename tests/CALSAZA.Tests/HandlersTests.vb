@@ -1,0 +1,94 @@
+Imports System.Drawing.Printing
+
+''' <summary>
+''' Handlers of issue 16 driven through the forms (main screen opened on the first family of the
+''' shipped DB, as frmStartScreen opens it); message boxes are closed as they come up.
+''' </summary>
+Public Class HandlersTests
+
+    Private Shared ReadOnly Property Main As frmMainScreen
+        Get
+            Dim f = CALSAZA.My.MyProject.Forms.frmMainScreen
+            If Not f.Visible Then f.Show()
+            Application.DoEvents()
+            Return f
+        End Get
+    End Property
+
+    ''' <summary>Runs azione with a timer that answers every message box (any other open form).</summary>
+    Private Shared Sub ChiudiMessaggi(azione As Action, ParamArray nostri() As Form)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                   If Array.IndexOf(nostri, f) < 0 AndAlso f.Modal Then f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            azione()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CalcButtonRecalculates()
+        Dim f = Main
+        f.tblPerformance.Columns.Clear()
+        f.cmd_Calc.PerformClick()
+        Assert.True(f.tblPerformance.ColumnCount > 1)
+        Assert.True(frmMainScreen.Ciclo.PTotalComp.CoolingCapacity_FS > 0)
+    End Sub
+
+    <Fact>
+    Public Sub SecondCompressorRowAddsToTheTotal()
+        Dim f = Main
+        f.ck_C2.Checked = False
+        Dim q1 As Double = frmMainScreen.Ciclo.PTotalComp.CoolingCapacity_FS
+        f.ck_C2.Checked = True
+        Assert.Equal(2, f.contaCompName)
+        Assert.Equal(2, frmMainScreen.Ciclo.CountSingleComp)
+        Assert.Equal(q1 + frmMainScreen.Ciclo(2).CoolingCapacity_FS, frmMainScreen.Ciclo.PTotalComp.CoolingCapacity_FS, 3)
+        f.ck_C2.Checked = False
+        Assert.Equal(1, f.contaCompName)
+        Assert.Equal(q1, frmMainScreen.Ciclo.PTotalComp.CoolingCapacity_FS, 3)
+    End Sub
+
+    <Fact>
+    Public Sub ColdRoomPrintHasInputAndResultPages()
+        Dim m = Main
+        Dim cr = CALSAZA.My.MyProject.Forms.frm_ColdRoomScreen
+        cr.Show()
+        cr.tabColdRoom.SelectedTab = cr.tabCRresults
+        ' Mono's print controllers need an installed printer, so the document's events are raised
+        ' here as PrintDocument.Print raises them, on bitmap pages.
+        Dim evento = Sub(nome As String, arg As EventArgs) GetType(PrintDocument).GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cr.PrintDocument1, {arg})
+        evento("OnBeginPrint", New PrintEventArgs)
+        Dim pagine As Integer = 0
+        Dim altre As Boolean = True
+        While altre And pagine < 5
+            Using bmp As New System.Drawing.Bitmap(850, 1100), g = System.Drawing.Graphics.FromImage(bmp)
+                Dim e As New PrintPageEventArgs(g, New System.Drawing.Rectangle(100, 100, 650, 900), New System.Drawing.Rectangle(0, 0, 850, 1100), Nothing)
+                evento("OnPrintPage", e)
+                altre = e.HasMorePages
+                pagine += 1
+            End Using
+        End While
+        Assert.Equal(2, pagine)
+        cr.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ColdRoomExportPutsTheLoadsOnTheClipboard()
+        Dim m = Main
+        Dim cr = CALSAZA.My.MyProject.Forms.frm_ColdRoomScreen
+        cr.Show()
+        cr.tabColdRoom.SelectedTab = cr.tabCRresults
+        ChiudiMessaggi(Sub() cr.cmd_CRexport.PerformClick(), m, cr)
+        Dim testo As String = Clipboard.GetText()
+        Assert.Contains(cr.lbl_CRtotload.Text & vbTab & cr.txt_CRtotload.Text & vbTab & cr.lbl_CRtotload_UM.Text, testo)
+        Assert.Contains(cr.lbl_CRtrasmission.Text & vbTab & cr.txt_CRtrasmission.Text, testo)
+        cr.Close()
+    End Sub
+
+End Class
