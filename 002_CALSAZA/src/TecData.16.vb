@@ -43,7 +43,9 @@ Partial Public Class TecData
         End If
         ' The upper bound is num_var, so there are 8 lists for compressors and 9 for air units,
         ' where the last one holds T cond.
-        Dim Tab_Var(num_var) As List(Of String)
+        ' AddData also fills lists 8 and 9 (the oil-cooler columns of the performance export), so there
+        ' are as many lists as there; only blocks 0 to num_var are written.
+        Dim Tab_Var(num_var + 2) As List(Of String)
         Dim vett_var_disp(7) As Integer
         Dim dummy_check As CheckBox
         Dim FS, VS, FlagOH, FlagEvOH, BoxUnitIndex As Integer
@@ -236,7 +238,7 @@ Partial Public Class TecData
                 ' This header must match the data layout. Each block has its Te columns, then one
                 ' empty column, then the next block's label, which lines up with the Tc column of
                 ' the data rows.
-                For j = 0 To Tab_Var.Count() - 1
+                For j = 0 To num_var
                     end_interp = (Tb - ((Tb - Ta) Mod Teva))
                     For k = Ta To end_interp Step Teva
                         objSheet_Catalog.Cells(v, c).Value = k
@@ -299,7 +301,7 @@ Partial Public Class TecData
                         j = j + 1
                     Else
                         c = c + 1
-                        For w = 1 To Tab_Var.Count() - 1
+                        For w = 1 To num_var
                             c = c + 1
 
                             objSheet_Catalog.Cells(v, c).Value = (dummy_TC)
@@ -367,7 +369,7 @@ Partial Public Class TecData
                 ' After the For loop, i equals the list count, so i - j + k points at the last j
                 ' entries.
                 c = c + 1
-                For w = 1 To Tab_Var.Count() - 1
+                For w = 1 To num_var
                     c = c + 1
                     objSheet_Catalog.Cells(v, c).Value = dummy_TC
                     c = c + 1

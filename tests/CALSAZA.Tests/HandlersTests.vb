@@ -2,8 +2,14 @@ Imports System.Drawing.Printing
 
 ''' <summary>
 ''' Handlers of issue 16 driven through the forms (main screen opened on the first family of the
-''' shipped DB, as frmStartScreen opens it); message boxes are closed as they come up.
+''' shipped DB, as frmStartScreen opens it); message boxes are closed as they come up. The forms and
+''' the native refrigerant library are used from one thread, so these run apart from other classes.
 ''' </summary>
+<CollectionDefinition("Forms", DisableParallelization:=True)>
+Public Class FormsCollection
+End Class
+
+<Collection("Forms")>
 Public Class HandlersTests
 
     Private Shared ReadOnly Property Main As frmMainScreen
@@ -89,6 +95,28 @@ Public Class HandlersTests
         Assert.Contains(cr.lbl_CRtotload.Text & vbTab & cr.txt_CRtotload.Text & vbTab & cr.lbl_CRtotload_UM.Text, testo)
         Assert.Contains(cr.lbl_CRtrasmission.Text & vbTab & cr.txt_CRtrasmission.Text, testo)
         cr.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CatalogueWritesOneBlockPerCompressor()
+        Dim m = Main
+        Dim cartella As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        Dim prima As Date = Now.AddSeconds(-1)
+        m.gNumeroCompressore = 1
+        Dim td = CALSAZA.My.MyProject.Forms.TecData
+        td.Show()
+        td.cmd_catalog_excel.Visible = True
+        ChiudiMessaggi(Sub() td.cmd_catalog_excel.PerformClick(), m, td)
+        td.Close()
+
+        Dim file = IO.Directory.GetFiles(cartella, "Book*_Performance Data.txt").Where(Function(x) IO.File.GetLastWriteTime(x) >= prima).Single()
+        Dim nomi = Enumerable.Range(0, m.Compressori.Count).Select(Function(k) m.Compressori(k, "index").CName).ToList()
+        Dim righe = IO.File.ReadAllLines(file)
+        Assert.Equal(nomi, righe.Where(Function(r) nomi.Contains(r)).ToList())
+        ' Under each name: motor, refrigerant, then subcooling and superheat rows with their values.
+        Dim i As Integer = Array.IndexOf(righe, nomi(0))
+        Assert.StartsWith("Subcooling" & vbTab, righe(i + 3).Replace("Liquid temperature", "Subcooling"))
+        IO.File.Delete(file)
     End Sub
 
 End Class
