@@ -9,21 +9,21 @@ Partial Public Class frm_ColdRoomScreen
     Private Function RigheColdRoom(ByVal pagina As Integer) As List(Of String())
         Dim righe As New List(Of String())
         Dim Titolo = Sub(l As Control) righe.Add(New String() {l.Text})
-        Dim Riga = Sub(l As Control, v As Object, u As Control) righe.Add(New String() {l.Text, CStr(v), If(u Is Nothing, "", u.Text)})
+        Dim Riga = Sub(l As Control, v As Object, u As Control) righe.Add(New String() {l.Text, If(TypeOf v Is Control, CType(v, Control).Text, CStr(v)), If(u Is Nothing, "", u.Text)})
 
         If pagina = 1 Then
             Titolo(lbl_CRdimensions)
-            Riga(lbl_CRlength, ud_CRlength.Value, lbl_CRlength_UM)
-            Riga(lbl_CRwidth, ud_CRwidth.Value, lbl_CRwidth_UM)
-            Riga(lbl_CRheight, ud_CRheight.Value, lbl_CRheight_UM)
+            Riga(lbl_CRlength, ud_CRlength, lbl_CRlength_UM)
+            Riga(lbl_CRwidth, ud_CRwidth, lbl_CRwidth_UM)
+            Riga(lbl_CRheight, ud_CRheight, lbl_CRheight_UM)
             Titolo(lbl_CRroomcond)
-            Riga(lbl_CRroomtemp, ud_CRroomtemp.Value, lbl_CRroomtemp_UM)
-            Riga(lbl_CRroomrelhum, ud_CRroomrelhum.Value, lbl_CRroomrelhum_UM)
-            Riga(lbl_CRoperhours, ud_CRoperhours.Value, lbl_CRoperhours_UM)
+            Riga(lbl_CRroomtemp, ud_CRroomtemp, lbl_CRroomtemp_UM)
+            Riga(lbl_CRroomrelhum, ud_CRroomrelhum, lbl_CRroomrelhum_UM)
+            Riga(lbl_CRoperhours, ud_CRoperhours, lbl_CRoperhours_UM)
             Titolo(lbl_CRsurrcond)
-            Riga(lbl_CRsurrtemp, ud_CRsurrtemp.Value, lbl_CRsurrtemp_UM)
+            Riga(lbl_CRsurrtemp, ud_CRsurrtemp, lbl_CRsurrtemp_UM)
             Riga(lbl_CRventilation, box_CRventilation.Text, Nothing)
-            Riga(lbl_CRbelowtemp, ud_CRbelowtemp.Value, lbl_CRbelowtemp_UM)
+            Riga(lbl_CRbelowtemp, ud_CRbelowtemp, lbl_CRbelowtemp_UM)
 
             ' Walls, ceiling and floor (the floor only when insulated): standard materials by name
             ' and thickness, custom ones by thickness and conductivity.
@@ -36,18 +36,18 @@ Partial Public Class frm_ColdRoomScreen
             Dim unitàCond() As Control = {lbl_CRcondwall_UM, lbl_CRcondceil_UM, lbl_CRcondfloor_UM}
             For s As Integer = 0 To If(ck_CRfloorins.Checked, 2, 1)
                 If opt_CRstandard.Checked Then
-                    righe.Add(New String() {strati(s).Text & " " & materiali(s).Text, CStr(spessori(s).Value), unità(s).Text})
+                    righe.Add(New String() {strati(s).Text & " " & materiali(s).Text, spessori(s).Text, unità(s).Text})
                 Else
-                    righe.Add(New String() {strati(s).Text & " " & lbl_CRthickcustom.Text, CStr(spessori(s).Value), unità(s).Text})
-                    righe.Add(New String() {strati(s).Text & " " & lbl_CRconductivity.Text, CStr(conducibilità(s).Value), unitàCond(s).Text})
+                    righe.Add(New String() {strati(s).Text & " " & lbl_CRthickcustom.Text, spessori(s).Text, unità(s).Text})
+                    righe.Add(New String() {strati(s).Text & " " & lbl_CRconductivity.Text, conducibilità(s).Text, unitàCond(s).Text})
                 End If
             Next
 
             Titolo(lbl_CRaircond)
-            Riga(lbl_CRairtemp, ud_CRairtemp.Value, lbl_CRairtemp_UM)
-            Riga(lbl_CRairrelhum, ud_CRairrelhum.Value, lbl_CRairrelhum_UM)
+            Riga(lbl_CRairtemp, ud_CRairtemp, lbl_CRairtemp_UM)
+            Riga(lbl_CRairrelhum, ud_CRairrelhum, lbl_CRairrelhum_UM)
             Titolo(lbl_CRdooropen)
-            Riga(lbl_CRnopenings, ud_CRnopenings.Value, Nothing)
+            Riga(lbl_CRnopenings, ud_CRnopenings, Nothing)
             Riga(lbl_CRfrequencyop, box_CRopenings.Text, Nothing)
 
             Titolo(lbl_prodselection)
@@ -63,26 +63,26 @@ Partial Public Class frm_ColdRoomScreen
                 Next
                 righe.Add(cella)
             Next
-            Riga(lbl_CRroomusage, ud_CRroomusage.Value, lbl_CRroomusage_UM)
+            Riga(lbl_CRroomusage, ud_CRroomusage, lbl_CRroomusage_UM)
 
             Titolo(tabCRinternalgen)
-            Riga(lbl_CRcoolerfans, ud_CRPcoolfans.Value, lbl_CRPcoolfans_UM)
+            Riga(lbl_CRcoolerfans, ud_CRPcoolfans, lbl_CRPcoolfans_UM)
             Riga(lbl_CRdefrosting, box_CRtypedef.Text, Nothing)
-            Riga(lbl_CRPdefrost, ud_CRPdefrost.Value, lbl_CRPdefrost_UM)
-            Riga(lbl_CRndefrost, ud_CRndefrost.Value, Nothing)
-            Riga(lbl_CRdefduration, ud_CRdefduration.Value, lbl_CRdefduration_UM)
+            Riga(lbl_CRPdefrost, ud_CRPdefrost, lbl_CRPdefrost_UM)
+            Riga(lbl_CRndefrost, ud_CRndefrost, Nothing)
+            Riga(lbl_CRdefduration, ud_CRdefduration, lbl_CRdefduration_UM)
             If ck_CRlighting.Checked Then
-                Riga(ck_CRlighting, ud_CRPlight.Value, lbl_CRPlight_UM)
-                Riga(lbl_CRhlight, ud_CRhlight.Value, lbl_CRhlight_UM)
+                Riga(ck_CRlighting, ud_CRPlight, lbl_CRPlight_UM)
+                Riga(lbl_CRhlight, ud_CRhlight, lbl_CRhlight_UM)
             End If
             If ck_CRpeople.Checked Then
-                Riga(ck_CRpeople, ud_CRnpeople.Value, Nothing)
-                Riga(lbl_CRhpeople, ud_CRhpeople.Value, lbl_CRhpeople_UM)
+                Riga(ck_CRpeople, ud_CRnpeople, Nothing)
+                Riga(lbl_CRhpeople, ud_CRhpeople, lbl_CRhpeople_UM)
                 Riga(lbl_CRintensity, box_CRintensity.Text, Nothing)
             End If
             If ck_CRother.Checked Then
-                Riga(ck_CRother, ud_CRPother.Value, lbl_CRPother_UM)
-                Riga(lbl_CRhother, ud_CRhother.Value, lbl_CRhother_UM)
+                Riga(ck_CRother, ud_CRPother, lbl_CRPother_UM)
+                Riga(lbl_CRhother, ud_CRhother, lbl_CRhother_UM)
             End If
         Else
             Titolo(lbl_CRdimloads)

@@ -119,4 +119,38 @@ Public Class HandlersTests
         IO.File.Delete(file)
     End Sub
 
+    ''' <summary>
+    ''' A selection file in mSave's layout (compressor rows 1 and 2 on, Te -20 °C, Tc 40 °C, the
+    ''' cold-room block as it stands), read by the reader that Load and mOpen share.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenRestoresASavedSelection()
+        Dim m = Main
+        Dim v = CALSAZA.My.MyProject.Application.Info.Version
+        Dim L As New List(Of String) From {"Welrevio Selection Software - v" & v.Major & "." & v.Minor}
+        If v.Minor >= 11 Then L.Add("False")
+        L.AddRange({"0", "False", m.box_Mode.SelectedIndex, m.box_Refrigerant.SelectedIndex, m.box_ReferenceT.SelectedIndex})
+        For n As Integer = 1 To 6
+            L.AddRange({If(n = 2, "1", "0"), If(n = 2, "2", "1"), "0", "0", "50", "0", (n <= 2).ToString})
+        Next
+        L.AddRange({m.box_pSupDisp.SelectedIndex, m.box_conn_1.SelectedIndex, "0", "-1", "-1", "-1", "-1", m.box_SkTk.SelectedIndex, "-20", "0", "10", "1", "100", "40", "0", "0", "False", "0", "1", "120"})
+        For Each campo In "CRlength CRwidth CRheight CRroomtemp CRroomrelhum CRoperhours CRsurrtemp CRbelowtemp boxCRventilation boxCRmaterial ckCRfloorins CRthick CRprodtypeindex CRprodnameindex CRprodstock CRprodreplace CRprodtemp CRcooltime CRairtemp CRairrelhum CRnopenings boxCRopenings CRPcoolfans boxCRtypedef CRPdefrost CRndefrost CRdefduration ckCRlighting CRPlight CRhlight ckCRpeople CRnpeople CRhpeople boxCRintensity ckCRother CRPother CRhother optCRstandard optCRcustom CRthickwall CRthickceil CRthickfloor boxCRunit CRcondwall CRcondceil CRcondfloor tblprodCRcount boxCRmaterial2 boxCRmaterial3 CRusageperc".Split(" "c)
+            L.Add(CStr(GetType(frmMainScreen).GetField(campo).GetValue(m)))
+        Next
+        L.AddRange({"$", "$", "$", "$", "$"})
+        Dim file As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(file, L)
+
+        Dim apri = GetType(frmMainScreen).GetMethod("ApriSelezione", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ChiudiMessaggi(Sub() apri.Invoke(m, {file}), m)
+        IO.File.Delete(file)
+        Assert.True(m.ck_C2.Checked)
+        Assert.Equal(2, m.contaCompName)
+        Assert.Equal(1, m.box_Comp_2.SelectedIndex)
+        Assert.Equal(2D, m.ud_FS_2.Value)
+        Assert.Equal(m.gbUM(5).CustomUM(-20), CDbl(m.ud_Te.Value), 3)
+        Assert.Equal(2, frmMainScreen.Ciclo.CountSingleComp)
+        m.ck_C2.Checked = False
+    End Sub
+
 End Class
