@@ -81,7 +81,6 @@ Partial Public Class frmMainScreen
         For Each nome As String In {"box_Comp_", "cmd_info_", "ud_FS_", "box_Step_", "ud_VS_", "ud_F_", "box_Eco_"}
             Panel2.Controls(nome & n).Visible = ck.Checked
         Next
-        Panel2.Controls("box_conn_" & n).Visible = ck.Checked And box_conn_1.Visible
 
         If ck.Checked Then
             contaCompName = n
@@ -101,6 +100,8 @@ Partial Public Class frmMainScreen
 
         If box_Comp_1.SelectedIndex < 0 OrElse box.SelectedIndex < 0 AndAlso ck.Checked Then Exit Sub
         popolaMotoriDisp()
+        ' Connections are shown when the supply list has a choice, as the family change does.
+        Panel2.Controls("box_conn_" & n).Visible = ck.Checked AndAlso box_pSupDisp.SelectedIndex >= 0
         If gbConsenso Then
             CalcolaEstremiGrafico()
             GestisciAppEnvelope(pBox_AppEnvelope)
