@@ -176,7 +176,7 @@ Partial Public Class Cycle
 
             N = Comp.Count - 1 '' Numero di stadi meno uno
             If xFreqTarget = 0 Then
-                MaxFreq = C(0).NomF(C(0).NMotor)
+                MaxFreq = Comp(0).NomF(Comp(0).NMotor)
             ElseIf xFreqTarget = -1 Then
                 MaxFreq = xMaxFreq
             Else
