@@ -11,7 +11,7 @@ bash ./layout.sh tests/WindowsApplication.Tests/bin/Debug/net48 tests/CALSAZA.Te
 x=""; [ -z "${DISPLAY:-}" ] && x="xvfb-run -a"
 passed=0; failed=0; rc=0
 for t in WindowsApplication CALSAZA; do
-  out=$(cd tests/$t.Tests/bin/Debug/net48 && MONO_IOMAP=all $x mono xunit.console.exe $t.Tests.dll -noappdomain 2>&1)
+  out=$(cd tests/$t.Tests/bin/Debug/net48 && MONO_IOMAP=all $x mono xunit.console.exe $t.Tests.dll -noappdomain -parallel none 2>&1)
   r=$?; echo "$out"; [ $r -ne 0 ] && rc=1
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
   if [ -z "$line" ]; then rc=1; continue; fi
