@@ -13,7 +13,7 @@ Partial Public Class frm_Main
     ''' precomputed for its ambient temperature bin, and the yearly energies, COPs, peaks and hour
     ''' counts are then written to tbl_seasYearResults.
     ''' </summary>
-    Private Sub cmd_StartSeasCalc_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_StartSeasCalc_Click(sender As Object, e As EventArgs) Handles cmd_StartSeasCalc.Click
 
         ' The run is allowed only in the seasonal calculation option; otherwise the message at the
         ' end of this routine is shown.
@@ -107,9 +107,10 @@ Partial Public Class frm_Main
             Dim Res As Integer = 0
             Res = OptimizeTSeasCalc()
 
-            ' Only a return of 21 skips the yearly loop; every other return value goes on to the
-            ' hourly calculation.
-            If Res <> 21 Then 'ottimizzazione terminata correttamente
+            ' OptimizeTSeasCalc fills listaCicli only when the input check passes; otherwise Res
+            ' is that check's code and the Else branch names it. A failure in a single temperature
+            ' step stays in infoCicli and is counted among the error hours.
+            If listaCicli.Count > 0 Then 'ottimizzazione terminata correttamente
                 Try
 
                     ' Chart series names must be unique, so on a second run the first Series.Add

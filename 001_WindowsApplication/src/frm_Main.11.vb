@@ -179,7 +179,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub ud_T1HR_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_T1HR_ValueChanged(sender As Object, e As EventArgs) Handles ud_TinHR1.ValueChanged, ud_TinHR2.ValueChanged, ud_ToutHR1.ValueChanged, ud_ToutHR2.ValueChanged
         If sender.Equals(ud_ToutHR1) Then
             ' Each inlet is kept at least 1 below its outlet, and the second outlet cannot exceed
             ' the first. Lowering a Maximum below the current value pulls that value down and

@@ -10,7 +10,7 @@ Partial Public Class frm_Main
 #Region " Events "
 
 #Region " Info Load MT/LT "
-    Private Sub pBox_infoLoadMT_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pBox_infoLoadMT2.MouseUp
+    Private Sub pBox_infoLoadMT_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pBox_infoLoadMT2.MouseUp, pBox_infoLoadMT.MouseUp, pBox_infoLoadLT.MouseUp, pBox_infoLoadAC.MouseUp, pBox_infoLoadHR1.MouseUp, pBox_infoLoadHR2.MouseUp
         ' info calcolo carico
 
 
@@ -488,7 +488,9 @@ Partial Public Class frm_Main
 #Region " Info Seasonal calculation "
 
     Private Sub pBox_infoSeasonal_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles pBox_infoLoadMT2.MouseHover, pBox_infoLoadMT2.MouseLeave,
-        pBox_info_1MT_POH.MouseHover, pBox_info_1MT_POH.MouseLeave, pBox_info_2MT_POH.MouseHover, pBox_info_2MT_POH.MouseLeave, pBox_info_B_POH.MouseHover, pBox_info_B_POH.MouseLeave
+        pBox_info_1MT_POH.MouseHover, pBox_info_1MT_POH.MouseLeave, pBox_info_2MT_POH.MouseHover, pBox_info_2MT_POH.MouseLeave, pBox_info_B_POH.MouseHover, pBox_info_B_POH.MouseLeave,
+        pBox_infoLoadMT.MouseHover, pBox_infoLoadLT.MouseHover, pBox_infoLoadAC.MouseHover, pBox_infoLoadHR1.MouseHover, pBox_infoLoadHR2.MouseHover,
+        pBox_infoSeasonal.MouseHover, pBox_Seasonaldescription.MouseHover, pBox_Seasonaldescription2.MouseHover, pBox_InfoEvaMT.MouseHover
         'effetto mano su immagini info
         Dim im As PictureBox = CType(sender, PictureBox)
         ' The hand cursor is shown only on info icons that are visible.
@@ -503,7 +505,7 @@ Partial Public Class frm_Main
 
     ' THERMODYNAMIC DEFINITION
 
-    Private Sub ck_IHEOHB_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ck_IHEOHB_CheckedChanged(sender As Object, e As EventArgs) Handles ck_IHEOHB.CheckedChanged
         If ck_IHEOHB.Checked = True Then
             ud_B_IHEOH.Enabled = True
             ud_B_IHEOH.Visible = True
@@ -522,7 +524,7 @@ Partial Public Class frm_Main
         GestioneGraficoImpianto()
     End Sub
 
-    Private Sub ck_IHEOHM_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ck_IHEOHM_CheckedChanged(sender As Object, e As EventArgs) Handles ck_IHEOHM.CheckedChanged
         If ck_IHEOHM.Checked = True Then
             ud_M_IHEOH.Enabled = True
             ud_M_IHEOH.Visible = True
@@ -547,7 +549,7 @@ Partial Public Class frm_Main
 
     ' LOAD - PG - DG PARAMETERS
 
-    Private Sub ud_1MT_Q_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_1MT_Q_ValueChanged(sender As Object, e As EventArgs) Handles ud_1MT_Q.ValueChanged
         ' The two boxes are kept in step only while cmd_Seasonal is hidden; otherwise each keeps
         ' its own value.
         If cmd_Seasonal.Visible = False Then
@@ -562,7 +564,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub ud_RefMT_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_RefMT_ValueChanged(sender As Object, e As EventArgs) Handles ud_RefMT.ValueChanged
         If cmd_Seasonal.Visible = False Then
             RemoveHandler ud_1MT_Q.ValueChanged, AddressOf ud_1MT_Q_ValueChanged
             ud_1MT_Q.Maximum = ud_RefMT.Maximum
@@ -573,7 +575,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub ud_2MT_Q_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_2MT_Q_ValueChanged(sender As Object, e As EventArgs) Handles ud_2MT_Q.ValueChanged
         If cmd_Seasonal.Visible = False Then
             RemoveHandler ud_RefMT2.ValueChanged, AddressOf ud_RefMT2_ValueChanged
             ud_RefMT2.Maximum = ud_2MT_Q.Maximum
@@ -593,7 +595,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub ud_B_Q_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_B_Q_ValueChanged(sender As Object, e As EventArgs) Handles ud_B_Q.ValueChanged
         If cmd_Seasonal.Visible = False Then
             RemoveHandler ud_refLT.ValueChanged, AddressOf ud_refLT_ValueChanged
             ud_refLT.Maximum = ud_B_Q.Maximum
@@ -604,7 +606,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub ud_refLT_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_refLT_ValueChanged(sender As Object, e As EventArgs) Handles ud_refLT.ValueChanged
         If cmd_Seasonal.Visible = False Then
             RemoveHandler ud_B_Q.ValueChanged, AddressOf ud_B_Q_ValueChanged
             ud_B_Q.Maximum = ud_refLT.Maximum

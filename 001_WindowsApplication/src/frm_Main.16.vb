@@ -115,7 +115,7 @@ Partial Public Class frm_Main
         Return idx
     End Function
 
-    Private Sub tbl_Seasonal_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbl_Seasonal_HE.DoubleClick
+    Private Sub tbl_Seasonal_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbl_Seasonal_HE.DoubleClick, tbl_Seasonal.DoubleClick, tbl_Seasonal_MT.DoubleClick, tbl_Seasonal_MT2.DoubleClick, tbl_Seasonal_LT.DoubleClick, tbl_Seasonal_ECO.DoubleClick, tbl_Seasonal_Ejector.DoubleClick
         ' This is set before the error check, so it stays True even when the hour is rejected
         ' below.
         isSeasonalCalc = True

@@ -441,6 +441,7 @@ Partial Public Class frm_Main
 		Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!)
 		Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
 		Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+		Me.KeyPreview = True
 		Me.MainMenuStrip = Me.mMenu
 		Me.Name = "frm_Main"
 		Me.Text = "Welrevio CO2"

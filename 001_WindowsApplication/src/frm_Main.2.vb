@@ -282,7 +282,7 @@ Partial Public Class frm_Main
     ''' Validates the inputs, then runs the check calculation or the selection and shows the result
     ''' tabs.
     ''' </summary>
-    Private Sub cmd_Calc_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_Calc_Click(sender As Object, e As EventArgs) Handles cmd_Calc.Click
         Dim ListaLav As New List(Of ListViewItem)
         Dim mystring As String
         Dim ckObbligatorio As String

@@ -13,7 +13,7 @@ Partial Public Class frm_Main
     ''' Any sender other than cmd_Sel1 selects the second cycle, so idx is 0 or 1 and gbSel holds it
     ''' 1-based (1 or 2).
     ''' </summary>
-    Private Sub cmd_Sel1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmd_Sel1_Click(sender As System.Object, e As System.EventArgs) Handles cmd_Sel1.Click, cmd_Sel2.Click
 
         Dim calcOk As Boolean
         Dim My_b As New Button
@@ -160,7 +160,7 @@ Partial Public Class frm_Main
 
 #Region "Other Step Events Handlers (Part A)"
 
-    Private Sub mInt_1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mInt_1_Click(sender As System.Object, e As System.EventArgs) Handles mInt_1.Click
 
         ' isCina picks which vendor site opens in the default browser.
         If Not isCina Then
@@ -176,7 +176,7 @@ Partial Public Class frm_Main
     Private Sub mMinimize_Click(sender As System.Object, e As System.EventArgs) Handles Me.DoubleClick
         Me.WindowState = FormWindowState.Minimized
     End Sub
-    Private Sub mInfo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mInfo_Click(sender As System.Object, e As System.EventArgs) Handles mInfo.Click
         frmAbout.ShowDialog()
     End Sub
     Private Sub frm_main_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -187,7 +187,7 @@ Partial Public Class frm_Main
         e.Graphics.DrawRectangle(myPen, 5, 5, Me.Width - 10, Me.Height - 10)
         myPen.Dispose()
     End Sub
-    Private Sub mOptions_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mOptions_Click(sender As System.Object, e As System.EventArgs) Handles mSettings.Click
 
         ' Show is non-modal and returns at once, so the fields below are disabled on the window
         ' that is already open.
@@ -203,7 +203,7 @@ Partial Public Class frm_Main
             frmOption.ud_pHRmin.Enabled = False
         End If
     End Sub
-    Private Sub mPrint_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mPrint_Click(sender As System.Object, e As System.EventArgs) Handles mPrint.Click
         On Error Resume Next
         frm_print.ck_tdnTable.Visible = True
         frm_print.ck_IO.Visible = True
@@ -247,7 +247,7 @@ Partial Public Class frm_Main
         frm_print.Dispose()
     End Sub
 
-    Private Sub PrintDocument1_BeginPrint(sender As Object, e As System.Drawing.Printing.PrintEventArgs)
+    Private Sub PrintDocument1_BeginPrint(sender As Object, e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
 
         Dim mt2active As Boolean = False
 

@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 Partial Public Class frm_Main
     Inherits System.Windows.Forms.Form
 
-    Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument1_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
         Dim fontSmallestFont As New Font("Arial", 7, FontStyle.Regular)
         Dim fontSmallFont As New Font("Arial", 8, FontStyle.Regular)

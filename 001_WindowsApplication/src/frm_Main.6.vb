@@ -8,25 +8,31 @@ Partial Public Class frm_Main
     ''' read, including the ones whose value is thrown away, must stay in place. Dropping or moving
     ''' one read shifts every later value onto the wrong control.
     ''' </summary>
-    Private Sub mOpen_Click(sender As Object, e As EventArgs)
-        Dim myStream As Stream = Nothing
-        ' These limits are saved so the Catch block can put them back if loading fails partway.
-        Dim oldMinDP As Double = minDPint
-        Dim oldMaxDP As Double = maxDPint
-        Dim rprsa As Integer
+    Private Sub mOpen_Click(sender As Object, e As EventArgs) Handles mOpen.Click
         Dim openFileDialog1 As New OpenFileDialog With {
             .Filter = "pribevio files (*.ftcs)|*.ftcs|All files (*.*)|*.*",
             .FilterIndex = 1,
             .RestoreDirectory = True
         }
+        If openFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then ApriProgetto(openFileDialog1.FileName)
+    End Sub
+
+    ''' <summary>
+    ''' The file part of mOpen_Click: reads the design saved in Percorso (see SalvaProgetto).
+    ''' </summary>
+    Friend Sub ApriProgetto(Percorso As String)
+        Dim myStream As Stream = Nothing
+        ' These limits are saved so the Catch block can put them back if loading fails partway.
+        Dim oldMinDP As Double = minDPint
+        Dim oldMaxDP As Double = maxDPint
+        Dim rprsa As Integer
         ' Only the major and minor numbers appear here. The first line of the file is compared
         ' against this text.
         Dim progrVersion As String = "Welrevio Selection Software - Carbon Dioxide v" + My.Application.Info.Version.Major.ToString + "." + My.Application.Info.Version.Minor.ToString
         Dim fileVersion As String
 
-        If openFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Try
-                myStream = openFileDialog1.OpenFile()
+                myStream = File.OpenRead(Percorso)
                 Dim myReader As New StreamReader(myStream)
                 Dim ToutSC1 As Double
                 Dim seasonalProfileMT As Integer
@@ -342,7 +348,6 @@ Partial Public Class frm_Main
                     myStream.Close()
                 End If
             End Try
-        End If
     End Sub
 
 End Class

@@ -51,7 +51,7 @@ Partial Public Class frm_Main
     ''' layouts and 3 is the critical one. The shared tail of each case restores the MT controls
     ''' that case 3 hides.
     ''' </summary>
-    Private Sub box_FGas_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub box_FGas_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_FGas.SelectedIndexChanged
 
         Select Case box_FGas.SelectedIndex
 
@@ -339,7 +339,7 @@ Partial Public Class frm_Main
         ud_1MT_t0.Value = gbUM(5).CustomUM(LibreriaRefrigerante.T_D("R744", gbUM(7).ReverseCustomUM(ud_pMD.Value) * 100000) - 273.15)
     End Sub
 
-    Private Sub frm_Main_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frm_Main_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Space Then ' quando premuto space 
             If tabC.SelectedIndex = 0 Then
                 ' Moving focus first makes the control being edited lose focus, so a value typed
@@ -364,7 +364,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub ph_Chart_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub ph_Chart_MouseUp(sender As Object, e As MouseEventArgs) Handles ph_Chart.MouseUp
 
         ' Converts the click from pixels to axis values, rounded to the display precision of each
         ' axis unit.
@@ -376,13 +376,13 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub ck_ACSeas_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ck_ACSeas_CheckedChanged(sender As Object, e As EventArgs) Handles ck_ACSeas.CheckedChanged
         ' The comparison stops ck_AC and ck_ACSeas from setting each other back and forth. A
         ' CheckBox raises CheckedChanged only when its value actually changes.
         If ck_ACSeas.Checked <> ck_AC.Checked Then ck_AC.Checked = ck_ACSeas.Checked
     End Sub
 
-    Private Sub ck_AC_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ck_AC_CheckedChanged(sender As Object, e As EventArgs) Handles ck_AC.CheckedChanged
 
         If ck_AC.Checked = True Then
             lbl_QAC.Visible = True
@@ -417,7 +417,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub ck_FGBIHE_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ck_FGBIHE_CheckedChanged(sender As Object, e As EventArgs) Handles ck_FGBIHE.CheckedChanged
         If ck_FGBIHE.Checked = True Then
             lbl_FgbOH.Visible = True
             ud_FgbOH.Visible = True
@@ -448,7 +448,7 @@ Partial Public Class frm_Main
         GestioneGraficoImpianto()
     End Sub
 
-    Private Sub pBox_System_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub pBox_System_Paint(sender As Object, e As PaintEventArgs) Handles pBox_System.Paint
 
         Dim width, height, currentHeight As Integer
         Dim spaceRow As Integer = 7
@@ -538,25 +538,25 @@ Partial Public Class frm_Main
 
 #End Region
 
-    Private Sub txt_Temp_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txt_Temp_KeyDown(sender As Object, e As KeyEventArgs) Handles txt_Temp.KeyDown
         If e.KeyCode = Keys.Enter Then
             cmd_addTemp.PerformClick()
         End If
     End Sub
 
-    Private Sub tblCycle_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub tblCycle_MouseDown(sender As Object, e As MouseEventArgs) Handles tblCycle.MouseDown
         EvidenziaPunto = True
     End Sub
 
-    Private Sub ud_B_IHEOH_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_B_IHEOH_ValueChanged(sender As Object, e As EventArgs) Handles ud_B_IHEOH.ValueChanged
         ControlloScambiatori()
     End Sub
 
-    Private Sub ud_M_IHEOH_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_M_IHEOH_ValueChanged(sender As Object, e As EventArgs) Handles ud_M_IHEOH.ValueChanged
         ControlloScambiatori()
     End Sub
 
-    Private Sub ck_extLiqSC_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ck_extLiqSC_CheckedChanged(sender As Object, e As EventArgs) Handles ck_extLiqSC.CheckedChanged
         If ck_extLiqSC.CheckState = CheckState.Checked Then
             ud_extLiqSC.Visible = True
             ck_extLiqSC.Text = "External Liquid Subcooling [" & gbUM(6).Unità & "]:"
@@ -571,11 +571,11 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Stores the raw index, which is -1 when nothing is selected.
     ''' </summary>
-    Private Sub box_PS_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub box_PS_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_PS.SelectedIndexChanged
         gbMotSel = box_PS.SelectedIndex
     End Sub
 
-    Private Sub ud_FgbOH_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub ud_FgbOH_ValueChanged(sender As Object, e As EventArgs) Handles ud_FgbOH.ValueChanged
         ControlloScambiatori()
         ' Checks the layout, the FGB IHE mode and the economiser IHE box, then copies ud_FgbOH
         ' into the economiser overheat when all three match.
@@ -586,7 +586,7 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub ck_E_IHEOH_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ck_E_IHEOH_CheckedChanged(sender As Object, e As EventArgs) Handles ck_E_IHEOH.CheckedChanged
         If ck_E_IHEOH.Checked = True Then
             ud_E_IHEOH.Visible = True
             lbl_IHEOHE.Visible = True
@@ -617,7 +617,7 @@ Partial Public Class frm_Main
     ''' A row with text in column 0 and columns 1 to 4 empty is drawn as a section title. It gets
     ''' bold text on a white band across the whole grid width, with a steel blue underline.
     ''' </summary>
-    Private Sub tblSystem_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs)
+    Private Sub tblSystem_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles tblSystem.CellPainting
         If Not String.IsNullOrEmpty(tblSystem.Rows(e.RowIndex).Cells(0).Value) And
                                 String.IsNullOrEmpty(tblSystem.Rows(e.RowIndex).Cells(1).Value) And
                                 String.IsNullOrEmpty(tblSystem.Rows(e.RowIndex).Cells(2).Value) And
@@ -640,7 +640,7 @@ Partial Public Class frm_Main
     ''' <summary>
     ''' Applies the same economiser overheat lock as the other handlers, then redraws.
     ''' </summary>
-    Private Sub box_FGBIHE_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub box_FGBIHE_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_FGBIHE.SelectedIndexChanged
         If box_FGas.SelectedIndex = 2 AndAlso box_FGBIHE.SelectedIndex = 0 Then
             If ck_E_IHEOH.Checked = True Then
                 ud_E_IHEOH.Enabled = False

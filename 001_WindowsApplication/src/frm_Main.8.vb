@@ -10,7 +10,7 @@ Partial Public Class frm_Main
     Private WithEvents Tseas_chart As DataVisualization.Charting.Chart
 
 
-    Private Sub cmd_Seasonal_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_Seasonal_Click(sender As Object, e As EventArgs) Handles cmd_Seasonal.Click
 
         If sbloccato = True Then
         Else
@@ -146,7 +146,7 @@ Partial Public Class frm_Main
         End If
 
     End Sub
-    Private Sub box_refCity_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_GCtype.SelectedIndexChanged
+    Private Sub box_refCity_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_GCtype.SelectedIndexChanged, box_refCity.SelectedIndexChanged
         ' SelectedItem is Nothing at -1, and AggiornaGraficoTseasonal would fail on it.
         If (box_refCity.SelectedIndex > -1) Then
             AggiornaGraficoTseasonal()
