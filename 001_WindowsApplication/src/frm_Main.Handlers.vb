@@ -171,10 +171,11 @@ Partial Public Class frm_Main
                 Exit Sub
             End If
         End With
-        Dim primo As Integer = tbl_Seasonal_HE.Columns("HE_FGBSH").Index
-        Dim ultimo As Integer = tbl_Seasonal_HE.Columns("HE_DeSH").Index
+        ' The exchangers not in the plant have their columns hidden: the band spans the visible ones.
+        Dim gruppo = tbl_Seasonal_HE.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible AndAlso c.Index >= tbl_Seasonal_HE.Columns("HE_FGBSH").Index AndAlso c.Index <= tbl_Seasonal_HE.Columns("HE_DeSH").Index).Select(Function(c) c.Index).ToList
+        If gruppo.Count = 0 Then Exit Sub
         ' HorizontalMerge_rectangle places the band at the grid's Location in its container.
-        Dim r As Rectangle = HorizontalMerge_rectangle(tbl_Seasonal_HE, primo, ultimo, 0)
+        Dim r As Rectangle = HorizontalMerge_rectangle(tbl_Seasonal_HE, gruppo.First, gruppo.Last, 0)
         r.Offset(-tbl_Seasonal_HE.Left, -tbl_Seasonal_HE.Top)
         If r.Width <= 0 Then Exit Sub
         Dim formato As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
@@ -391,12 +392,12 @@ Partial Public Class frm_Main
     End Sub
 
     ''' <summary>
-    ''' After a click on tblCycle (tblCycle_MouseDown sets EvidenziaPunto), the chosen row's point
+    ''' On a click on a row of tblCycle (tblCycle_MouseDown sets EvidenziaPunto), the row's point
     ''' (h in column 3, p in column 1, display units like the chart) is marked on the p-h chart in
     ''' the series "puntoSelezionato" that Esc, Calculate and printing clear.
     ''' </summary>
-    Private Sub tblCycle_SelectionChanged(sender As Object, e As EventArgs) Handles tblCycle.SelectionChanged
-        If Not EvidenziaPunto OrElse tblCycle.CurrentRow Is Nothing Then Exit Sub
+    Private Sub tblCycle_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles tblCycle.CellClick
+        If Not EvidenziaPunto OrElse e.RowIndex < 0 Then Exit Sub
         Try
             ph_Chart.Series.Add("puntoSelezionato")
             ph_Chart.Series("puntoSelezionato").IsVisibleInLegend = False
@@ -408,7 +409,7 @@ Partial Public Class frm_Main
         Catch ex As Exception
             ph_Chart.Series("puntoSelezionato").Points.Clear()
         End Try
-        With tblCycle.CurrentRow
+        With tblCycle.Rows(e.RowIndex)
             If IsNumeric(.Cells(3).Value) AndAlso IsNumeric(.Cells(1).Value) Then
                 ph_Chart.Series("puntoSelezionato").Points.AddXY(CDbl(.Cells(3).Value), CDbl(.Cells(1).Value))
             End If
