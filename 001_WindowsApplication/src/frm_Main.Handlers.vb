@@ -291,6 +291,59 @@ Partial Public Class frm_Main
     End Sub
 
     ''' <summary>
+    ''' The second compressor model of a level (1MT, 2MT, 3MT, B, E): its model, fixed- and
+    ''' variable-speed counts and frequency are shown only while the level uses it.
+    ''' </summary>
+    Private Sub ck_1MT_C2_CheckedChanged(sender As Object, e As EventArgs) Handles ck_1MT_C2.CheckedChanged, ck_2MT_C2.CheckedChanged, ck_3MT_C2.CheckedChanged,
+        ck_B_C2.CheckedChanged, ck_E_C2.CheckedChanged
+        Dim ck As CheckBox = CType(sender, CheckBox)
+        Dim liv As String = ck.Name.Replace("ck_", "").Replace("_C2", "")
+        For Each nome As String In {"box_" & liv & "_CN2", "ud_" & liv & "_FS2", "ud_" & liv & "_VS2", "ud_" & liv & "_F2"}
+            ck.Parent.Controls(nome).Visible = ck.Checked
+        Next
+        ' The supply list and the envelope take the second model into account.
+        If Procedi = True Then
+            CalcolaEstremiGrafico()
+            GestisciAppEnvelope(pBox_AppEnvelope)
+            pBox_AppEnvelope.Refresh()
+            PopolaMotori()
+        End If
+    End Sub
+
+    Private Sub ck_B_DOT_CheckedChanged(sender As Object, e As EventArgs) Handles ck_B_DOT.CheckedChanged
+        ' Desuperheater of the LT discharge: its outlet temperature is an input only when it is fitted.
+        lbl_DOTB.Visible = ck_B_DOT.Checked
+        ud_B_DOT.Visible = ck_B_DOT.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Calculation mode. Selection takes the MT1 capacity target as input (not in the critical layout).
+    ''' Seasonal takes the maximum gas cooler pressure in place of the pressure and outlet temperature,
+    ''' which follow the ambient, and offers the management of the heat-recovery capacity excess in
+    ''' their place. The layout of box_FGas, which depends on the mode, is applied again.
+    ''' </summary>
+    Private Sub opt_Calc_CheckedChanged(sender As Object, e As EventArgs) Handles opt_Calc_1.CheckedChanged, opt_Calc_2.CheckedChanged, opt_Calc_4.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        ud_1MT_Q.Visible = opt_Calc_2.Checked AndAlso box_FGas.SelectedIndex < 3
+        lbl_Q1.Visible = ud_1MT_Q.Visible
+
+        Dim seas As Boolean = opt_Calc_4.Checked
+        ud_pHD.Visible = Not seas
+        ud_pMax.Visible = seas
+        ck_suggestP.Visible = Not seas
+        lbl_THD.Visible = Not seas
+        ud_THD.Visible = Not seas
+        lbl_MTExcessControl.Visible = seas
+        box_MTExcessControl.Visible = seas
+        pBox_InfoEvaMT.Visible = seas
+
+        ' While the form is built box_FGas has no layout yet and the units are not read.
+        If box_FGas.SelectedIndex < 0 Then Exit Sub
+        opt_TK_CheckedChanged(If(opt_SK.Checked, opt_SK, opt_TK), e)
+        box_FGas_SelectedIndexChanged(box_FGas, e)
+    End Sub
+
+    ''' <summary>
     ''' Heat recovery 1 enables its inputs, the second recovery and the capacity-excess choice;
     ''' heat recovery 2 enables its own inputs.
     ''' </summary>
@@ -327,6 +380,8 @@ Partial Public Class frm_Main
             lbl_pHD.Text = "Pressure [" & gbUM(7).Unità & "]:"
             lbl_THD.Text = "Outlet Temperature [" & gbUM(5).Unità & "]:"
         End If
+        ' In seasonal mode the first row holds the maximum pressure (opt_Calc_CheckedChanged).
+        If opt_Calc_4.Checked Then lbl_pHD.Text = "Max Pressure [" & gbUM(7).Unità & "]:"
         GestioneGraficoImpianto()
         GestisciPuntoSelezione()
         pBox_AppEnvelope.Refresh()
