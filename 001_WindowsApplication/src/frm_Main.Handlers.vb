@@ -343,6 +343,11 @@ Partial Public Class frm_Main
         box_FGas_SelectedIndexChanged(box_FGas, e)
     End Sub
 
+    Private Sub box_FGas_EcoON(sender As Object, e As EventArgs) Handles box_FGas.SelectedIndexChanged
+        ' The ambient temperature above which the parallel (Eco) compressors run exists only in the Eco layouts.
+        ud_E_tambEcoON.Enabled = box_FGas.SelectedIndex = 1 OrElse box_FGas.SelectedIndex = 2
+    End Sub
+
     ''' <summary>
     ''' Heat recovery 1 enables its inputs, the second recovery and the capacity-excess choice;
     ''' heat recovery 2 enables its own inputs.
