@@ -773,6 +773,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property BorderlineColor As Color = Color.Empty
         Private ReadOnly xHits As New List(Of KeyValuePair(Of RectangleF, LegendItem))
         Private xShownVersion As Integer = -1
+        Private xShownLook As Long
         Private WithEvents xTimer As New Timer With {.Interval = 200}
         ' One font object for all the 8 pt defaults (fewer GDI+ objects to create and finalize).
         Friend Shared ReadOnly DefaultFont8 As New Font("Microsoft Sans Serif", 8)
@@ -808,8 +809,33 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
         ' Property changes that do not go through a collection (colours, axis ranges...) are caught by this repaint too.
         Private Sub xTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles xTimer.Tick
-            If Visible AndAlso xShownVersion <> xVersion Then Invalidate()
+            If Visible AndAlso (xShownVersion <> xVersion OrElse xShownLook <> Look()) Then Invalidate()
         End Sub
+
+        ' A number that changes with the settings a program changes after filling a chart: series looks, axis ranges
+        ' and titles, legend items, titles.
+        Private Function Look() As Long
+            Dim h As Long = Palette
+            Dim mix = Sub(v As Object) h = (h * 31 + If(v Is Nothing, 0, v.GetHashCode())) Mod 1000000007
+            For Each s As Series In Series
+                mix(s.Color) : mix(s.ChartType) : mix(s.BorderWidth) : mix(s.BorderDashStyle) : mix(s.Enabled) : mix(s.IsVisibleInLegend) : mix(s.LegendText) : mix(s.MarkerStyle) : mix(s.ChartArea) : mix(s.YAxisType)
+            Next
+            For Each a As ChartArea In ChartAreas
+                For Each ax As Axis In a.Axes
+                    mix(ax.Minimum) : mix(ax.Maximum) : mix(ax.Interval) : mix(ax.Title) : mix(ax.Enabled) : mix(ax.LabelStyle.Format)
+                Next
+            Next
+            For Each l As Legend In Legends
+                mix(l.Enabled) : mix(l.Docking)
+                For Each i As LegendItem In l.CustomItems
+                    mix(i.Name) : mix(i.Enabled) : mix(i.Color)
+                Next
+            Next
+            For Each t As Title In Titles
+                mix(t.Text)
+            Next
+            Return h
+        End Function
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             If disposing Then xTimer.Dispose()
@@ -818,6 +844,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             xShownVersion = xVersion
+            xShownLook = Look()
             Render(e.Graphics, ClientRectangle, True)
             MyBase.OnPaint(e)
         End Sub
@@ -914,7 +941,12 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Dim insideLegends As New List(Of Legend)
             For Each l As Legend In Legends
                 If Not l.Enabled Then Continue For
-                If l.DockedToChartArea <> "" AndAlso l.IsDockedInsideChartArea AndAlso ChartAreas.FindByName(l.DockedToChartArea) IsNot Nothing Then
+                If Not l.Position.Auto Then
+                    ' Placed by percentages of the chart, kept inside it; the chart areas keep their room.
+                    Dim pr As RectangleF = l.Position.ToRect(bounds)
+                    pr.Y = Math.Min(pr.Y, bounds.Bottom - pr.Height) : pr.X = Math.Min(pr.X, bounds.Right - pr.Width)
+                    DrawLegend(g, l, pr, True, onScreen)
+                ElseIf l.DockedToChartArea <> "" AndAlso l.IsDockedInsideChartArea AndAlso ChartAreas.FindByName(l.DockedToChartArea) IsNot Nothing Then
                     insideLegends.Add(l)
                 Else
                     free = DrawLegend(g, l, free, False, onScreen)
@@ -1109,6 +1141,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         End Sub
 
         Private Sub DrawGrid(ByVal g As Graphics, ByVal ax As Axis, ByVal pr As RectangleF)
+            g.SmoothingMode = Drawing2D.SmoothingMode.None ' keeps dotted grid lines dotted
             For Each gr As Grid In {ax.MinorGrid, ax.MajorGrid}
                 If Not gr.Enabled Then Continue For
                 Dim st As Double = If(gr.Interval > 0, gr.Interval, If(gr Is ax.MinorGrid, ax.Step0 / 5, ax.Step0))
@@ -1119,6 +1152,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                     Next
                 End Using
             Next
+            g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         End Sub
 
         ' Axis line, tick marks, labels (custom ones if any) and title, on the side the axis belongs to.
