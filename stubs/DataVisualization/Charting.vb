@@ -8,152 +8,96 @@
 Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
     Public Enum SeriesChartType
-        Point = 0
-        FastPoint = 1
-        Column = 10
-        Line = 3
-        Spline = 4
-        FastLine = 6
-        Area = 13
-        StackedArea = 15
+        Point
+        Line
+        Spline
+        Column
+        StackedArea
     End Enum
 
     Public Enum ChartDashStyle
-        NotSet = 0
-        Dash = 1
-        DashDot = 2
-        DashDotDot = 3
-        Dot = 4
-        Solid = 5
+        NotSet
+        Dash
+        Dot
+        Solid
     End Enum
 
     Public Enum MarkerStyle
-        None = 0
-        Square = 1
-        Circle = 2
-        Diamond = 3
-        Triangle = 4
-        Cross = 5
+        None
+        Circle
     End Enum
 
     Public Enum LegendImageStyle
-        Rectangle = 0
-        Line = 1
-        Marker = 2
+        Rectangle
+        Line
+        Marker
     End Enum
 
     Public Enum Docking
-        Top = 0
-        Right = 1
-        Bottom = 2
-        Left = 3
+        Top
+        Right
+        Bottom
+        Left
     End Enum
 
     Public Enum LegendStyle
-        Column = 0
-        Row = 1
-        Table = 2
+        Column
+        Row
+        Table
     End Enum
 
     Public Enum LegendTableStyle
-        Auto = 0
-        Wide = 1
-        Tall = 2
+        Auto
+        Tall
     End Enum
 
     Public Enum AxisEnabled
-        Auto = 0
-        [True] = 1
-        [False] = 2
+        Auto
+        [True]
+        [False]
     End Enum
 
     Public Enum AxisType
-        Primary = 0
-        Secondary = 1
+        Primary
+        Secondary
     End Enum
 
     Public Enum GridTickTypes
-        None = 0
-        TickMark = 1
-        Gridline = 2
-        All = 3
+        None
+        TickMark
     End Enum
 
     Public Enum LabelMarkStyle
-        None = 0
-        SideMark = 1
-        LineSideMark = 2
-        Box = 3
+        None
+        LineSideMark
     End Enum
 
     Public Enum DateTimeIntervalType
-        Auto = 0
-        Number = 1
-        Years = 2
-        Months = 3
-        Weeks = 4
-        Days = 5
-        Hours = 6
-        Minutes = 7
-        Seconds = 8
-        Milliseconds = 9
-        NotSet = 10
+        Auto
+        Number
+        Months
     End Enum
 
     Public Enum TextOrientation
-        Auto = 0
-        Horizontal = 1
-        Rotated90 = 2
-        Rotated270 = 3
-        Stacked = 4
+        Auto
+        Rotated270
     End Enum
 
     Public Enum LabelOutsidePlotAreaStyle
-        [Partial] = 0
-        Yes = 1
-        No = 2
+        [Partial]
+        Yes
+        No
     End Enum
 
     Public Enum ChartElementType
-        [Nothing] = 0
-        Title = 1
-        PlottingArea = 2
-        Axis = 3
-        TickMarks = 4
-        Gridlines = 5
-        StripLines = 6
-        AxisLabelImage = 7
-        AxisLabels = 8
-        AxisTitle = 9
-        ScrollBarThumbTracker = 10
-        ScrollBarSmallDecrement = 11
-        ScrollBarSmallIncrement = 12
-        ScrollBarLargeDecrement = 13
-        ScrollBarLargeIncrement = 14
-        ScrollBarZoomReset = 15
-        DataPoint = 16
-        DataPointLabel = 17
-        LegendArea = 18
-        LegendTitle = 19
-        LegendHeader = 20
-        LegendItem = 21
-        Annotation = 22
+        [Nothing]
+        PlottingArea
+        LegendItem
     End Enum
 
     Public Enum ChartColorPalette
-        None = 0
-        Bright = 1
-        Grayscale = 2
-        Excel = 3
-        Light = 4
-        Pastel = 5
-        EarthTones = 6
-        SemiTransparent = 7
-        Berry = 8
-        Chocolate = 9
-        Fire = 10
-        SeaGreen = 11
-        BrightPastel = 12
+        BrightPastel
+        SemiTransparent
     End Enum
 
     ' Base of every element kept in a named collection; Chart is the chart the element belongs to.
@@ -244,11 +188,8 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property LabelForeColor As Color = Color.Empty
         Public Property LabelBackColor As Color = Color.Empty
         Public Property LabelBorderColor As Color = Color.Empty
-        Public Property LabelFormat As String = ""
-        Public Property IsValueShownAsLabel As Boolean
         Public Property Font As Font
         Public Property CustomProperties As String = ""
-        Public Property ToolTip As String = ""
         Public Property IsVisibleInLegend As Boolean = True
         Public Property LegendText As String = ""
     End Class
@@ -258,8 +199,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Inherits DataPointCustomProperties
         Public Property XValue As Double
         Public Property YValues As Double() = {0.0}
-        Public Property IsEmpty As Boolean
-        Public Property AxisLabel As String = ""
 
         Public Sub New()
         End Sub
@@ -271,10 +210,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
         Public Sub SetValueXY(ByVal xValue As Object, ByVal ParamArray yValue As Object())
             Me.XValue = ToDouble(xValue)
-            YValues = Array.ConvertAll(yValue, AddressOf ToDouble)
-        End Sub
-
-        Public Sub SetValueY(ByVal ParamArray yValue As Object())
             YValues = Array.ConvertAll(yValue, AddressOf ToDouble)
         End Sub
 
@@ -298,23 +233,9 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Function AddXY(ByVal xValue As Object, ByVal ParamArray yValue As Object()) As Integer
             Dim p As New DataPoint
             p.SetValueXY(xValue, yValue)
-            If TypeOf xValue Is String AndAlso Not IsNumeric(xValue) Then p.AxisLabel = xValue
             Add(p)
             Return Count - 1
         End Function
-
-        Public Function AddY(ByVal ParamArray yValue As Object()) As Integer
-            Dim p As New DataPoint
-            p.SetValueY(yValue)
-            Add(p)
-            Return Count - 1
-        End Function
-
-        Public Sub InsertXY(ByVal index As Integer, ByVal xValue As Object, ByVal ParamArray yValue As Object())
-            Dim p As New DataPoint
-            p.SetValueXY(xValue, yValue)
-            Insert(index, p)
-        End Sub
 
         ' First point whose value ("X", "Y", "Y2"...) equals value, or Nothing.
         Public Function FindByValue(ByVal valueToFind As Double, Optional ByVal useValue As String = "Y") As DataPoint
@@ -382,10 +303,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property Legend As String = ""
         Public Property Enabled As Boolean = True
         Public Property YAxisType As AxisType = AxisType.Primary
-        Public Property XAxisType As AxisType = AxisType.Primary
-        Public Property IsXValueIndexed As Boolean
         Public Property SmartLabelStyle As New SmartLabelStyle
-        Public Property ShadowOffset As Integer
 
         Public Sub New()
             Points = New DataPointCollection(Me)
@@ -393,11 +311,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             MarkerSize = 5
             BorderDashStyle = ChartDashStyle.Solid
             Font = Chart.DefaultFont8
-        End Sub
-
-        Public Sub New(ByVal name As String)
-            Me.New()
-            Me.Name = name
         End Sub
     End Class
 
@@ -453,64 +366,37 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
     Public Class Grid
         Public Property Enabled As Boolean = True
         Public Property Interval As Double
-        Public Property IntervalOffset As Double
         Public Property IntervalType As DateTimeIntervalType = DateTimeIntervalType.Auto
-        Public Property IntervalOffsetType As DateTimeIntervalType = DateTimeIntervalType.Auto
         Public Property LineColor As Color = Color.Black
-        Public Property LineWidth As Integer = 1
         Public Property LineDashStyle As ChartDashStyle = ChartDashStyle.Solid
     End Class
 
     <Serializable()>
     Public Class TickMark
         Inherits Grid
-        Public Property Size As Single = 1
     End Class
 
     <Serializable()>
     Public Class LabelStyle
-        Public Property Enabled As Boolean = True
-        Public Property Format As String = ""
         Public Property Font As Font = Chart.DefaultFont8
-        Public Property ForeColor As Color = Color.Black
         Public Property Interval As Double
         Public Property IntervalOffset As Double
         Public Property IntervalType As DateTimeIntervalType = DateTimeIntervalType.Auto
         Public Property IntervalOffsetType As DateTimeIntervalType = DateTimeIntervalType.Auto
-        Public Property Angle As Integer
     End Class
 
     <Serializable()>
     Public Class CustomLabel
         Public Property FromPosition As Double
-        Public Property ToPosition As Double
         Public Property Text As String = ""
         Public Property ForeColor As Color = Color.Black
         Public Property GridTicks As GridTickTypes = GridTickTypes.None
         Public Property LabelMark As LabelMarkStyle = LabelMarkStyle.None
-        Public Property RowIndex As Integer
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal fromPosition As Double, ByVal toPosition As Double, ByVal text As String, ByVal labelRow As Integer, ByVal markStyle As LabelMarkStyle)
-            Me.FromPosition = fromPosition
-            Me.ToPosition = toPosition
-            Me.Text = text
-            RowIndex = labelRow
-            LabelMark = markStyle
-        End Sub
     End Class
 
     <Serializable()>
     Public Class CustomLabelsCollection
         Inherits ObjectModel.Collection(Of CustomLabel)
-
-        Public Overloads Function Add(ByVal fromPosition As Double, ByVal toPosition As Double, ByVal text As String) As CustomLabel
-            Dim l As New CustomLabel(fromPosition, toPosition, text, 0, LabelMarkStyle.None)
-            Add(l)
-            Return l
-        End Function
     End Class
 
     <Serializable()>
@@ -518,29 +404,21 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property Minimum As Double = Double.NaN
         Public Property Maximum As Double = Double.NaN
         Public Property Interval As Double
-        Public Property IntervalOffset As Double
-        Public Property IntervalType As DateTimeIntervalType = DateTimeIntervalType.Auto
         Public Property IntervalOffsetType As DateTimeIntervalType = DateTimeIntervalType.Auto
         Public Property Crossing As Double = Double.NaN
         Public Property IsStartedFromZero As Boolean = True
         Public Property Enabled As AxisEnabled = AxisEnabled.Auto
         Public Property Title As String = ""
         Public Property TitleFont As Font = Chart.DefaultFont8
-        Public Property TitleForeColor As Color = Color.Black
         Public Property TitleAlignment As StringAlignment = StringAlignment.Center
         Public Property LineColor As Color = Color.Black
-        Public Property LineWidth As Integer = 1
         Public Property TextOrientation As TextOrientation = TextOrientation.Auto
-        Public Property IsLabelAutoFit As Boolean = True
-        Public Property IsMarginVisible As Boolean = True
         Public Property LabelStyle As New LabelStyle
         Public Property MajorGrid As New Grid
-        Public Property MinorGrid As New Grid With {.Enabled = False}
         Public Property MajorTickMark As New TickMark
-        Public Property MinorTickMark As New TickMark With {.Enabled = False}
         Public ReadOnly Property CustomLabels As New CustomLabelsCollection
         Friend Vertical, Secondary As Boolean
-        ' Range and pixel span of the last drawing on screen, for PixelPositionToValue/ValueToPixelPosition.
+        ' Range and pixel span of the last drawing on screen, for PixelPositionToValue.
         Friend Lo, Hi, Step0 As Double
         Friend P0, P1 As Single
 
@@ -553,12 +431,8 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Return Lo + (position - P0) * (Hi - Lo) / (P1 - P0)
         End Function
 
-        Public Function ValueToPixelPosition(ByVal axisValue As Double) As Double
-            Return P0 + (axisValue - Lo) * (P1 - P0) / (Hi - Lo)
-        End Function
-
         Friend Function ToPixel(ByVal v As Double) As Single
-            Return CSng(ValueToPixelPosition(v))
+            Return CSng(P0 + (v - Lo) * (P1 - P0) / (Hi - Lo))
         End Function
 
         ' Sets Lo/Hi/Step0 from Minimum/Maximum/Interval, the missing ones from the data range dMin..dMax.
@@ -598,8 +472,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Return l
         End Function
 
-        Friend Function LabelText(ByVal v As Double) As String
-            If LabelStyle.Format <> "" Then Return v.ToString(LabelStyle.Format)
+        Friend Shared Function LabelText(ByVal v As Double) As String
             Return Math.Round(v, 10).ToString()
         End Function
     End Class
@@ -613,12 +486,9 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Property AxisY2 As New Axis(True, True)
         Public Property Position As New ElementPosition
         Public Property InnerPlotPosition As New ElementPosition
-        Public Property BackColor As Color = Color.Transparent
-        Public Property BorderColor As Color = Color.Black
-        Public Property Visible As Boolean = True
         Friend PlotRect As RectangleF
 
-        Public ReadOnly Property Axes As Axis()
+        Friend ReadOnly Property Axes As Axis()
             Get
                 Return {AxisX, AxisY, AxisX2, AxisY2}
             End Get
@@ -633,17 +503,13 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property BorderWidth As Integer = 1
         Public Property BorderDashStyle As ChartDashStyle = ChartDashStyle.Solid
         Public Property ImageStyle As LegendImageStyle = LegendImageStyle.Rectangle
-        Public Property MarkerStyle As MarkerStyle = MarkerStyle.None
-        Public Property MarkerColor As Color = Color.Empty
-        Public Property MarkerSize As Integer = 7
         Public Property Enabled As Boolean = True
-        Public Property SeriesName As String = ""
         Friend Series As Series
 
         Public Sub New()
         End Sub
 
-        Public Sub New(ByVal name As String, ByVal color As Color, ByVal image As String)
+        Friend Sub New(ByVal name As String, ByVal color As Color)
             Me.Name = name
             Me.Color = color
         End Sub
@@ -652,11 +518,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
     <Serializable()>
     Public Class LegendItemsCollection
         Inherits ObjectModel.Collection(Of LegendItem)
-
-        Public Overloads Function Add(ByVal color As Color, ByVal text As String) As Integer
-            Add(New LegendItem(text, color, ""))
-            Return Count - 1
-        End Function
     End Class
 
     <Serializable()>
@@ -668,13 +529,11 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property IsDockedInsideChartArea As Boolean = True
         Public Property Alignment As StringAlignment = StringAlignment.Near
         Public Property Font As Font = Chart.DefaultFont8
-        Public Property ForeColor As Color = Color.Black
         Public Property BackColor As Color = Color.Transparent
         Public Property BorderColor As Color = Color.Empty
         Public Property IsTextAutoFit As Boolean = True
         Public Property LegendStyle As LegendStyle = LegendStyle.Table
         Public Property TableStyle As LegendTableStyle = LegendTableStyle.Auto
-        Public Property Title As String = ""
         Public Property Position As New ElementPosition
         Public Property MaximumAutoSize As Single = 50
         Public ReadOnly Property CustomItems As New LegendItemsCollection
@@ -683,18 +542,12 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
     <Serializable()>
     Public Class Title
         Inherits ChartNamedElement
-        Public Property Text As String = ""
-        Public Property Docking As Docking = Docking.Top
-        Public Property Font As Font = Chart.DefaultFont8
-        Public Property ForeColor As Color = Color.Black
-        Public Property Alignment As ContentAlignment = ContentAlignment.MiddleCenter
-        Public Property Visible As Boolean = True
+        Friend Text As String = ""
+        Friend Docking As Docking = Docking.Top
+        Friend Font As Font = Chart.DefaultFont8
+        Friend ForeColor As Color = Color.Black
 
         Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal text As String)
-            Me.Text = text
         End Sub
 
         Public Sub New(ByVal text As String, ByVal docking As Docking, ByVal font As Font, ByVal color As Color)
@@ -708,9 +561,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
     Public Class HitTestResult
         Public Property ChartElementType As ChartElementType = ChartElementType.Nothing
         Public Property Series As Series
-        Public Property PointIndex As Integer = -1
-        Public Property ChartArea As ChartArea
-        Public Property [Object] As Object
     End Class
 
     ' Chart.Serializer: Save writes the chart areas, series, legends and titles to a stream, Load puts them back
@@ -770,7 +620,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Property Printing As PrintingManager
         Public ReadOnly Property Serializer As ChartSerializer
         Public Property Palette As ChartColorPalette = ChartColorPalette.BrightPastel
-        Public Property BorderlineColor As Color = Color.Empty
         Private ReadOnly xHits As New List(Of KeyValuePair(Of RectangleF, LegendItem))
         Private xShownVersion As Integer = -1
         Private xShownLook As Long
@@ -822,7 +671,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Next
             For Each a As ChartArea In ChartAreas
                 For Each ax As Axis In a.Axes
-                    mix(ax.Minimum) : mix(ax.Maximum) : mix(ax.Interval) : mix(ax.Title) : mix(ax.Enabled) : mix(ax.LabelStyle.Format)
+                    mix(ax.Minimum) : mix(ax.Maximum) : mix(ax.Interval) : mix(ax.Title) : mix(ax.Enabled)
                 Next
             Next
             For Each l As Legend In Legends
@@ -856,16 +705,10 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                 If h.Key.Contains(x, y) Then
                     r.ChartElementType = ChartElementType.LegendItem
                     r.Series = h.Value.Series
-                    r.Object = h.Value
                     Return r
                 End If
             Next
-            For Each a As ChartArea In ChartAreas
-                If a.PlotRect.Contains(x, y) Then
-                    r.ChartElementType = ChartElementType.PlottingArea
-                    r.ChartArea = a
-                End If
-            Next
+            If ChartAreas.Any(Function(a) a.PlotRect.Contains(x, y)) Then r.ChartElementType = ChartElementType.PlottingArea
             Return r
         End Function
 
@@ -881,9 +724,9 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Return a
         End Function
 
-        ' Series drawn by point number (1, 2...) rather than by X: set so, or all X values 0, as the real control does.
+        ' Series drawn by point number (1, 2...) rather than by X: all X values 0, as with the real control.
         Private Shared Function Indexed(ByVal s As Series) As Boolean
-            Return s.IsXValueIndexed OrElse (s.Points.Count > 0 AndAlso s.Points.All(Function(p) p.XValue = 0))
+            Return s.Points.Count > 0 AndAlso s.Points.All(Function(p) p.XValue = 0)
         End Function
 
         Private Shared Function XOf(ByVal s As Series, ByVal i As Integer, ByVal idx As Boolean) As Double
@@ -894,27 +737,15 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Dim p As New Pen(c, Math.Max(1, width))
             Select Case dash
                 Case ChartDashStyle.Dash : p.DashStyle = Drawing2D.DashStyle.Dash
-                Case ChartDashStyle.DashDot : p.DashStyle = Drawing2D.DashStyle.DashDot
-                Case ChartDashStyle.DashDotDot : p.DashStyle = Drawing2D.DashStyle.DashDotDot
                 Case ChartDashStyle.Dot : p.DashStyle = Drawing2D.DashStyle.Dot
             End Select
             Return p
         End Function
 
-        Friend Shared Sub DrawMarker(ByVal g As Graphics, ByVal style As MarkerStyle, ByVal c As Color, ByVal size As Integer, ByVal x As Single, ByVal y As Single)
-            Dim h As Single = size / 2.0F
+        ' A circle marker of the given size centred on (x, y).
+        Friend Shared Sub DrawMarker(ByVal g As Graphics, ByVal c As Color, ByVal size As Integer, ByVal x As Single, ByVal y As Single)
             Using b As New SolidBrush(c)
-                Select Case style
-                    Case MarkerStyle.Circle : g.FillEllipse(b, x - h, y - h, size, size)
-                    Case MarkerStyle.Square : g.FillRectangle(b, x - h, y - h, size, size)
-                    Case MarkerStyle.Diamond : g.FillPolygon(b, {New PointF(x, y - h), New PointF(x + h, y), New PointF(x, y + h), New PointF(x - h, y)})
-                    Case MarkerStyle.Triangle : g.FillPolygon(b, {New PointF(x, y - h), New PointF(x + h, y + h), New PointF(x - h, y + h)})
-                    Case MarkerStyle.Cross
-                        Using p As New Pen(c, Math.Max(1, size / 4.0F))
-                            g.DrawLine(p, x - h, y - h, x + h, y + h)
-                            g.DrawLine(p, x - h, y + h, x + h, y - h)
-                        End Using
-                End Select
+                g.FillEllipse(b, x - size / 2.0F, y - size / 2.0F, size, size)
             End Using
         End Sub
 
@@ -930,7 +761,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Dim free As RectangleF = bounds
             free.Inflate(-4, -4)
             For Each t As Title In Titles
-                If Not t.Visible OrElse t.Text = "" Then Continue For
+                If t.Text = "" Then Continue For
                 Dim sz As SizeF = g.MeasureString(t.Text, t.Font)
                 Dim y As Single = If(t.Docking = Docking.Bottom, free.Bottom - sz.Height, free.Top)
                 Using b As New SolidBrush(t.ForeColor)
@@ -952,7 +783,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                     free = DrawLegend(g, l, free, False, onScreen)
                 End If
             Next
-            Dim areas As List(Of ChartArea) = ChartAreas.Cast(Of ChartArea).Where(Function(a) a.Visible).ToList()
+            Dim areas As List(Of ChartArea) = ChartAreas.ToList()
             For i As Integer = 0 To areas.Count - 1
                 Dim ar As RectangleF = If(areas(i).Position.Auto, New RectangleF(free.X, free.Y + free.Height * i / areas.Count, free.Width, free.Height / areas.Count), areas(i).Position.ToRect(free))
                 DrawArea(g, areas(i), ar, bounds, onScreen)
@@ -973,17 +804,14 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             For Each s As Series In Series
                 If Not s.Enabled OrElse Not s.IsVisibleInLegend Then Continue For
                 If Not (s.Legend = l.Name OrElse (Legends.FindByName(s.Legend) Is Nothing AndAlso Legends.IndexOf(l) = 0)) Then Continue For
-                Dim li As New LegendItem(If(s.LegendText <> "", s.LegendText, s.Name), SeriesColor(s), "")
+                Dim li As New LegendItem(If(s.LegendText <> "", s.LegendText, s.Name), SeriesColor(s))
                 li.Series = s
                 li.BorderWidth = s.BorderWidth
                 li.BorderDashStyle = s.BorderDashStyle
                 li.BorderColor = li.Color
-                li.MarkerStyle = s.MarkerStyle
                 Select Case s.ChartType
-                    Case SeriesChartType.Line, SeriesChartType.FastLine, SeriesChartType.Spline : li.ImageStyle = LegendImageStyle.Line
-                    Case SeriesChartType.Point, SeriesChartType.FastPoint
-                        li.ImageStyle = LegendImageStyle.Marker
-                        If li.MarkerStyle = MarkerStyle.None Then li.MarkerStyle = MarkerStyle.Circle
+                    Case SeriesChartType.Line, SeriesChartType.Spline : li.ImageStyle = LegendImageStyle.Line
+                    Case SeriesChartType.Point : li.ImageStyle = LegendImageStyle.Marker
                 End Select
                 items.Add(li)
             Next
@@ -1037,15 +865,14 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                         Using p As Pen = MakePen(If(it.Color.IsEmpty, it.BorderColor, it.Color), Math.Min(it.BorderWidth, CInt(lineH / 2)), it.BorderDashStyle)
                             g.DrawLine(p, cell.X + 2, cy, cell.X + sym - 2, cy)
                         End Using
-                        If it.MarkerStyle <> MarkerStyle.None Then DrawMarker(g, it.MarkerStyle, If(it.MarkerColor.IsEmpty, it.Color, it.MarkerColor), 6, cell.X + sym / 2, cy)
                     Case LegendImageStyle.Marker
-                        DrawMarker(g, If(it.MarkerStyle = MarkerStyle.None, MarkerStyle.Square, it.MarkerStyle), If(it.MarkerColor.IsEmpty, it.Color, it.MarkerColor), CInt(lineH * 0.6), cell.X + sym / 2, cy)
+                        DrawMarker(g, it.Color, CInt(lineH * 0.6), cell.X + sym / 2, cy)
                     Case Else
                         Using b As New SolidBrush(it.Color)
                             g.FillRectangle(b, cell.X + 2, cell.Y + 3, sym - 4, lineH - 6)
                         End Using
                 End Select
-                Using b As New SolidBrush(l.ForeColor)
+                Using b As New SolidBrush(Color.Black)
                     g.DrawString(it.Name, l.Font, b, cell.X + sym + 2, cell.Y + 1)
                 End Using
                 If onScreen Then xHits.Add(New KeyValuePair(Of RectangleF, LegendItem)(cell, it))
@@ -1060,11 +887,10 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Return r
         End Function
 
-        ' An axis is drawn when enabled, or (Auto) when it is a primary one or a series of the area uses it.
+        ' An axis is drawn when enabled, or (Auto) when it is a primary one or a series of the area uses it (Y2).
         Private Function AxisShown(ByVal ax As Axis, ByVal list As List(Of Series)) As Boolean
             If ax.Enabled <> AxisEnabled.Auto Then Return ax.Enabled = AxisEnabled.True
-            If Not ax.Secondary Then Return True
-            Return list.Any(Function(s) If(ax.Vertical, s.YAxisType, s.XAxisType) = AxisType.Secondary)
+            Return Not ax.Secondary OrElse (ax.Vertical AndAlso list.Any(Function(s) s.YAxisType = AxisType.Secondary))
         End Function
 
         Private Sub DrawArea(ByVal g As Graphics, ByVal a As ChartArea, ByVal ar As RectangleF, ByVal bounds As RectangleF, ByVal onScreen As Boolean)
@@ -1074,11 +900,10 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             For Each ax As Axis In a.Axes
                 Dim mn As Double = Double.PositiveInfinity, mx As Double = Double.NegativeInfinity
                 For Each s As Series In list
-                    If ax.Secondary <> (If(ax.Vertical, s.YAxisType, s.XAxisType) = AxisType.Secondary) Then Continue For
+                    If ax.Vertical AndAlso ax.Secondary <> (s.YAxisType = AxisType.Secondary) Then Continue For
                     Dim idx As Boolean = Indexed(s)
                     For i As Integer = 0 To s.Points.Count - 1
                         Dim p As DataPoint = s.Points(i)
-                        If p.IsEmpty Then Continue For
                         Dim v As Double = If(ax.Vertical, p.YValues(0), XOf(s, i, idx))
                         If ax.Vertical AndAlso s.ChartType = SeriesChartType.StackedArea Then
                             Dim prev As Double = 0
@@ -1101,11 +926,9 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                 For Each ax As Axis In a.Axes
                     If Not AxisShown(ax, list) Then Continue For
                     Dim room As Single = 6
-                    If ax.LabelStyle.Enabled Then
-                        Dim texts As IEnumerable(Of String) = If(ax.CustomLabels.Count > 0, ax.CustomLabels.Select(Function(c) c.Text), ax.Marks(ax.LabelStyle.Interval, ax.LabelStyle.IntervalOffset).Select(Function(v) ax.LabelText(v)))
-                        Dim sz As SizeF = g.MeasureString(String.Join("", texts.OrderByDescending(Function(t) t.Length).Take(1)) & " ", ax.LabelStyle.Font)
-                        room += If(ax.Vertical, sz.Width, sz.Height)
-                    End If
+                    Dim texts As IEnumerable(Of String) = If(ax.CustomLabels.Count > 0, ax.CustomLabels.Select(Function(c) c.Text), ax.Marks(ax.LabelStyle.Interval, ax.LabelStyle.IntervalOffset).Select(Function(v) Axis.LabelText(v)))
+                    Dim sz As SizeF = g.MeasureString(String.Join("", texts.OrderByDescending(Function(t) t.Length).Take(1)) & " ", ax.LabelStyle.Font)
+                    room += If(ax.Vertical, sz.Width, sz.Height)
                     If ax.Title <> "" Then room += g.MeasureString(ax.Title, ax.TitleFont).Height + 2
                     m(If(ax.Vertical, If(ax.Secondary, 2, 0), If(ax.Secondary, 1, 3))) = room
                 Next
@@ -1113,11 +936,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             End If
             If pr.Width < 2 OrElse pr.Height < 2 Then Return
             a.PlotRect = pr
-            If a.BackColor.A > 0 Then
-                Using b As New SolidBrush(a.BackColor)
-                    g.FillRectangle(b, pr)
-                End Using
-            End If
             Dim saved As New Dictionary(Of Axis, Single())
             For Each ax As Axis In a.Axes
                 If Not onScreen Then saved(ax) = {ax.P0, ax.P1}
@@ -1142,16 +960,15 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
         Private Sub DrawGrid(ByVal g As Graphics, ByVal ax As Axis, ByVal pr As RectangleF)
             g.SmoothingMode = Drawing2D.SmoothingMode.None ' keeps dotted grid lines dotted
-            For Each gr As Grid In {ax.MinorGrid, ax.MajorGrid}
-                If Not gr.Enabled Then Continue For
-                Dim st As Double = If(gr.Interval > 0, gr.Interval, If(gr Is ax.MinorGrid, ax.Step0 / 5, ax.Step0))
-                Using p As Pen = MakePen(gr.LineColor, gr.LineWidth, gr.LineDashStyle)
-                    For Each v As Double In ax.Marks(st, gr.IntervalOffset)
+            Dim gr As Grid = ax.MajorGrid
+            If gr.Enabled Then
+                Using p As Pen = MakePen(gr.LineColor, 1, gr.LineDashStyle)
+                    For Each v As Double In ax.Marks(If(gr.Interval > 0, gr.Interval, ax.Step0), 0)
                         Dim c As Single = ax.ToPixel(v)
                         If ax.Vertical Then g.DrawLine(p, pr.Left, c, pr.Right, c) Else g.DrawLine(p, c, pr.Top, c, pr.Bottom)
                     Next
                 End Using
-            Next
+            End If
             g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         End Sub
 
@@ -1159,65 +976,61 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Private Sub DrawAxis(ByVal g As Graphics, ByVal ax As Axis, ByVal pr As RectangleF, ByVal ar As RectangleF)
             Dim dirOut As Single = If(ax.Secondary, 1, -1) * If(ax.Vertical, 1, -1) ' pixels grow outwards
             Dim edge As Single = If(ax.Vertical, If(ax.Secondary, pr.Right, pr.Left), If(ax.Secondary, pr.Top, pr.Bottom))
-            Using p As Pen = MakePen(ax.LineColor, ax.LineWidth, ChartDashStyle.Solid)
+            Using p As Pen = MakePen(ax.LineColor, 1, ChartDashStyle.Solid)
                 If ax.Vertical Then g.DrawLine(p, edge, pr.Top, edge, pr.Bottom) Else g.DrawLine(p, pr.Left, edge, pr.Right, edge)
             End Using
             Dim tm As TickMark = ax.MajorTickMark
             If tm.Enabled Then
-                Using p As Pen = MakePen(tm.LineColor, tm.LineWidth, ChartDashStyle.Solid)
-                    For Each v As Double In ax.Marks(If(tm.Interval > 0, tm.Interval, ax.Step0), tm.IntervalOffset)
+                Using p As Pen = MakePen(tm.LineColor, 1, ChartDashStyle.Solid)
+                    For Each v As Double In ax.Marks(If(tm.Interval > 0, tm.Interval, ax.Step0), 0)
                         Dim c As Single = ax.ToPixel(v)
                         If ax.Vertical Then g.DrawLine(p, edge, c, edge + dirOut * 4, c) Else g.DrawLine(p, c, edge, c, edge - dirOut * 4)
                     Next
                 End Using
             End If
             Dim room As Single = 5
-            If ax.LabelStyle.Enabled Then
-                Dim labels As New List(Of Tuple(Of Double, String, Color))
-                If ax.CustomLabels.Count > 0 Then
-                    For Each cl As CustomLabel In ax.CustomLabels
-                        labels.Add(Tuple.Create((cl.FromPosition + cl.ToPosition) / 2, cl.Text, cl.ForeColor))
-                    Next
-                Else
-                    For Each v As Double In ax.Marks(If(ax.LabelStyle.Interval > 0, ax.LabelStyle.Interval, ax.Step0), ax.LabelStyle.IntervalOffset)
-                        labels.Add(Tuple.Create(v, ax.LabelText(v), ax.LabelStyle.ForeColor))
-                    Next
-                End If
-                Dim most As Single = 0
-                Dim shown As RectangleF = RectangleF.Empty
-                For Each lb In labels
-                    If lb.Item1 < ax.Lo - 0.0000001 OrElse lb.Item1 > ax.Hi + 0.0000001 Then Continue For
-                    Dim sz As SizeF = g.MeasureString(lb.Item2, ax.LabelStyle.Font)
-                    Dim c As Single = ax.ToPixel(lb.Item1)
-                    Dim pt As PointF
-                    If ax.Vertical Then
-                        pt = New PointF(If(ax.Secondary, edge + room, edge - room - sz.Width), c - sz.Height / 2)
-                        most = Math.Max(most, sz.Width)
-                    Else
-                        pt = New PointF(Math.Max(ar.Left, Math.Min(ar.Right - sz.Width, c - sz.Width / 2)), If(ax.Secondary, edge - room - sz.Height, edge + room))
-                        most = Math.Max(most, sz.Height)
-                    End If
-                    ' A label that would overlap the previous one is left out.
-                    Dim r As New RectangleF(pt, sz)
-                    If Not shown.IsEmpty AndAlso RectangleF.Inflate(shown, 1, 0).IntersectsWith(r) Then Continue For
-                    shown = r
-                    Using b As New SolidBrush(lb.Item3)
-                        g.DrawString(lb.Item2, ax.LabelStyle.Font, b, pt)
-                    End Using
+            Dim labels As New List(Of Tuple(Of Double, String, Color))
+            If ax.CustomLabels.Count > 0 Then
+                For Each cl As CustomLabel In ax.CustomLabels
+                    labels.Add(Tuple.Create(cl.FromPosition, cl.Text, cl.ForeColor))
                 Next
-                room += most
+            Else
+                For Each v As Double In ax.Marks(If(ax.LabelStyle.Interval > 0, ax.LabelStyle.Interval, ax.Step0), ax.LabelStyle.IntervalOffset)
+                    labels.Add(Tuple.Create(v, Axis.LabelText(v), Color.Black))
+                Next
             End If
+            Dim most As Single = 0
+            Dim shown As RectangleF = RectangleF.Empty
+            For Each lb In labels
+                If lb.Item1 < ax.Lo - 0.0000001 OrElse lb.Item1 > ax.Hi + 0.0000001 Then Continue For
+                Dim sz As SizeF = g.MeasureString(lb.Item2, ax.LabelStyle.Font)
+                Dim c As Single = ax.ToPixel(lb.Item1)
+                Dim pt As PointF
+                If ax.Vertical Then
+                    pt = New PointF(If(ax.Secondary, edge + room, edge - room - sz.Width), c - sz.Height / 2)
+                    most = Math.Max(most, sz.Width)
+                Else
+                    pt = New PointF(Math.Max(ar.Left, Math.Min(ar.Right - sz.Width, c - sz.Width / 2)), If(ax.Secondary, edge - room - sz.Height, edge + room))
+                    most = Math.Max(most, sz.Height)
+                End If
+                ' A label that would overlap the previous one is left out.
+                Dim r As New RectangleF(pt, sz)
+                If Not shown.IsEmpty AndAlso RectangleF.Inflate(shown, 1, 0).IntersectsWith(r) Then Continue For
+                shown = r
+                Using b As New SolidBrush(lb.Item3)
+                    g.DrawString(lb.Item2, ax.LabelStyle.Font, b, pt)
+                End Using
+            Next
+            room += most
             If ax.Title = "" Then Return
             Dim tz As SizeF = g.MeasureString(ax.Title, ax.TitleFont)
             Dim st = g.Save()
-            Using b As New SolidBrush(ax.TitleForeColor)
-                If ax.Vertical AndAlso ax.TextOrientation <> TextOrientation.Horizontal Then
+            Using b As New SolidBrush(Color.Black)
+                If ax.Vertical Then ' turned to read upwards (Auto and Rotated270 alike)
                     Dim cx As Single = If(ax.Secondary, edge + room + tz.Height / 2, edge - room - tz.Height / 2)
                     g.TranslateTransform(cx, pr.Top + pr.Height / 2)
-                    g.RotateTransform(If(ax.TextOrientation = TextOrientation.Rotated90, 90, 270))
+                    g.RotateTransform(270)
                     g.DrawString(ax.Title, ax.TitleFont, b, -tz.Width / 2, -tz.Height / 2)
-                ElseIf ax.Vertical Then
-                    g.DrawString(ax.Title, ax.TitleFont, b, If(ax.Secondary, edge + room, edge - room - tz.Width), pr.Top + (pr.Height - tz.Height) / 2)
                 Else
                     g.DrawString(ax.Title, ax.TitleFont, b, pr.Left + (pr.Width - tz.Width) / 2, If(ax.Secondary, edge - room - tz.Height, edge + room))
                 End If
@@ -1228,7 +1041,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Private Sub DrawSeries(ByVal g As Graphics, ByVal a As ChartArea, ByVal list As List(Of Series))
             Dim stack As New Dictionary(Of Integer, Double)
             For Each s As Series In list
-                Dim ax As Axis = If(s.XAxisType = AxisType.Secondary, a.AxisX2, a.AxisX)
+                Dim ax As Axis = a.AxisX
                 Dim ay As Axis = If(s.YAxisType = AxisType.Secondary, a.AxisY2, a.AxisY)
                 Dim idx As Boolean = Indexed(s)
                 Dim col As Color = SeriesColor(s)
@@ -1238,13 +1051,13 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                     pts.Add(New PointF(ax.ToPixel(XOf(s, i, idx)), ay.ToPixel(s.Points(i).YValues(0))))
                 Next
                 Select Case s.ChartType
-                    Case SeriesChartType.Line, SeriesChartType.FastLine, SeriesChartType.Spline
+                    Case SeriesChartType.Line, SeriesChartType.Spline
                         ' Runs of points with the same colour (a point's colour paints the segment that ends on it) go in one stroke.
                         Dim run As New List(Of PointF)
                         Dim runColor As Color = col
                         For i As Integer = 0 To n
                             Dim pc As Color = If(i < n AndAlso Not s.Points(i).Color.IsEmpty, s.Points(i).Color, col)
-                            If i = n OrElse s.Points(i).IsEmpty OrElse pc <> runColor Then
+                            If i = n OrElse pc <> runColor Then
                                 If run.Count > 1 Then
                                     Using p As Pen = MakePen(runColor, s.BorderWidth, s.BorderDashStyle)
                                         g.DrawLines(p, run.ToArray())
@@ -1253,20 +1066,21 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                                 Dim last As PointF = If(run.Count > 0, run.Last(), Nothing)
                                 Dim joined As Boolean = run.Count > 0
                                 run.Clear()
-                                If i = n OrElse s.Points(i).IsEmpty Then Continue For
+                                If i = n Then Continue For
                                 If joined Then run.Add(last)
                                 runColor = pc
                             End If
                             run.Add(pts(i))
                         Next
-                    Case SeriesChartType.Area, SeriesChartType.StackedArea
+                    Case SeriesChartType.StackedArea
+                        ' Each series fills from the top of the ones before it (by point number) to that plus its values.
                         If n > 1 Then
                             Dim top As New List(Of PointF), bottom As New List(Of PointF)
                             For i As Integer = 0 To n - 1
                                 Dim prev As Double = 0
-                                If s.ChartType = SeriesChartType.StackedArea Then stack.TryGetValue(i, prev)
+                                stack.TryGetValue(i, prev)
                                 Dim v As Double = prev + s.Points(i).YValues(0)
-                                If s.ChartType = SeriesChartType.StackedArea Then stack(i) = v
+                                stack(i) = v
                                 top.Add(New PointF(pts(i).X, ay.ToPixel(v)))
                                 bottom.Insert(0, New PointF(pts(i).X, ay.ToPixel(Math.Max(prev, ay.Lo))))
                             Next
@@ -1287,12 +1101,11 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                 ' Markers: every point of a point series, and points or series of other kinds that set a marker style.
                 For i As Integer = 0 To n - 1
                     Dim p As DataPoint = s.Points(i)
-                    If p.IsEmpty Then Continue For
                     Dim ms As MarkerStyle = If(p.MarkerStyle <> MarkerStyle.None, p.MarkerStyle, s.MarkerStyle)
-                    If ms = MarkerStyle.None AndAlso (s.ChartType = SeriesChartType.Point OrElse s.ChartType = SeriesChartType.FastPoint) Then ms = MarkerStyle.Circle
+                    If ms = MarkerStyle.None AndAlso s.ChartType = SeriesChartType.Point Then ms = MarkerStyle.Circle
                     If ms = MarkerStyle.None Then Continue For
                     Dim mc As Color = If(Not p.MarkerColor.IsEmpty, p.MarkerColor, If(Not s.MarkerColor.IsEmpty, s.MarkerColor, If(p.Color.IsEmpty, col, p.Color)))
-                    DrawMarker(g, ms, mc, If(p.MarkerSize > 0, p.MarkerSize, s.MarkerSize), pts(i).X, pts(i).Y)
+                    DrawMarker(g, mc, If(p.MarkerSize > 0, p.MarkerSize, s.MarkerSize), pts(i).X, pts(i).Y)
                 Next
             Next
         End Sub
@@ -1300,7 +1113,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         ' Point labels are not clipped to the plot, so those of points on its edge show in full.
         Private Sub DrawLabels(ByVal g As Graphics, ByVal a As ChartArea, ByVal list As List(Of Series), ByVal bounds As RectangleF)
             For Each s As Series In list
-                Dim ax As Axis = If(s.XAxisType = AxisType.Secondary, a.AxisX2, a.AxisX)
+                Dim ax As Axis = a.AxisX
                 Dim ay As Axis = If(s.YAxisType = AxisType.Secondary, a.AxisY2, a.AxisY)
                 Dim idx As Boolean = Indexed(s)
                 For i As Integer = 0 To s.Points.Count - 1
@@ -1310,16 +1123,11 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Next
         End Sub
 
-        ' Point label (its own, else the series' one, else the value when shown as label), placed by "LabelStyle=..." of
-        ' CustomProperties: Top (default), Bottom, Left, Right, TopLeft, TopRight, BottomLeft, BottomRight, Center.
+        ' Point label (its own, else the series' one), placed by "LabelStyle=..." of CustomProperties: Top (default),
+        ' Bottom, Left, Right, TopLeft, TopRight, BottomLeft, BottomRight, Center.
         Private Sub DrawPointLabel(ByVal g As Graphics, ByVal s As Series, ByVal p As DataPoint, ByVal at As PointF, ByVal area As ChartArea, ByVal bounds As RectangleF)
             Dim text As String = If(p.Label <> "", p.Label, s.Label)
-            If text = "" AndAlso (p.IsValueShownAsLabel OrElse s.IsValueShownAsLabel) Then
-                Dim fmt As String = If(p.LabelFormat <> "", p.LabelFormat, s.LabelFormat)
-                text = If(fmt <> "", p.YValues(0).ToString(fmt), Math.Round(p.YValues(0), 10).ToString())
-            End If
-            If text = "" OrElse p.IsEmpty Then Return
-            text = text.Replace("#VALY", p.YValues(0).ToString()).Replace("#VALX", p.XValue.ToString()).Replace("#SERIESNAME", s.Name)
+            If text = "" Then Return
             Dim f As Font = If(p.Font, s.Font)
             Dim sz As SizeF = g.MeasureString(text, f)
             Dim pos As String = "top"
