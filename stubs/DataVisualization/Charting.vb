@@ -208,7 +208,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             YValues = {yValue}
         End Sub
 
-        Public Sub SetValueXY(ByVal xValue As Object, ByVal ParamArray yValue As Object())
+        Friend Sub SetValueXY(ByVal xValue As Object, ByVal ParamArray yValue As Object())
             Me.XValue = ToDouble(xValue)
             YValues = Array.ConvertAll(yValue, AddressOf ToDouble)
         End Sub
@@ -224,11 +224,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
     <Serializable()>
     Public Class DataPointCollection
         Inherits ObjectModel.Collection(Of DataPoint)
-        Private ReadOnly xSeries As Series
-
-        Friend Sub New(ByVal series As Series)
-            xSeries = series
-        End Sub
 
         Public Function AddXY(ByVal xValue As Object, ByVal ParamArray yValue As Object()) As Integer
             Dim p As New DataPoint
@@ -297,7 +292,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
     <Serializable()>
     Public Class Series
         Inherits DataPointCustomProperties
-        Public ReadOnly Property Points As DataPointCollection
+        Public ReadOnly Property Points As New DataPointCollection
         Public Property ChartType As SeriesChartType = SeriesChartType.Column
         Public Property ChartArea As String = ""
         Public Property Legend As String = ""
@@ -306,7 +301,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public Property SmartLabelStyle As New SmartLabelStyle
 
         Public Sub New()
-            Points = New DataPointCollection(Me)
             BorderWidth = 1
             MarkerSize = 5
             BorderDashStyle = ChartDashStyle.Solid
@@ -623,6 +617,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Private ReadOnly xHits As New List(Of KeyValuePair(Of RectangleF, LegendItem))
         Private xShownVersion As Integer = -1
         Private xShownLook As Long
+        Private xInitializing As Boolean
         Private WithEvents xTimer As New Timer With {.Interval = 200}
         ' One font object for all the 8 pt defaults (fewer GDI+ objects to create and finalize).
         Friend Shared ReadOnly DefaultFont8 As New Font("Microsoft Sans Serif", 8)
@@ -645,10 +640,13 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             xTimer.Start()
         End Sub
 
+        ' Between BeginInit and EndInit (the designer setting the chart up) the chart is not drawn.
         Public Sub BeginInit() Implements Global.System.ComponentModel.ISupportInitialize.BeginInit
+            xInitializing = True
         End Sub
 
         Public Sub EndInit() Implements Global.System.ComponentModel.ISupportInitialize.EndInit
+            xInitializing = False
             Invalidate()
         End Sub
 
@@ -658,7 +656,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
         ' Property changes that do not go through a collection (colours, axis ranges...) are caught by this repaint too.
         Private Sub xTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles xTimer.Tick
-            If Visible AndAlso (xShownVersion <> xVersion OrElse xShownLook <> Look()) Then Invalidate()
+            If Visible AndAlso Not xInitializing AndAlso (xShownVersion <> xVersion OrElse xShownLook <> Look()) Then Invalidate()
         End Sub
 
         ' A number that changes with the settings a program changes after filling a chart: series looks, axis ranges
@@ -692,6 +690,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            If xInitializing Then Return
             xShownVersion = xVersion
             xShownLook = Look()
             Render(e.Graphics, ClientRectangle, True)
@@ -1032,7 +1031,8 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                     g.RotateTransform(270)
                     g.DrawString(ax.Title, ax.TitleFont, b, -tz.Width / 2, -tz.Height / 2)
                 Else
-                    g.DrawString(ax.Title, ax.TitleFont, b, pr.Left + (pr.Width - tz.Width) / 2, If(ax.Secondary, edge - room - tz.Height, edge + room))
+                    Dim along As Single = If(ax.TitleAlignment = StringAlignment.Near, 0, If(ax.TitleAlignment = StringAlignment.Far, 1, 0.5F))
+                    g.DrawString(ax.Title, ax.TitleFont, b, pr.Left + (pr.Width - tz.Width) * along, If(ax.Secondary, edge - room - tz.Height, edge + room))
                 End If
             End Using
             g.Restore(st)
