@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Lays out what an installer would: the user data of CommonDocuments\PRIBEVIO-CO2\ (under Mono: /PRIBEVIO-CO2/), from
-# the folders that ship with each part (files already there, e.g. settings the user changed, are kept).
+# the folders that ship with each part (the settings files *.ini and Init_CALSAZA.txt are kept when already there).
 # Arguments: program folders whose pictures are opened by GDI+ (Image.FromFile, New Bitmap): GDI+ under Mono does not
 # map the code's backslash paths (MONO_IOMAP covers only managed file access), so for each picture under DIR/figures a
 # link named "DIR\figures\...\name" is laid beside DIR, the name that StartupPath & "\figures\..." gives on Linux.
@@ -8,7 +8,11 @@ set -u
 cd "$(dirname "$0")"
 mkdir -p /PRIBEVIO-CO2
 for d in 001_WindowsApplication/userdata 002_CALSAZA/userdata; do
-  [ -d "$d" ] && cp -rn "$d"/. /PRIBEVIO-CO2/
+  [ -d "$d" ] || continue
+  (cd "$d" && find . -type f) | while read -r f; do
+    case "$f" in *.ini|*/Init_CALSAZA.txt) [ -e "/PRIBEVIO-CO2/$f" ] && continue ;; esac
+    mkdir -p "/PRIBEVIO-CO2/$(dirname "$f")" && cp "$d/$f" "/PRIBEVIO-CO2/$f"
+  done
 done
 for dir in "$@"; do
   dir=$(cd "$dir" && pwd)
