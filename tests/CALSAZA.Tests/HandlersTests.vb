@@ -2,14 +2,8 @@ Imports System.Drawing.Printing
 
 ''' <summary>
 ''' Handlers of issue 16 driven through the forms (main screen opened on the first family of the
-''' shipped DB, as frmStartScreen opens it); message boxes are closed as they come up. The forms and
-''' the native refrigerant library are used from one thread, so these run apart from other classes.
+''' shipped DB, as frmStartScreen opens it); message boxes are closed as they come up.
 ''' </summary>
-<CollectionDefinition("Forms", DisableParallelization:=True)>
-Public Class FormsCollection
-End Class
-
-<Collection("Forms")>
 Public Class HandlersTests
 
     Private Shared ReadOnly Property Main As frmMainScreen
