@@ -377,8 +377,10 @@ API T_C_p(const char *r, double p, double *o)
     return e;
 }
 
-API T_B_p(const char *r, double p, double *o) { double vl, vv; FL; return satp(f, p, o, &vl, &vv); }
-API T_D_p(const char *r, double p, double *o) { double vl, vv; FL; return satp(f, p, o, &vl, &vv); }
+/* above the critical pressure the callers still read a temperature for every discharge pressure (the compressor
+   polynomials of transcritical models): it continues along the critical isochore */
+API T_B_p(const char *r, double p, double *o) { return T_C_p(r, p, o); }
+API T_D_p(const char *r, double p, double *o) { return T_C_p(r, p, o); }
 
 static unsigned short v_Tp(const char *r, double T, double p, int side, double *o)
 { FL; if (!(T >= f->Tmin && T <= f->Tmax && p > 0)) return EBOUNDS; OUT(vside(f, T, p, side)); }
