@@ -21,4 +21,9 @@ for dir in "$@"; do
     ln -sfn "$dir/$f" "$(dirname "$dir")/$(basename "$dir")\\${f//\//\\}"
   done
 done
+# Mono's print preview needs an installed printer: the stand-in is CUPS's PDF printer (Debian's cups-pdf).
+if command -v cupsd >/dev/null && [ "$(id -u)" = 0 ]; then
+  pgrep -x cupsd >/dev/null || { cupsd; sleep 1; }
+  lpstat -v PDF >/dev/null 2>&1 || { lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd && lpadmin -d PDF; } >/dev/null 2>&1
+fi
 exit 0
