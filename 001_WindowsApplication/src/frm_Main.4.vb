@@ -240,6 +240,8 @@ Partial Public Class frm_Main
                     MsgBox("No content selected!", MsgBoxStyle.Critical)
                 Else
                     PrintPreviewDialog1.Document = PrintDocument1
+                    ' Mono's PrintDialog leaves a printing controller on the document, which its preview would print through
+                    PrintDocument1.PrintController = New Drawing.Printing.StandardPrintController
                     PrintPreviewDialog1.ShowDialog()
                 End If
             End If

@@ -26,6 +26,8 @@ Public Class frm_ZoomHP
 
                 'chiama il form di preview di stampa
                 PrintPreviewDialog2.Document = PrintDocument2
+                ' Mono's PrintDialog leaves a printing controller on the document, which its preview would print through
+                PrintDocument2.PrintController = New Drawing.Printing.StandardPrintController
                 PrintPreviewDialog2.ShowDialog()
             End If
         End If
