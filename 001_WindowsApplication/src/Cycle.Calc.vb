@@ -86,7 +86,7 @@ Partial Public Class Cycle
         If Not xConfig(4) Then
             ' single stage: the whole flow crosses the evaporator
             esito = ReDefineCycleForSelection(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1", Barra)
-            If esito = -1 Then ReDefineCycle(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1")
+            If esito = -1 Then Adatta(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1")
             Return esito
         End If
 
@@ -99,7 +99,7 @@ Partial Public Class Cycle
             mB = CDbl(MassFlowTarget(p(id(p, "LT3")).H, p(id(p, "LT4")).H, "B"))
             esito = ReDefineCycleForSelection(p, CompSK, mB, "B", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompSK, mB, "B")
+            Adatta(p, CompSK, mB, "B")
             CalcoloLT(p, CompSK)
             mB = p(id(p, "LT1")).m
         End If
@@ -108,13 +108,13 @@ Partial Public Class Cycle
             m2 = CDbl(MassFlowTarget(p(id(p, "MT2.3")).H, p(id(p, "MT2.4")).H, "2"))
             esito = ReDefineCycleForSelection(p, CompTK, m2, "2", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompTK, m2, "2")
+            Adatta(p, CompTK, m2, "2")
         End If
         If xConfig(1) Then
             m3 = CDbl(MassFlowTarget(p(id(p, "MT3.3")).H, p(id(p, "MT3.4")).H, "3"))
             esito = ReDefineCycleForSelection(p, CompTK, m3, "3", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompTK, m3, "3")
+            Adatta(p, CompTK, m3, "3")
         End If
 
         ' MT1 level: suction flow and suction state from the targets
@@ -125,7 +125,7 @@ Partial Public Class Cycle
         If xConfig(3) Then
             ' the parallel compressors take the flash gas, MT1 only the evaporators' gas
             m1 = mEv + mB
-            H1 = CalcEnthalpyH1_E_B_MT1_Target(p, m1, mB)
+            H1 = If(xConfig(2), CalcEnthalpyH1_E_B_MT1_Target(p, m1, mB), p(id(p, "7'")).H)
         Else
             m1 = (mEv + mB + m2 + m3) / (1 - x4) - m2 - m3
             If xConfig(5) Then
@@ -152,11 +152,11 @@ Partial Public Class Cycle
             esito = ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
             If esito <> -1 Then Return esito
             ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
-            ReDefineCycle(p, CompTK, m1, "1")
+            Adatta(p, CompTK, m1, "1")
         Else
             esito = ReDefineCycleForSelection(p, CompTK, m1, "1", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompTK, m1, "1")
+            Adatta(p, CompTK, m1, "1")
         End If
 
         ' parallel compressors: the flash gas of the whole flow (+ the A/C evaporator)
@@ -207,17 +207,17 @@ Partial Public Class Cycle
         End If
 
         ' receiver at the intermediate pressure
-        AggiungiPunto(p, New WorkingPoint("5s", xRef, -xpMD))
+        AggiungiPunto(p, New WorkingPoint("5s", xRef, -xpMD), xisExtLiqSC OrElse FGBOHConfig = 3)
         AggiungiPunto(p, New WorkingPoint("8s", xRef, xpMD))
         AggiungiPunto(p, New WorkingPoint("4", xRef, "ph", xpMD, p(id(p, "3")).H))
-        AggiungiPunto(p, New WorkingPoint("4'", xRef, "ph", xpMD, p(id(p, "3")).H))
+        AggiungiPunto(p, New WorkingPoint("4'", xRef, "ph", xpMD, p(id(p, "3")).H), FGBOHConfig = 2 OrElse (xE.isAC AndAlso xConfig(3)))
         AggiungiPunto(p, New WorkingPoint("5", xRef, -xpMD))
         ' flash gas heated in the FGB (HP line) or ECO internal heat exchanger
         Dim sh8 As Double = If(FGBOHConfig = 1, xFGBOH, If(xE.isECOIHE AndAlso xConfig(3), xE.ECOOH, 0))
         If sh8 > 0 Then
             AggiungiPunto(p, New WorkingPoint("8'", xRef, "ph", xpMD, Riscaldo(p(id(p, "8s")).H, p(id(p, "8s")).T, xpMD, sh8, p(id(p, "3'")).T)))
         Else
-            AggiungiPunto(p, New WorkingPoint("8'", xRef, xpMD))
+            AggiungiPunto(p, New WorkingPoint("8'", xRef, xpMD), False)
         End If
         AggiungiPunto(p, New WorkingPoint("8", xRef, "ph", xpMD, If(FGBOHConfig = 1, p(id(p, "8'")).H, p(id(p, "8s")).H)))
         AggiungiPunto(p, New WorkingPoint("9", xRef, "ph", p0, p(id(p, "8")).H))
@@ -279,7 +279,7 @@ Partial Public Class Cycle
             Dim h5 As Double = p(id(p, "5")).H
             AggiungiPunto(p, Vapore("LT0", tB, 10), False)
             AggiungiPunto(p, Vapore("LT4", tB, xB.EvOH))
-            AggiungiPunto(p, Vapore("LT1'", tB, xB.EvOH + xB.POH))
+            AggiungiPunto(p, Vapore("LT1'", tB, xB.EvOH + xB.POH), xB.IHEOH > 0)
             AggiungiPunto(p, New WorkingPoint("LT1", xRef, "ph", pLT, p(id(p, "LT1'")).H))
             If xB.IHEOH > 0 Then
                 ImpostaStato(p, "LT1", "ph", pLT, Riscaldo(p(id(p, "LT1'")).H, p(id(p, "LT1'")).T, pLT, xB.IHEOH, p(id(p, "5")).T))
@@ -288,7 +288,7 @@ Partial Public Class Cycle
             End If
             AggiungiPunto(p, New WorkingPoint("LT3", xRef, "ph", pLT, h5))
             AggiungiPunto(p, New WorkingPoint("LT2", xRef, "ph", p0, p(id(p, "LT1")).H))
-            If xB.isDOT Then AggiungiPunto(p, New WorkingPoint("LT2'", xRef, "ph", p0, p(id(p, "LT1")).H))
+            AggiungiPunto(p, New WorkingPoint("LT2'", xRef, "ph", p0, p(id(p, "LT1")).H), xB.isDOT)
         End If
 
         ' parallel (Eco) compressors, A/C evaporator and ejector
@@ -322,6 +322,7 @@ Partial Public Class Cycle
             ImpostaStato(p, "LT2'", "Tp", xB.DesuperheaterOT, p0)
             xQDOT = p(id(p, "LT1")).m * (p(id(p, "LT2")).H - p(id(p, "LT2'")).H) / 3600
         Else
+            ImpostaStato(p, "LT2'", "ph", p0, p(id(p, "LT2")).H)
             xQDOT = 0
         End If
     End Sub
@@ -468,6 +469,15 @@ Partial Public Class Cycle
 
         xPtot = xPMT(0) + xPMT(1) + xPMT(2) + xPLT + xPEco
         xQtot = xQMT(0) + xQMT(1) + xQMT(2) + xQLT + xQEco
+    End Sub
+
+    ''' <summary>
+    ''' At maximum capacity (FreqTarget -1) the chosen model gets the fewest fixed speed units and one
+    ''' variable speed unit at the frequency that meets the target; at maximum efficiency (0) the
+    ''' input counts stay at the nominal frequency the selection gave.
+    ''' </summary>
+    Private Sub Adatta(ByRef p As List(Of WorkingPoint), ByRef Comp As List(Of Compressor), ByVal mTarget As Double, ByVal State As String)
+        If xFreqTarget <> 0 Then ReDefineCycle(p, Comp, mTarget, State)
     End Sub
 
     ' ------------------------------------------------------
