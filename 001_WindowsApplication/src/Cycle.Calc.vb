@@ -16,6 +16,9 @@ Partial Public Class Cycle
         Dim esito As Integer = -1
         Dim avviso As String = ""
 
+        ' the A/C evaporator load is the target of the parallel compressors' level
+        If xE.isAC Then xE.Qtarget = xE.QAC
+
         Try
             CostruisciPunti(p)
 
@@ -27,6 +30,7 @@ Partial Public Class Cycle
                 If xConfig(3) AndAlso xEjector Then calcEjector(p, CompTK, CompSK)
 
                 CalcoloAspirazione(p, CompTK, CompSK)
+                If xConfig(3) AndAlso xE.isAC AndAlso Not xEcoConfig AndAlso Not xEjector Then CaricoAC(p, CompTK)
                 CalcMassFlow(p, CompTK, CompSK)
                 CompletaPortate(p)
 
@@ -86,7 +90,7 @@ Partial Public Class Cycle
         If Not xConfig(4) Then
             ' single stage: the whole flow crosses the evaporator
             esito = ReDefineCycleForSelection(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1", Barra)
-            If esito = -1 Then Adatta(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1")
+            If esito = -1 Then ReDefineCycle(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1")
             Return esito
         End If
 
@@ -99,7 +103,7 @@ Partial Public Class Cycle
             mB = CDbl(MassFlowTarget(p(id(p, "LT3")).H, p(id(p, "LT4")).H, "B"))
             esito = ReDefineCycleForSelection(p, CompSK, mB, "B", Barra)
             If esito <> -1 Then Return esito
-            Adatta(p, CompSK, mB, "B")
+            ReDefineCycle(p, CompSK, mB, "B")
             CalcoloLT(p, CompSK)
             mB = p(id(p, "LT1")).m
         End If
@@ -108,13 +112,13 @@ Partial Public Class Cycle
             m2 = CDbl(MassFlowTarget(p(id(p, "MT2.3")).H, p(id(p, "MT2.4")).H, "2"))
             esito = ReDefineCycleForSelection(p, CompTK, m2, "2", Barra)
             If esito <> -1 Then Return esito
-            Adatta(p, CompTK, m2, "2")
+            ReDefineCycle(p, CompTK, m2, "2")
         End If
         If xConfig(1) Then
             m3 = CDbl(MassFlowTarget(p(id(p, "MT3.3")).H, p(id(p, "MT3.4")).H, "3"))
             esito = ReDefineCycleForSelection(p, CompTK, m3, "3", Barra)
             If esito <> -1 Then Return esito
-            Adatta(p, CompTK, m3, "3")
+            ReDefineCycle(p, CompTK, m3, "3")
         End If
 
         ' MT1 level: suction flow and suction state from the targets
@@ -152,11 +156,11 @@ Partial Public Class Cycle
             esito = ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
             If esito <> -1 Then Return esito
             ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
-            Adatta(p, CompTK, m1, "1")
+            ReDefineCycle(p, CompTK, m1, "1")
         Else
             esito = ReDefineCycleForSelection(p, CompTK, m1, "1", Barra)
             If esito <> -1 Then Return esito
-            Adatta(p, CompTK, m1, "1")
+            ReDefineCycle(p, CompTK, m1, "1")
         End If
 
         ' parallel compressors: the flash gas of the whole flow (+ the A/C evaporator)
@@ -223,6 +227,9 @@ Partial Public Class Cycle
         AggiungiPunto(p, New WorkingPoint("9", xRef, "ph", p0, p(id(p, "8")).H))
         If FGBOHConfig > 1 Then
             AggiungiPunto(p, New WorkingPoint("10", xRef, "ph", p0, Riscaldo(p(id(p, "9")).H, p(id(p, "9")).T, p0, xFGBOH, p(id(p, "4")).T)))
+        ElseIf xE.isAC AndAlso xConfig(3) Then
+            ' bypassed flash gas with the A/C evaporator: no heat exchanger, 10 = 9
+            AggiungiPunto(p, New WorkingPoint("10", xRef, "ph", p0, p(id(p, "9")).H), False)
         End If
 
         ' flash quality for the layouts whose heat exchangers do not depend on the flows
@@ -363,7 +370,9 @@ Partial Public Class Cycle
             End If
         ElseIf xConfig(2) AndAlso Not xConfig(5) Then
             If frm_Main.isSeasonalCalc Then
-                H1 = CalcEnthalpyH1_B_MT1_Seasonal(p, CompTK, CompSK)
+                ' the MT compressors follow the evaporators' load plus the booster flow and the flash gas
+                Dim x4 As Double = p(id(p, "4")).Q
+                H1 = CalcEnthalpyH1_B_MT1_Seasonal(p, CompTK, CompSK, x4, (CDbl(MassFlowTarget(p(id(p, "6")).H, p(id(p, "7")).H, "1")) + p(id(p, "LT1")).m) / (1 - x4))
             Else
                 H1 = CalcEnthalpyH1_B_MT1(p, CompTK, CompSK)
             End If
@@ -378,13 +387,30 @@ Partial Public Class Cycle
     End Sub
 
     ''' <summary>
+    ''' Parallel compression without bypass, A/C evaporator on the receiver: the A/C load QAC [kW]
+    ''' evaporates receiver liquid, so the flash quality at 4 (and AC) grows until the liquid left is
+    ''' what the MT levels draw.
+    ''' </summary>
+    Private Sub CaricoAC(ByRef p As List(Of WorkingPoint), ByRef CompTK As List(Of Compressor))
+        Dim hL As Double = p(id(p, "5s")).H
+        Dim hV As Double = p(id(p, "8s")).H
+        Dim mMT As Double = MassFlow(p(id(p, "MT1.1")), p(id(p, "3")), p(id(p, "0")), CompTK, "1")
+        If xConfig(0) Then mMT += p(id(p, "MT2.1")).m
+        If xConfig(1) Then mMT += p(id(p, "MT3.1")).m
+        Dim mRC As Double = (mMT + xE.QAC * 1000 * 3600 / (hV - hL)) / (1 - CDbl(p(id(p, "4'")).Q))
+        Dim x4 As Double = Math.Min(1 - mMT / mRC, 1)
+        ImpostaStato(p, "4", "pQ", xpMD, x4)
+        ImpostaStato(p, "AC", "pQ", xpMD, x4)
+    End Sub
+
+    ''' <summary>
     ''' Flows of the points that CalcMassFlow leaves empty for some layouts: each takes the flow of
     ''' the point it comes from.
     ''' </summary>
     Private Sub CompletaPortate(ByRef p As List(Of WorkingPoint))
         Dim coppie(,) As String = {{"2", "3"}, {"3'", "3"}, {"3", "2"}, {"4", "3"}, {"4'", "4"}, {"MT1.2", "MT1.1"}, {"E2", "E1"},
                                     {"7", "6"}, {"7'", "6"}, {"LT1'", "LT1"}, {"LT2", "LT1"}, {"LT2'", "LT1"}, {"LT3", "LT1"}, {"LT4", "LT1"},
-                                    {"5''", "5"}, {"10", "9"}, {"0", "MT1.1"}, {"0", "1"},
+                                    {"5''", "5"}, {"10", "9"}, {"AC", "4"}, {"0", "MT1.1"}, {"0", "1"},
                                     {"MT2.2", "MT2.1"}, {"MT2.3", "MT2.1"}, {"MT2.4", "MT2.1"}, {"MT3.2", "MT3.1"}, {"MT3.3", "MT3.1"}, {"MT3.4", "MT3.1"}}
         For k = 0 To coppie.GetUpperBound(0)
             Dim d As Integer = id(p, coppie(k, 0))
@@ -469,15 +495,6 @@ Partial Public Class Cycle
 
         xPtot = xPMT(0) + xPMT(1) + xPMT(2) + xPLT + xPEco
         xQtot = xQMT(0) + xQMT(1) + xQMT(2) + xQLT + xQEco
-    End Sub
-
-    ''' <summary>
-    ''' At maximum capacity (FreqTarget -1) the chosen model gets the fewest fixed speed units and one
-    ''' variable speed unit at the frequency that meets the target; at maximum efficiency (0) the
-    ''' input counts stay at the nominal frequency the selection gave.
-    ''' </summary>
-    Private Sub Adatta(ByRef p As List(Of WorkingPoint), ByRef Comp As List(Of Compressor), ByVal mTarget As Double, ByVal State As String)
-        If xFreqTarget <> 0 Then ReDefineCycle(p, Comp, mTarget, State)
     End Sub
 
     ' ------------------------------------------------------
