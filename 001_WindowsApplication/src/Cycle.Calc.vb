@@ -151,11 +151,9 @@ Partial Public Class Cycle
         If xConfig(5) AndAlso Not xConfig(3) AndAlso Not xConfig(0) Then
             If CalcMTFrequencyForSelection(p, CompTK, Barra, m1) <> -1 Then Return 1
         ElseIf xE.isAC AndAlso xConfig(3) Then
-            ' A/C evaporator: candidates kept, then ranked again at the final MT1.1 density
-            Dim seq As New List(Of Sequenza)
-            esito = ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
+            ' A/C evaporator on the receiver: the candidates are kept in a list (Sequenza)
+            esito = ReDefineCycleForSelectionAC(p, CompTK, m1, "1", New List(Of Sequenza), Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
             ReDefineCycle(p, CompTK, m1, "1")
         Else
             esito = ReDefineCycleForSelection(p, CompTK, m1, "1", Barra)
