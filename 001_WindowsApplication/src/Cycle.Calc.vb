@@ -35,11 +35,16 @@ Partial Public Class Cycle
                 CompletaPortate(p)
 
                 If Not frm_Main.isSeasonalCalc Then
-                    ' levels whose flow is imposed by the cycle: the compressors follow it
-                    If xConfig(5) AndAlso Not xConfig(3) AndAlso Not xConfig(0) Then NewCalcMTFrequency(p, CompTK)
-                    If xConfig(3) AndAlso Not xEcoConfig AndAlso p(id(p, "E1")).m > 0 Then
-                        If xE.isCapaFlex Then CalcEcoStep(p, CompTK) Else NewCalcEcoFrequency(p, CompTK)
+                    ' levels whose flow is imposed by the cycle: the compressors follow it, and the
+                    ' cycle cannot run when they are too big for it (the routines tell the user)
+                    If xConfig(5) AndAlso Not xConfig(3) AndAlso Not xConfig(0) Then
+                        If NewCalcMTFrequency(p, CompTK) <> -1 Then Return False
                     End If
+                    If xConfig(3) AndAlso Not xEcoConfig AndAlso p(id(p, "E1")).m > 0 Then
+                        If If(xE.isCapaFlex, CalcEcoStep(p, CompTK), NewCalcEcoFrequency(p, CompTK)) <> -1 Then Return False
+                    End If
+                    ' parallel compressors switched off because too big for the flash gas
+                    If xConfig(3) AndAlso xEcoConfig AndAlso p(id(p, "E1")).m = 0 Then EvaluateEcoFrequency(p, CompTK)
                 End If
                 If xConfig(3) AndAlso p(id(p, "E1")).m > 0 AndAlso EcoLimitCkCycle(CompTK) <> -1 Then
                     avviso = "Warning: ECO compressors work outside the application envelope"
