@@ -25,8 +25,13 @@ Partial Public Class Cycle
             If xConfig(4) Then
                 ' booster first: its discharge enters the MT suction mix
                 If xConfig(2) Then CalcoloLT(p, CompSK)
-                If xConfig(0) Then p(id(p, "MT2.1")).m = MassFlow(p(id(p, "MT2.1")), p(id(p, "3")), p(id(p, "MT2.0")), CompTK, "2")
-                If xConfig(1) Then p(id(p, "MT3.1")).m = MassFlow(p(id(p, "MT3.1")), p(id(p, "3")), p(id(p, "MT3.0")), CompTK, "3")
+                For lv = 1 To 2
+                    If xConfig(lv - 1) Then
+                        Dim s As String = "MT" & (lv + 1).ToString & "."
+                        If frm_Main.isSeasonalCalc Then SeasonalMTFrequency(p, CompTK, CDbl(MassFlowTarget(p(id(p, s & "3")).H, p(id(p, s & "4")).H, (lv + 1).ToString)), lv, False)
+                        p(id(p, s & "1")).m = MassFlow(p(id(p, s & "1")), p(id(p, "3")), p(id(p, s & "0")), CompTK, (lv + 1).ToString)
+                    End If
+                Next
                 If xConfig(3) AndAlso xEjector Then calcEjector(p, CompTK, CompSK)
 
                 CalcoloAspirazione(p, CompTK, CompSK)
@@ -348,8 +353,12 @@ Partial Public Class Cycle
 
         If frm_Main.isSeasonalCalc AndAlso (xConfig(3) OrElse xConfig(0)) Then
             Dim x4 As Double = p(id(p, "4")).Q
-            Dim mLT As Double = If(xConfig(2), p(id(p, "LT1")).m, 0)
-            CalcEnthalpyH1_Seasonal(p, CompTK, CompSK, x4, (CDbl(MassFlowTarget(p(id(p, "6")).H, p(id(p, "7")).H, "1")) + mLT) / (1 - x4))
+            ' total flow through the receiver: its liquid feeds the MT1 evaporators, the booster and MT2/MT3
+            Dim mLiq As Double = CDbl(MassFlowTarget(p(id(p, "6")).H, p(id(p, "7")).H, "1"))
+            If xConfig(2) Then mLiq += p(id(p, "LT1")).m
+            If xConfig(0) Then mLiq += p(id(p, "MT2.1")).m
+            If xConfig(1) Then mLiq += p(id(p, "MT3.1")).m
+            CalcEnthalpyH1_Seasonal(p, CompTK, CompSK, x4, mLiq / (1 - x4))
             Exit Sub
         End If
 
