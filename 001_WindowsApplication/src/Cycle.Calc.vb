@@ -16,26 +16,40 @@ Partial Public Class Cycle
         Dim esito As Integer = -1
         Dim avviso As String = ""
 
+        ' the A/C evaporator load is the target of the parallel compressors' level
+        If xE.isAC Then xE.Qtarget = xE.QAC
+
         Try
             CostruisciPunti(p)
 
             If xConfig(4) Then
                 ' booster first: its discharge enters the MT suction mix
                 If xConfig(2) Then CalcoloLT(p, CompSK)
-                If xConfig(0) Then p(id(p, "MT2.1")).m = MassFlow(p(id(p, "MT2.1")), p(id(p, "3")), p(id(p, "MT2.0")), CompTK, "2")
-                If xConfig(1) Then p(id(p, "MT3.1")).m = MassFlow(p(id(p, "MT3.1")), p(id(p, "3")), p(id(p, "MT3.0")), CompTK, "3")
+                For lv = 1 To 2
+                    If xConfig(lv - 1) Then
+                        Dim s As String = "MT" & (lv + 1).ToString & "."
+                        If frm_Main.isSeasonalCalc Then SeasonalMTFrequency(p, CompTK, CDbl(MassFlowTarget(p(id(p, s & "3")).H, p(id(p, s & "4")).H, (lv + 1).ToString)), lv, False)
+                        p(id(p, s & "1")).m = MassFlow(p(id(p, s & "1")), p(id(p, "3")), p(id(p, s & "0")), CompTK, (lv + 1).ToString)
+                    End If
+                Next
                 If xConfig(3) AndAlso xEjector Then calcEjector(p, CompTK, CompSK)
 
                 CalcoloAspirazione(p, CompTK, CompSK)
+                If xConfig(3) AndAlso xE.isAC AndAlso Not xEcoConfig AndAlso Not xEjector Then CaricoAC(p, CompTK)
                 CalcMassFlow(p, CompTK, CompSK)
                 CompletaPortate(p)
 
                 If Not frm_Main.isSeasonalCalc Then
-                    ' levels whose flow is imposed by the cycle: the compressors follow it
-                    If xConfig(5) AndAlso Not xConfig(3) AndAlso Not xConfig(0) Then NewCalcMTFrequency(p, CompTK)
-                    If xConfig(3) AndAlso Not xEcoConfig AndAlso p(id(p, "E1")).m > 0 Then
-                        If xE.isCapaFlex Then CalcEcoStep(p, CompTK) Else NewCalcEcoFrequency(p, CompTK)
+                    ' levels whose flow is imposed by the cycle: the compressors follow it, and the
+                    ' cycle cannot run when they are too big for it (the routines tell the user)
+                    If xConfig(5) AndAlso Not xConfig(3) AndAlso Not xConfig(0) Then
+                        If NewCalcMTFrequency(p, CompTK) <> -1 Then Return False
                     End If
+                    If xConfig(3) AndAlso Not xEcoConfig AndAlso p(id(p, "E1")).m > 0 Then
+                        If If(xE.isCapaFlex, CalcEcoStep(p, CompTK), NewCalcEcoFrequency(p, CompTK)) <> -1 Then Return False
+                    End If
+                    ' parallel compressors switched off because too big for the flash gas
+                    If xConfig(3) AndAlso xEcoConfig AndAlso p(id(p, "E1")).m = 0 Then EvaluateEcoFrequency(p, CompTK)
                 End If
                 If xConfig(3) AndAlso p(id(p, "E1")).m > 0 AndAlso EcoLimitCkCycle(CompTK) <> -1 Then
                     avviso = "Warning: ECO compressors work outside the application envelope"
@@ -125,7 +139,7 @@ Partial Public Class Cycle
         If xConfig(3) Then
             ' the parallel compressors take the flash gas, MT1 only the evaporators' gas
             m1 = mEv + mB
-            H1 = CalcEnthalpyH1_E_B_MT1_Target(p, m1, mB)
+            H1 = If(xConfig(2), CalcEnthalpyH1_E_B_MT1_Target(p, m1, mB), p(id(p, "7'")).H)
         Else
             m1 = (mEv + mB + m2 + m3) / (1 - x4) - m2 - m3
             If xConfig(5) Then
@@ -147,11 +161,9 @@ Partial Public Class Cycle
         If xConfig(5) AndAlso Not xConfig(3) AndAlso Not xConfig(0) Then
             If CalcMTFrequencyForSelection(p, CompTK, Barra, m1) <> -1 Then Return 1
         ElseIf xE.isAC AndAlso xConfig(3) Then
-            ' A/C evaporator: candidates kept, then ranked again at the final MT1.1 density
-            Dim seq As New List(Of Sequenza)
-            esito = ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
+            ' A/C evaporator on the receiver: the candidates are kept in a list (Sequenza)
+            esito = ReDefineCycleForSelectionAC(p, CompTK, m1, "1", New List(Of Sequenza), Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycleForSelectionAC(p, CompTK, m1, "1", seq, Barra)
             ReDefineCycle(p, CompTK, m1, "1")
         Else
             esito = ReDefineCycleForSelection(p, CompTK, m1, "1", Barra)
@@ -207,22 +219,25 @@ Partial Public Class Cycle
         End If
 
         ' receiver at the intermediate pressure
-        AggiungiPunto(p, New WorkingPoint("5s", xRef, -xpMD))
+        AggiungiPunto(p, New WorkingPoint("5s", xRef, -xpMD), xisExtLiqSC OrElse FGBOHConfig = 3)
         AggiungiPunto(p, New WorkingPoint("8s", xRef, xpMD))
         AggiungiPunto(p, New WorkingPoint("4", xRef, "ph", xpMD, p(id(p, "3")).H))
-        AggiungiPunto(p, New WorkingPoint("4'", xRef, "ph", xpMD, p(id(p, "3")).H))
+        AggiungiPunto(p, New WorkingPoint("4'", xRef, "ph", xpMD, p(id(p, "3")).H), FGBOHConfig = 2 OrElse (xE.isAC AndAlso xConfig(3)))
         AggiungiPunto(p, New WorkingPoint("5", xRef, -xpMD))
         ' flash gas heated in the FGB (HP line) or ECO internal heat exchanger
         Dim sh8 As Double = If(FGBOHConfig = 1, xFGBOH, If(xE.isECOIHE AndAlso xConfig(3), xE.ECOOH, 0))
         If sh8 > 0 Then
             AggiungiPunto(p, New WorkingPoint("8'", xRef, "ph", xpMD, Riscaldo(p(id(p, "8s")).H, p(id(p, "8s")).T, xpMD, sh8, p(id(p, "3'")).T)))
         Else
-            AggiungiPunto(p, New WorkingPoint("8'", xRef, xpMD))
+            AggiungiPunto(p, New WorkingPoint("8'", xRef, xpMD), False)
         End If
         AggiungiPunto(p, New WorkingPoint("8", xRef, "ph", xpMD, If(FGBOHConfig = 1, p(id(p, "8'")).H, p(id(p, "8s")).H)))
         AggiungiPunto(p, New WorkingPoint("9", xRef, "ph", p0, p(id(p, "8")).H))
         If FGBOHConfig > 1 Then
             AggiungiPunto(p, New WorkingPoint("10", xRef, "ph", p0, Riscaldo(p(id(p, "9")).H, p(id(p, "9")).T, p0, xFGBOH, p(id(p, "4")).T)))
+        ElseIf xE.isAC AndAlso xConfig(3) Then
+            ' bypassed flash gas with the A/C evaporator: no heat exchanger, 10 = 9
+            AggiungiPunto(p, New WorkingPoint("10", xRef, "ph", p0, p(id(p, "9")).H), False)
         End If
 
         ' flash quality for the layouts whose heat exchangers do not depend on the flows
@@ -279,7 +294,7 @@ Partial Public Class Cycle
             Dim h5 As Double = p(id(p, "5")).H
             AggiungiPunto(p, Vapore("LT0", tB, 10), False)
             AggiungiPunto(p, Vapore("LT4", tB, xB.EvOH))
-            AggiungiPunto(p, Vapore("LT1'", tB, xB.EvOH + xB.POH))
+            AggiungiPunto(p, Vapore("LT1'", tB, xB.EvOH + xB.POH), xB.IHEOH > 0)
             AggiungiPunto(p, New WorkingPoint("LT1", xRef, "ph", pLT, p(id(p, "LT1'")).H))
             If xB.IHEOH > 0 Then
                 ImpostaStato(p, "LT1", "ph", pLT, Riscaldo(p(id(p, "LT1'")).H, p(id(p, "LT1'")).T, pLT, xB.IHEOH, p(id(p, "5")).T))
@@ -288,7 +303,7 @@ Partial Public Class Cycle
             End If
             AggiungiPunto(p, New WorkingPoint("LT3", xRef, "ph", pLT, h5))
             AggiungiPunto(p, New WorkingPoint("LT2", xRef, "ph", p0, p(id(p, "LT1")).H))
-            If xB.isDOT Then AggiungiPunto(p, New WorkingPoint("LT2'", xRef, "ph", p0, p(id(p, "LT1")).H))
+            AggiungiPunto(p, New WorkingPoint("LT2'", xRef, "ph", p0, p(id(p, "LT1")).H), xB.isDOT)
         End If
 
         ' parallel (Eco) compressors, A/C evaporator and ejector
@@ -322,6 +337,7 @@ Partial Public Class Cycle
             ImpostaStato(p, "LT2'", "Tp", xB.DesuperheaterOT, p0)
             xQDOT = p(id(p, "LT1")).m * (p(id(p, "LT2")).H - p(id(p, "LT2'")).H) / 3600
         Else
+            ImpostaStato(p, "LT2'", "ph", p0, p(id(p, "LT2")).H)
             xQDOT = 0
         End If
     End Sub
@@ -337,8 +353,12 @@ Partial Public Class Cycle
 
         If frm_Main.isSeasonalCalc AndAlso (xConfig(3) OrElse xConfig(0)) Then
             Dim x4 As Double = p(id(p, "4")).Q
-            Dim mLT As Double = If(xConfig(2), p(id(p, "LT1")).m, 0)
-            CalcEnthalpyH1_Seasonal(p, CompTK, CompSK, x4, (CDbl(MassFlowTarget(p(id(p, "6")).H, p(id(p, "7")).H, "1")) + mLT) / (1 - x4))
+            ' total flow through the receiver: its liquid feeds the MT1 evaporators, the booster and MT2/MT3
+            Dim mLiq As Double = CDbl(MassFlowTarget(p(id(p, "6")).H, p(id(p, "7")).H, "1"))
+            If xConfig(2) Then mLiq += p(id(p, "LT1")).m
+            If xConfig(0) Then mLiq += p(id(p, "MT2.1")).m
+            If xConfig(1) Then mLiq += p(id(p, "MT3.1")).m
+            CalcEnthalpyH1_Seasonal(p, CompTK, CompSK, x4, mLiq / (1 - x4))
             Exit Sub
         End If
 
@@ -362,7 +382,9 @@ Partial Public Class Cycle
             End If
         ElseIf xConfig(2) AndAlso Not xConfig(5) Then
             If frm_Main.isSeasonalCalc Then
-                H1 = CalcEnthalpyH1_B_MT1_Seasonal(p, CompTK, CompSK)
+                ' the MT compressors follow the evaporators' load plus the booster flow and the flash gas
+                Dim x4 As Double = p(id(p, "4")).Q
+                H1 = CalcEnthalpyH1_B_MT1_Seasonal(p, CompTK, CompSK, x4, (CDbl(MassFlowTarget(p(id(p, "6")).H, p(id(p, "7")).H, "1")) + p(id(p, "LT1")).m) / (1 - x4))
             Else
                 H1 = CalcEnthalpyH1_B_MT1(p, CompTK, CompSK)
             End If
@@ -377,13 +399,30 @@ Partial Public Class Cycle
     End Sub
 
     ''' <summary>
+    ''' Parallel compression without bypass, A/C evaporator on the receiver: the A/C load QAC [kW]
+    ''' evaporates receiver liquid, so the flash quality at 4 (and AC) grows until the liquid left is
+    ''' what the MT levels draw.
+    ''' </summary>
+    Private Sub CaricoAC(ByRef p As List(Of WorkingPoint), ByRef CompTK As List(Of Compressor))
+        Dim hL As Double = p(id(p, "5s")).H
+        Dim hV As Double = p(id(p, "8s")).H
+        Dim mMT As Double = MassFlow(p(id(p, "MT1.1")), p(id(p, "3")), p(id(p, "0")), CompTK, "1")
+        If xConfig(0) Then mMT += p(id(p, "MT2.1")).m
+        If xConfig(1) Then mMT += p(id(p, "MT3.1")).m
+        Dim mRC As Double = (mMT + xE.QAC * 1000 * 3600 / (hV - hL)) / (1 - CDbl(p(id(p, "4'")).Q))
+        Dim x4 As Double = Math.Min(1 - mMT / mRC, 1)
+        ImpostaStato(p, "4", "pQ", xpMD, x4)
+        ImpostaStato(p, "AC", "pQ", xpMD, x4)
+    End Sub
+
+    ''' <summary>
     ''' Flows of the points that CalcMassFlow leaves empty for some layouts: each takes the flow of
     ''' the point it comes from.
     ''' </summary>
     Private Sub CompletaPortate(ByRef p As List(Of WorkingPoint))
         Dim coppie(,) As String = {{"2", "3"}, {"3'", "3"}, {"3", "2"}, {"4", "3"}, {"4'", "4"}, {"MT1.2", "MT1.1"}, {"E2", "E1"},
                                     {"7", "6"}, {"7'", "6"}, {"LT1'", "LT1"}, {"LT2", "LT1"}, {"LT2'", "LT1"}, {"LT3", "LT1"}, {"LT4", "LT1"},
-                                    {"5''", "5"}, {"10", "9"}, {"0", "MT1.1"}, {"0", "1"},
+                                    {"5''", "5"}, {"10", "9"}, {"AC", "4"}, {"0", "MT1.1"}, {"0", "1"},
                                     {"MT2.2", "MT2.1"}, {"MT2.3", "MT2.1"}, {"MT2.4", "MT2.1"}, {"MT3.2", "MT3.1"}, {"MT3.3", "MT3.1"}, {"MT3.4", "MT3.1"}}
         For k = 0 To coppie.GetUpperBound(0)
             Dim d As Integer = id(p, coppie(k, 0))
