@@ -6,23 +6,11 @@ Public Class CycleTests
 
     Public Sub New()
         LibreriaRefrigerante.Set_Fluids(IO.Path.GetDirectoryName(GetType(CycleTests).Assembly.Location) & "\FluidsA\")
-        ' The cycle reads the flags of the frm_Main default instance. Mono's Chart cannot be built
-        ' (BeginInit is not implemented), so the instance is given without its controls.
-        Dim tutti = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
-        Dim forms = GetType(Cycle).Assembly.GetType("WindowsApplication.My.MyProject").GetProperty("Forms", tutti Or Reflection.BindingFlags.Static).GetValue(Nothing)
-        Dim campo = forms.GetType().GetField("m_frm_Main", tutti Or Reflection.BindingFlags.Instance)
-        If campo.GetValue(forms) Is Nothing Then
-            Dim f = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_Main)), frm_Main)
-            f.minCapStep = 20
-            f.gbUM = New UMList
-            Dim unita = CType(GetType(UMList).GetField("xUM", tutti Or Reflection.BindingFlags.Instance).GetValue(f.gbUM), List(Of UM))
-            For k As Integer = 0 To 20
-                Dim u As New UM With {.Index = 0, .Precision = 3}
-                u.Add()
-                u.Fx(0) = 1
-                unita.Add(u)
-            Next
-            campo.SetValue(forms, f)
+        ' The cycle reads the units and settings of the frm_Main default instance: the units as its Load reads them.
+        Dim principale = WindowsApplication.My.MyProject.Forms.frm_Main
+        If principale.gbUM.Count = 0 Then
+            principale.gbUM.CreateList(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments) & "\PRIBEVIO-CO2\")
+            GestioneUM.impostaUMStandard(principale.gbUM)
         End If
     End Sub
 
