@@ -155,7 +155,7 @@ Partial Public Class frmMainScreen
                 Else
                     Dim pe As Double = .pEvap * 100000, pc As Double = .pCond * 100000
                     Dim hLiqRef As Double = If(.TransMode = 1, h_Tp(.Refrigerant, .TgcOut + 273.15, pc), h_B(.Refrigerant, T_B(.Refrigerant, pc)))
-                    Dim Dh As Double = h_Tp(.Refrigerant, Tsuc + 273.15, pe) - h_Tp(.Refrigerant, Tliq + 273.15, pc)
+                    Dim Dh As Double = h_Tp(.Refrigerant, Tsuc + 273.15, pe) - h_Tp(.Refrigerant, Tliq + 273.15, -pc)
                     Dim DhRef As Double = h_Tp(.Refrigerant, 293.15, pe) - hLiqRef
                     r(1) = gbUM(0).CustomUM(Q * v_Tp(.Refrigerant, Tsuc + 273.15, pe) / v_Tp(.Refrigerant, 293.15, pe) * DhRef / Dh / 1000)
                 End If
@@ -184,7 +184,7 @@ Partial Public Class frmMainScreen
                     r(18) = gbUM(5).CustomUM(.TEco_Sat)
                     r(19) = gbUM(7).CustomUM(p_D(.Refrigerant, .TEco_Sat + 273.15) / 100000)
                     r(20) = gbUM(2).CustomUM(mInj)
-                    r(22) = gbUM(0).CustomUM(mInj * (h_D(.Refrigerant, .TEco_Sat + 273.15) - h_Tp(.Refrigerant, Tliq + 273.15, .pCond * 100000)) / 1000)
+                    r(22) = gbUM(0).CustomUM(mInj * (h_D(.Refrigerant, .TEco_Sat + 273.15) - h_Tp(.Refrigerant, Tliq + 273.15, -.pCond * 100000)) / 1000)
                 Else
                     r(18) = "-" : r(19) = "-" : r(20) = "-" : r(22) = "-"
                 End If
