@@ -427,7 +427,7 @@ Public Class Performance
             If c.FreqEnable OrElse (xWithMotor AndAlso Not c.SpeedEnable) Then
                 If k = 1 Then f = Frequency Else If motorOK Then f = 50 * c.MotorFactor() Else f = 50
                 If c.FreqEnable Then
-                    fq = c.FrequencyFactorQ(p0, pc, f) : fp = c.FrequencyFactorP(p0, pc, f)
+                    If f <> 50 Then fq = c.FrequencyFactorQ(p0, pc, f) : fp = c.FrequencyFactorP(p0, pc, f)
                 Else
                     fq = f / 50 : fp = fq
                 End If
