@@ -42,7 +42,7 @@ Partial Public Class TecData
     Private gbCampoOnlyCooling As List(Of Drawing2D.GraphicsPath)
     Private gbLineeParzializzazione As List(Of Drawing2D.GraphicsPath) 'Linee di parzializzazione dei grafici
     Private gbStringhe As List(Of Drawing2D.GraphicsPath) 'Stringhe del grafico
-    Private gbPuntoSelezionato As Drawing2D.GraphicsPath 'Punto Selezionato sul grafico
+    Private gbPuntoSelezionato As New Drawing2D.GraphicsPath 'Punto Selezionato sul grafico
     Private gbStringheLegenda As List(Of Drawing2D.GraphicsPath)
     Private gbLineeLegenda As List(Of Drawing2D.GraphicsPath)
     Private gbRettangoliLegenda As List(Of Drawing2D.GraphicsPath)
