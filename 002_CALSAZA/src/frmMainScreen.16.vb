@@ -200,6 +200,7 @@ Partial Public Class frmMainScreen
     Private Sub cmd_ColdRoom_Click(sender As Object, e As EventArgs) Handles cmd_ColdRoom.Click
         ' Modal, so the main screen is blocked until the cold-room window closes.
         frm_ColdRoomScreen.ShowDialog()
+        frm_ColdRoomScreen.Dispose()
     End Sub
 
     Private Sub PrintPreviewDialog1_Load(sender As Object, e As EventArgs) Handles PrintPreviewDialog1.Load

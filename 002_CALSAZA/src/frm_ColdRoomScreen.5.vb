@@ -584,8 +584,8 @@ Partial Public Class frm_ColdRoomScreen
         'Save parameters
         Call salvavalori()
 
-        ' Values are saved before Dispose so the main screen keeps the last inputs.
-        Dispose()
+        ' Values are saved before Dispose so the main screen keeps the last inputs. The caller
+        ' disposes the form once ShowDialog has returned (Mono ends the modal loop on a disposed form).
 
     End Sub
 
