@@ -478,7 +478,7 @@ Public Class frm_OilCoolerScreen
                             ' Rounded up to one decimal, so 12.34 becomes 12.4. A positive result
                             ' picks the first suggestion; otherwise the second is built from
                             ' DecreaseTinWater, rounded down, so 12.37 becomes 12.3.
-                            Dim RoundedWinFLow As Double = (Math.Ceiling(.RaffreddatoriOlio.OilCooler_Water(WOilselindex).IncreaseTinWater(gbCoolingCapacity / nOilCooler, gbTambient, gbTo_Oil, ToutOil, gbOilM_OilCooler / nOilCooler, gbConfigWaterOilCooler, 0) * 10)) / 10
+                            Dim RoundedWinFLow As Double = (Math.Ceiling(.RaffreddatoriOlio.OilCooler_Water(WOilselindex).IncreaseTinWater(gbCoolingCapacity / nOilCooler, gbTambient, gbTo_Oil, ToutOil, gbOilM_OilCooler / nOilCooler, .RaffreddatoriOlio.OilCooler_Water(WOilselindex).WaterFlow(gbConfigWaterOilCooler), gbConfigWaterOilCooler) * 10)) / 10
                             If RoundedWinFLow > 0 Then
                                 suggerimento = .gbDizionario.Desc2(302) & "(min " & .gbUM(5).CustomUMs(RoundedWinFLow) & "°C)"
                             Else
@@ -606,7 +606,7 @@ Public Class frm_OilCoolerScreen
                         ElseIf Risultato = -1 Then
                             n = True
                             stringa = .gbDizionario.Desc2(293)
-                            Dim RoundedWinFLow As Double = (Math.Ceiling(.RaffreddatoriOlio.OilCooler_Water(WOilselindex).IncreaseTinWater(gbCoolingCapacity / nOilCooler, gbTambient, gbTo_Oil, ToutOil, gbOilM_OilCooler / nOilCooler, gbConfigWaterOilCooler, 0) * 10)) / 10
+                            Dim RoundedWinFLow As Double = (Math.Ceiling(.RaffreddatoriOlio.OilCooler_Water(WOilselindex).IncreaseTinWater(gbCoolingCapacity / nOilCooler, gbTambient, gbTo_Oil, ToutOil, gbOilM_OilCooler / nOilCooler, .RaffreddatoriOlio.OilCooler_Water(WOilselindex).WaterFlow(gbConfigWaterOilCooler), gbConfigWaterOilCooler) * 10)) / 10
                             If RoundedWinFLow > 0 Then
                                 suggerimento = .gbDizionario.Desc2(302) & "(min " & .gbUM(5).CustomUMs(RoundedWinFLow) & "°C)"
                             Else
