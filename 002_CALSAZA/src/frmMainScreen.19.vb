@@ -220,6 +220,9 @@ Partial Public Class frmMainScreen
     ''' Later openings keep the families and the chosen one, and only reload it.
     ''' </summary>
     Private Sub CreateAirUnitFamily()
+        ' The units are subcritical: no cycle selector (a TK family, or none at start-up, leaves it otherwise).
+        lbl_SkTk.Visible = False : box_SkTk.Visible = False
+        box_SkTk.SelectedIndex = 0
         If box_FamilyUnits.Items.Count > 0 Then
             box_FamilyUnits_SelectedIndexChanged(box_FamilyUnits, EventArgs.Empty)
             Exit Sub
@@ -247,7 +250,7 @@ Partial Public Class frmMainScreen
                 box_Refrigerant.Items.Add(.ValueRef(r))
             Next
         End With
-        If box_Refrigerant.Items.Contains(oldRef) Then box_Refrigerant.SelectedItem = oldRef Else box_Refrigerant.SelectedIndex = 0
+        If oldRef IsNot Nothing AndAlso box_Refrigerant.Items.Contains(oldRef) Then box_Refrigerant.SelectedItem = oldRef Else box_Refrigerant.SelectedIndex = 0
     End Sub
 #End Region
 
