@@ -1188,7 +1188,7 @@ Public Class Compressor
 
         FRtio = f / 50 - 1
         t0 = LibreriaRefrigerante.T_D(xRef, p0 * 100000) - 273.15
-        If xType = "SK" Then tc = LibreriaRefrigerante.T_D(xRef, Pc * 100000) - 273.15
+        tc = LibreriaRefrigerante.T_D(xRef, Pc * 100000) - 273.15
 
 
         If f > 0 Then
@@ -1214,7 +1214,7 @@ Public Class Compressor
 
         FRtio = f / 50 - 1
         t0 = LibreriaRefrigerante.T_D(xRef, p0 * 100000) - 273.15
-        If xType = "SK" Then tc = LibreriaRefrigerante.T_D(xRef, Pc * 100000) - 273.15
+        tc = LibreriaRefrigerante.T_D(xRef, Pc * 100000) - 273.15
 
         If f > 0 Then
             If xType = "SK" Then
@@ -1240,7 +1240,7 @@ Public Class Compressor
         Dim FRtio As Double
         FRtio = f / xMotors.Item(xNMotor).NomF - 1
         t0 = LibreriaRefrigerante.T_D(xRef, p0 * 100000) - 273.15
-        If xType = "SK" Then tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
+        tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
         If xType = "SK" Then
             Inom = xfCurr(0) + xfCurr(1) * FRtio + xfCurr(2) * t0 + xfCurr(3) * tc + xfCurr(4) * FRtio * t0 + xfCurr(5) * t0 * tc + xfCurr(6) * FRtio * tc + xfCurr(7) * FRtio * FRtio + xfCurr(8) * t0 * t0 + xfCurr(9) * tc * tc
         Else
@@ -1264,7 +1264,7 @@ Public Class Compressor
         Dim StepRatio As Double
 
         t0 = LibreriaRefrigerante.T_D(xRef, p0 * 100000) - 273.15
-        If xType = "SK" Then tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
+        tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
         StepRatio = (CapStep - 100) / 100
 
         Select Case CapStep
@@ -1300,7 +1300,7 @@ Public Class Compressor
         Dim Qomega As Double
         Dim StepRatio As Double
         t0 = LibreriaRefrigerante.T_D(xRef, p0 * 100000) - 273.15
-        If xType = "SK" Then tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
+        tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
         StepRatio = (CapStep - 100) / 100
 
 
@@ -1336,7 +1336,7 @@ Public Class Compressor
         Dim Pomega As Double
         Dim StepRatio As Double
         t0 = LibreriaRefrigerante.T_D(xRef, p0 * 100000) - 273.15
-        If xType = "SK" Then tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
+        tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
         StepRatio = (CapStep - 100) / 100
         If xType = "SK" Then
             Pomega = xRSHP(0) + xRSHP(1) * StepRatio + xRSHP(2) * t0 + xRSHP(3) * tc + xRSHP(4) * StepRatio * t0 + xRSHP(5) * t0 * tc + xRSHP(6) * StepRatio * tc + xRSHP(7) * StepRatio * StepRatio + xRSHP(8) * t0 * t0 + xRSHP(9) * tc * tc
@@ -1354,7 +1354,7 @@ Public Class Compressor
         Dim Qomega As Double
         Dim StepRatio As Double
         t0 = LibreriaRefrigerante.T_D(xRef, p0 * 100000) - 273.15
-        If xType = "SK" Then tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
+        tc = LibreriaRefrigerante.T_D(xRef, pc * 100000) - 273.15
         StepRatio = (CapStep - 100) / 100
         If xType = "SK" Then
             Qomega = xRSHQ(0) + xRSHQ(1) * StepRatio + xRSHQ(2) * t0 + xRSHQ(3) * tc + xRSHQ(4) * StepRatio * t0 + xRSHQ(5) * t0 * tc + xRSHQ(6) * StepRatio * tc + xRSHQ(7) * StepRatio * StepRatio + xRSHQ(8) * t0 * t0 + xRSHQ(9) * tc * tc
