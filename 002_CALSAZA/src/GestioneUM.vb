@@ -16,7 +16,7 @@ Module GestioneUM
                 'String contente i percorsi Drive
                 Call RecuperaUMCustom(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments) & "\PRIBEVIO-CO2", gbUM)
 
-                ' 28 labels, indices 0 to 27, each taken from a UM by list position, so gbUM needs
+                ' 30 labels, indices 0 to 29 (one per row of the performance table), each taken from a UM by list position, so gbUM needs
                 ' at least 16 entries. Each label is the unit current now and does not follow
                 ' later Index changes.
                 ReDim gbUnità(29)

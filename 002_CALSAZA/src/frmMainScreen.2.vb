@@ -56,9 +56,6 @@ Partial Public Class frmMainScreen
     Public gbCustomerLines() As String = {"", "", ""}
     Dim stampaPI As Boolean = False
     Dim U_Precision(13) As Integer
-    ''' <summary>
-    ''' Declared without a type, so the three elements are Object.
-    ''' </summary>
     Public contaCompName As Integer = 1
     Public isRSH As Boolean = False
     Public gbIsCertASERCOM As Boolean = False
