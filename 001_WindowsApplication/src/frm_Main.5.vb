@@ -1518,7 +1518,7 @@ Partial Public Class frm_Main
             If frm_print.ck_printSeas.Checked AndAlso IndexPage > 2 Then 'solo seasonal
                 IndexPage += 1
             Else
-                If IndexPage = 1 Then
+                If IndexPage <= 2 Then
                     TotPage -= 1
                 End If
             End If
