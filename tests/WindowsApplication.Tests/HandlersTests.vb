@@ -3,13 +3,6 @@ Imports System.IO
 ' frm_Main's own handlers, on the form that the chooser opens (booster layout) with the shipped data.
 Public Class HandlersTests
 
-    Private Shared Function Principale() As frm_Main
-        Dim chooser = WindowsApplication.My.MyProject.Forms.frm_Main_Prev
-        chooser.Show()
-        chooser.cmd_1MT_B.PerformClick()
-        Return WindowsApplication.My.MyProject.Forms.frm_Main
-    End Function
-
     <Fact>
     Public Sub Calculate_FillsCycleAndResultsOfBothLevels()
         Dim f = Principale()

@@ -5,10 +5,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub Report_FollowsThePrintChoices()
-        Dim chooser = WindowsApplication.My.MyProject.Forms.frm_Main_Prev
-        chooser.Show()
-        chooser.cmd_1MT_B.PerformClick()
-        Dim f = WindowsApplication.My.MyProject.Forms.frm_Main
+        Dim f = Principale()
         f.cmd_Calc.PerformClick()
 
         Dim scelta = WindowsApplication.My.MyProject.Forms.frm_print
