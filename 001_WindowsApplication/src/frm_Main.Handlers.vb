@@ -376,14 +376,19 @@ Partial Public Class frm_Main
         ' Fires for both buttons and while the form is built: only the checked one, once loaded.
         If Not Procedi OrElse Not CType(sender, RadioButton).Checked Then Exit Sub
 
+        ' On a change of mode the two inputs change quantity, so they start from a value of the new
+        ' one (a gas cooler pressure read as a condensing temperature is above the critical point).
+        Dim cambio As Boolean = (gBox_GCooler.Text = "Condenser") <> isSK
         If isSK Then
             gBox_GCooler.Text = "Condenser"
             lbl_pHD.Text = "Condensing Temperature [" & gbUM(5).Unità & "]:"
             lbl_THD.Text = "Subcooling [" & gbUM(6).Unità & "]:"
+            If cambio Then ud_pHD.Value = gbUM(5).CustomUM(25) : ud_THD.Value = ud_scCond.Value
         Else
             gBox_GCooler.Text = "Gas Cooler"
             lbl_pHD.Text = "Pressure [" & gbUM(7).Unità & "]:"
             lbl_THD.Text = "Outlet Temperature [" & gbUM(5).Unità & "]:"
+            If cambio Then ud_pHD.Value = gbUM(7).CustomUM(89) : ud_THD.Value = gbUM(5).CustomUM(33)
         End If
         ' In seasonal mode the first row holds the maximum pressure (opt_Calc_CheckedChanged).
         If opt_Calc_4.Checked Then lbl_pHD.Text = "Max Pressure [" & gbUM(7).Unità & "]:"
