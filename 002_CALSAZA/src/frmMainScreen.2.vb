@@ -157,7 +157,7 @@ Partial Public Class frmMainScreen
             ' becomes 12.5).
             For i = 0 To gbUnitàCondensantiAria.ListaSelezione.Count - 1
                 .Rows.Add()
-                .Rows(i).HeaderCell.Value = gbUnitàCondensantiAria.ListaSelezione.ResaUnità(i)
+                .Rows(i).HeaderCell.Value = gbUnitàCondensantiAria.ListaSelezione.NomeUnità(i)
                 ' Column 0 repeats the unit label of gbUM(0) on every row, so the 40-pixel column
                 ' only ever shows that label.
                 AddItem(Table, gbUM(0).Unità, 0, i)
