@@ -8,7 +8,9 @@ case "${1:-}" in
   *) echo "usage: bash run.sh 001|002 [file]"; exit 2 ;;
 esac
 shift
+args=()
+for a in "$@"; do [ -e "$a" ] && a=$(realpath "$a"); args+=("$a"); done
 dotnet build "$proj" -nologo -v q || exit 1
 bash ./layout.sh "$proj/bin/Debug/net48" || exit 1
 x=""; [ -z "${DISPLAY:-}" ] && x="xvfb-run -a"
-cd "$proj/bin/Debug/net48" && MONO_IOMAP=all exec $x mono "$exe" "$@"
+cd "$proj/bin/Debug/net48" && MONO_IOMAP=all exec $x mono "$exe" "${args[@]}"
