@@ -330,6 +330,8 @@ Partial Public Class frmMainScreen
                 PrintPreviewDialog1.Document = PrintDocument1
                 ' Previewing renders PrintDocument1, which raises BeginPrint and resets the page
                 ' counters.
+                ' Mono's PrintDialog leaves a printing controller on the document, which its preview would print through
+                PrintPreviewDialog1.Document.PrintController = New Drawing.Printing.StandardPrintController
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If
@@ -342,6 +344,8 @@ Partial Public Class frmMainScreen
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 PrintPreviewDialog1.Document = PrintDocument1
+                ' Mono's PrintDialog leaves a printing controller on the document, which its preview would print through
+                PrintPreviewDialog1.Document.PrintController = New Drawing.Printing.StandardPrintController
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If

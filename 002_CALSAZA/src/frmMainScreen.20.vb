@@ -57,6 +57,8 @@ Partial Public Class frmMainScreen
         PrintDialog1.Document = PrintDocument2
         If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             PrintPreviewDialog1.Document = PrintDocument2
+            ' Mono's PrintDialog leaves a printing controller on the document, which its preview would print through
+            PrintPreviewDialog1.Document.PrintController = New Drawing.Printing.StandardPrintController
             PrintPreviewDialog1.ShowDialog()
         End If
 

@@ -728,6 +728,8 @@ Public Class frm_OilCoolerScreen
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 PrintPreviewDialog1.Document = PrintDocument1
+                ' Mono's PrintDialog leaves a printing controller on the document, which its preview would print through
+                PrintPreviewDialog1.Document.PrintController = New Drawing.Printing.StandardPrintController
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If

@@ -182,6 +182,8 @@ Public Class frm_OilSepScreen
             Dim result As DialogResult = PrintDialog1.ShowDialog()
             If (result = DialogResult.OK) Then
                 PrintPreviewDialog1.Document = PrintDocument1
+                ' Mono's PrintDialog leaves a printing controller on the document, which its preview would print through
+                PrintPreviewDialog1.Document.PrintController = New Drawing.Printing.StandardPrintController
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If
