@@ -38,6 +38,8 @@ Partial Public Class Cycle
                 If xConfig(3) AndAlso xE.isAC AndAlso Not xEcoConfig AndAlso Not xEjector Then CaricoAC(p, CompTK)
                 CalcMassFlow(p, CompTK, CompSK)
                 CompletaPortate(p)
+                ' MT1 takes the flash gas and the booster discharge first: none left for its evaporators
+                If Not xConfig(5) AndAlso p(id(p, "6")).m < 0 Then Throw New Exception("MT compressors are too small for the system")
 
                 If Not frm_Main.isSeasonalCalc Then
                     ' levels whose flow is imposed by the cycle: the compressors follow it, and the

@@ -19,6 +19,19 @@ Public Class HandlersTests
     End Sub
 
     <Fact>
+    Public Sub Calculate_SecondMediumTemperatureLevel_EveryLevelPositive_TotIsTheirSum()
+        Dim f = Principale()
+        ' check calculation: MT1 (two TK 2-4) takes the flash gas of both MT levels and the booster discharge
+        f.opt_Calc_1.Checked = True : f.ud_1MT_FS1.Value = 2 : f.ck_2MT.Checked = True : f.ud_2MT_t0.Value = -5D
+        f.cmd_Calc.PerformClick()
+        Dim q = f.tblResult.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CDbl(r.Cells(1).Value))
+        Dim livelli = {"First Medium Temperature", "Second Medium Temperature", "Low Temperature (Booster)"}
+        Assert.All(livelli, Sub(l) Assert.True(q(l) > 0, l))
+        Assert.InRange(q("TOT") - livelli.Sum(Function(l) q(l)), -0.01, 0.01)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub LoadProfile_LinearEnablesItsInputs_ConstantDisablesThem()
         Dim f = Principale()
         Dim campi = {f.ud_NomLoadAmbTempMT2, f.ud_minLoadAmbTempMT2, f.Ud_minLoadFractionMT2}
