@@ -477,6 +477,7 @@ Partial Public Class frm_Main
                     GestioneOutput(Ciclo, WPs)
                     tabC.SelectedTab = tabOutput
                     AggiornaInput(Ciclo)
+                    GestisciPuntoSelezione()
                     AcquisisciEnvelopePerStampa()
                 Else
                     HideTabPage(tabC, "tabOutput")
@@ -504,6 +505,7 @@ Partial Public Class frm_Main
                     tabC.SelectedTab = tabOutput
                     AggiornaInput(CicliSel(0))
                     gbSel = 1
+                    GestisciPuntoSelezione()
                     AcquisisciEnvelopePerStampa()
                 ElseIf EsitoSel2 = -1 Then
                     GestioneHeatRecovery(mystring, WPs, 0)
@@ -514,6 +516,7 @@ Partial Public Class frm_Main
                     tabC.SelectedTab = tabOutput
                     AggiornaInput(CicliSel(1))
                     gbSel = 2
+                    GestisciPuntoSelezione()
                     AcquisisciEnvelopePerStampa()
                 Else
                     HideTabPage(tabC, "tabSelection")
