@@ -398,6 +398,21 @@ Partial Public Class frm_Main
         pBox_System.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' A new compressor model in a level: the envelope and the power supplies follow it, as in the
+    ''' layout handlers.
+    ''' </summary>
+    Private Sub box_CN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_1MT_CN1.SelectedIndexChanged, box_1MT_CN2.SelectedIndexChanged,
+        box_2MT_CN1.SelectedIndexChanged, box_2MT_CN2.SelectedIndexChanged, box_3MT_CN1.SelectedIndexChanged, box_3MT_CN2.SelectedIndexChanged,
+        box_B_CN1.SelectedIndexChanged, box_B_CN2.SelectedIndexChanged, box_E_CN1.SelectedIndexChanged, box_E_CN2.SelectedIndexChanged
+        ' During Load the lists are filled before the supply list.
+        If Not Procedi Then Exit Sub
+        CalcolaEstremiGrafico()
+        GestisciAppEnvelope(pBox_AppEnvelope)
+        pBox_AppEnvelope.Refresh()
+        PopolaMotori()
+    End Sub
+
 #End Region
 
 #Region "Charts"
