@@ -399,6 +399,26 @@ Partial Public Class frm_Main
     End Sub
 
     ''' <summary>
+    ''' Without the flash gas tank the form takes the layout of the chooser's "Standard Transcritical
+    ''' Cycle": no intermediate pressure, no FGB/Eco choice (box_FGas at FGB) and no level fed by the
+    ''' receiver (MT2, MT3, booster). Ticked again, the tank's inputs come back. The level and
+    ''' box_FGas handlers lay out the rest and redraw the plant, the envelope and the supply list.
+    ''' </summary>
+    Private Sub ck_FGas_CheckedChanged(sender As Object, e As EventArgs) Handles ck_FGas.CheckedChanged
+        If Not ck_FGas.Checked Then
+            ck_2MT.Checked = False
+            ck_3MT.Checked = False
+            ck_B.Checked = False
+        End If
+        For Each ctl As Control In {lbl_pMD, ud_pMD, box_FGas, ck_2MT, ck_3MT, ck_B}
+            ctl.Enabled = ck_FGas.Checked
+        Next
+        ' During Load InitConfig sets box_FGas next.
+        If Not Procedi Then Exit Sub
+        If ck_FGas.Checked OrElse box_FGas.SelectedIndex = 0 Then box_FGas_SelectedIndexChanged(box_FGas, e) Else box_FGas.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
     ''' A new compressor model in a level: the envelope and the power supplies follow it, as in the
     ''' layout handlers.
     ''' </summary>

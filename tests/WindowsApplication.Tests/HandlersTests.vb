@@ -73,4 +73,20 @@ Public Class HandlersTests
         b.Close()
     End Sub
 
+    <Fact>
+    Public Sub FlashGasTank_Unticked_CalculatesTheCycleWithoutTank_TickedGivesItsInputsBack()
+        Dim f = Principale()
+        f.opt_Calc_1.Checked = True
+        f.ck_FGas.Checked = False
+        f.cmd_Calc.PerformClick()
+        ' single stage: only the MT level, fed straight from the gas cooler
+        Dim livelli = f.tblResult.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToList
+        Assert.Equal({"First Medium Temperature", "TOT"}, livelli)
+        Assert.True(CDbl(f.tblResult.Rows(1).Cells(1).Value) > 0)
+        Assert.False(f.ud_pMD.Enabled OrElse f.box_FGas.Enabled OrElse f.ck_B.Enabled)
+        f.ck_FGas.Checked = True
+        Assert.True(f.ud_pMD.Enabled AndAlso f.box_FGas.Enabled AndAlso f.ck_B.Enabled)
+        f.Close()
+    End Sub
+
 End Class
