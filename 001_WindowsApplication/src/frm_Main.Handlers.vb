@@ -396,6 +396,22 @@ Partial Public Class frm_Main
         GestisciPuntoSelezione()
         pBox_AppEnvelope.Refresh()
         pBox_System.Refresh()
+        ' The suggested gas cooler pressure holds only in transcritical mode.
+        ck_suggestP_CheckedChanged(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' "Suggest Gas Cooler Pressure": while it is ticked (transcritical mode) ud_pHD holds the
+    ''' optimum pressure after Liao for the MT evaporating temperature and the gas cooler outlet
+    ''' temperature, follows them and is not edited by hand; unticked, it is the user's input again.
+    ''' </summary>
+    Private Sub ck_suggestP_CheckedChanged(sender As Object, e As EventArgs) Handles ck_suggestP.CheckedChanged, ud_THD.ValueChanged, ud_1MT_t0.ValueChanged
+        ' While the form is built the units are not read yet.
+        If Not Procedi Then Exit Sub
+        ud_pHD.Enabled = Not ck_suggestP.Checked OrElse isSK
+        If ud_pHD.Enabled Then Exit Sub
+        Dim pOpt As Double = gbUM(7).CustomUM(pOptLiao(gbUM(5).ReverseCustomUM(ud_1MT_t0.Value), gbUM(5).ReverseCustomUM(ud_THD.Value)))
+        ud_pHD.Value = Math.Min(Math.Max(pOpt, ud_pHD.Minimum), ud_pHD.Maximum)
     End Sub
 
     ''' <summary>

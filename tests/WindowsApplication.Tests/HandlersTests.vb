@@ -89,4 +89,20 @@ Public Class HandlersTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub SuggestGasCoolerPressure_OptimumFollowsTheOutletTemperature_UntickedIsEditable()
+        Dim f = Principale()
+        f.ud_1MT_t0.Value = -10D
+        f.ud_THD.Value = 35D
+        f.ck_suggestP.Checked = True
+        ' Liao at -10 °C and 35 °C: 89.6 bar, 30 °C: 74.9 bar
+        Assert.InRange(f.ud_pHD.Value, 89.5D, 89.7D)
+        Assert.False(f.ud_pHD.Enabled)
+        f.ud_THD.Value = 30D
+        Assert.InRange(f.ud_pHD.Value, 74.8D, 75D)
+        f.ck_suggestP.Checked = False
+        Assert.True(f.ud_pHD.Enabled)
+        f.Close()
+    End Sub
+
 End Class
