@@ -83,6 +83,9 @@ Partial Public Class Cycle
     ''' Chooses the compressor model, counts and frequencies of each level so that MT(i).Qtarget,
     ''' Boost.Qtarget and (A/C) Eco.QAC are covered at FreqTarget (-1 maximum capacity, 0 maximum
     ''' efficiency), advancing Barra. -1 on success, else 1-3 (MT level), 4 (LT) or 5 (Eco).
+    ''' At maximum capacity ReDefineCycle fits the chosen model's counts and frequency to the target
+    ''' (up to its maximum frequency); at maximum efficiency the counts stay and the selection loops
+    ''' keep the variable speed units at the nominal frequency.
     ''' </summary>
     Public Function Selection(ByRef p As List(Of WorkingPoint), ByRef CompTK As List(Of Compressor), ByRef CompSK As List(Of Compressor), ByRef Barra As ProgressBar) As Integer
         Try
@@ -102,7 +105,7 @@ Partial Public Class Cycle
         If Not xConfig(4) Then
             ' single stage: the whole flow crosses the evaporator
             esito = ReDefineCycleForSelection(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1", Barra)
-            If esito = -1 Then ReDefineCycle(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1")
+            If esito = -1 AndAlso xFreqTarget <> 0 Then ReDefineCycle(p, CompTK, CDbl(MassFlowTarget(p(id(p, "4")).H, p(id(p, "7")).H, "1")), "1")
             Return esito
         End If
 
@@ -115,7 +118,7 @@ Partial Public Class Cycle
             mB = CDbl(MassFlowTarget(p(id(p, "LT3")).H, p(id(p, "LT4")).H, "B"))
             esito = ReDefineCycleForSelection(p, CompSK, mB, "B", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompSK, mB, "B")
+            If xFreqTarget <> 0 Then ReDefineCycle(p, CompSK, mB, "B")
             CalcoloLT(p, CompSK)
             mB = p(id(p, "LT1")).m
         End If
@@ -124,13 +127,13 @@ Partial Public Class Cycle
             m2 = CDbl(MassFlowTarget(p(id(p, "MT2.3")).H, p(id(p, "MT2.4")).H, "2"))
             esito = ReDefineCycleForSelection(p, CompTK, m2, "2", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompTK, m2, "2")
+            If xFreqTarget <> 0 Then ReDefineCycle(p, CompTK, m2, "2")
         End If
         If xConfig(1) Then
             m3 = CDbl(MassFlowTarget(p(id(p, "MT3.3")).H, p(id(p, "MT3.4")).H, "3"))
             esito = ReDefineCycleForSelection(p, CompTK, m3, "3", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompTK, m3, "3")
+            If xFreqTarget <> 0 Then ReDefineCycle(p, CompTK, m3, "3")
         End If
 
         ' MT1 level: suction flow and suction state from the targets
@@ -166,11 +169,11 @@ Partial Public Class Cycle
             ' A/C evaporator on the receiver: the candidates are kept in a list (Sequenza)
             esito = ReDefineCycleForSelectionAC(p, CompTK, m1, "1", New List(Of Sequenza), Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompTK, m1, "1")
+            If xFreqTarget <> 0 Then ReDefineCycle(p, CompTK, m1, "1")
         Else
             esito = ReDefineCycleForSelection(p, CompTK, m1, "1", Barra)
             If esito <> -1 Then Return esito
-            ReDefineCycle(p, CompTK, m1, "1")
+            If xFreqTarget <> 0 Then ReDefineCycle(p, CompTK, m1, "1")
         End If
 
         ' parallel compressors: the flash gas of the whole flow (+ the A/C evaporator)
