@@ -429,7 +429,8 @@ Partial Public Class frm_Main
         For Each ctl As Control In {lbl_pMD, ud_pMD, box_FGas, ck_2MT, ck_3MT, ck_B}
             ctl.Enabled = ck_FGas.Checked
         Next
-        ' During Load InitConfig sets box_FGas next.
+        ' During Load InitConfig sets box_FGas next. Otherwise the layout of box_FGas (FGB without the
+        ' tank) runs, through the index change or here when the index stays.
         If Not Procedi Then Exit Sub
         If ck_FGas.Checked OrElse box_FGas.SelectedIndex = 0 Then box_FGas_SelectedIndexChanged(box_FGas, e) Else box_FGas.SelectedIndex = 0
     End Sub
