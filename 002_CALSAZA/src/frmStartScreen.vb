@@ -51,7 +51,7 @@ Public Class frmStartScreen
     End Sub
 
     Private Sub frmStartScreen_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        If My.Application.openedByFile And DBisRight Then frmMainScreen.Show()
+        If My.Application.openedByFile And DBisRight Then frmMainScreen.Show() : Me.Hide()
     End Sub
 
     Private Sub cmd_Start_Click(sender As Object, e As EventArgs) Handles cmd_Start.Click, box_Family.DoubleClick
