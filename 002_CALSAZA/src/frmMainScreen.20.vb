@@ -72,8 +72,8 @@ Partial Public Class frmMainScreen
 
     ''' <summary>
     ''' Rows 2 to 6: checking ck_Cn shows row n (taking row 1's compressor if none is chosen) and
-    ''' scrolls ck_C(n+1) into view; unchecking hides it and unchecks the rows below, so the active
-    ''' rows are always 1..contaCompName. Then supplies, envelope and performance follow.
+    ''' scrolls ck_C(n+1) into view; unchecking hides it, unchecks the rows below and scrolls back to
+    ''' row 1, so the active rows are always 1..contaCompName. Then supplies, envelope and performance follow.
     ''' </summary>
     Private Sub ck_C_CheckedChanged(sender As Object, e As EventArgs) Handles ck_C2.CheckedChanged, ck_C3.CheckedChanged, ck_C4.CheckedChanged, ck_C5.CheckedChanged, ck_C6.CheckedChanged
         Dim ck As CheckBox = CType(sender, CheckBox)
@@ -98,6 +98,7 @@ Partial Public Class frmMainScreen
             If n < 6 Then CType(Panel2.Controls("ck_C" & (n + 1)), CheckBox).Checked = False
             gbStart = avvio
             contaCompName = n - 1
+            Panel2.AutoScrollPosition = New Point(0, 0)
         End If
 
         If box_Comp_1.SelectedIndex < 0 OrElse box.SelectedIndex < 0 AndAlso ck.Checked Then Exit Sub
