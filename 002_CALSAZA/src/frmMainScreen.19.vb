@@ -222,6 +222,8 @@ Partial Public Class frmMainScreen
     Private Sub CreateAirUnitFamily()
         ' The units are subcritical: no cycle selector (a TK family, or none at start-up, leaves it otherwise).
         lbl_SkTk.Visible = False : box_SkTk.Visible = False
+        ' The fan speed (filled by popolaFanSpeed) and the declarations of all refrigerants belong to this mode.
+        box_fanSpeed.Visible = True : lbl_fanSpeed.Visible = True : cmd_PrintAllEcoDesignDec.Visible = True
         box_SkTk.SelectedIndex = 0
         If box_FamilyUnits.Items.Count > 0 Then
             box_FamilyUnits_SelectedIndexChanged(box_FamilyUnits, EventArgs.Empty)

@@ -270,6 +270,7 @@ Partial Public Class frmMainScreen
                 'fan speed
                 box_fanSpeed.Visible = False
                 lbl_fanSpeed.Visible = False
+                cmd_PrintAllEcoDesignDec.Visible = False
 
                 ' blockLoop becomes True if any slot up to contaCompName has eco at index 1. Slots
                 ' with ModelDef 155 to 157 never set it, because their eco box is not read.
@@ -514,6 +515,8 @@ Partial Public Class frmMainScreen
                         ' Ambient temperature is converted to internal units, passed to CalcTc and
                         ' converted back for display.
                         ud_Tc.Value = gbUM(5).CustomUM(gbUnitàCondensantiAria.CalcTc(box_Unit.SelectedIndex, gbUM(5).ReverseCustomUM(ud_Ta.Value), -1))
+                        ' Started on this family, the unit's compressor was picked while gbConsenso was still False: the envelope is drawn here.
+                        CalcolaEstremiGrafico() : GestisciAppEnvelope(pBox_AppEnvelope) : GestisciPuntoSelezione(0) : pBox_AppEnvelope.Refresh()
 
                     Else
                         gbAppTrue = False
