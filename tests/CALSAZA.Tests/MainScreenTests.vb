@@ -1,10 +1,11 @@
-' Jobs of the main screen on the shipped data: the language menu and the technical-data window of a compressor.
+' Jobs of the main screen on the shipped data: the language menu, the technical-data window of a compressor,
+' the air-unit mode and the Info window.
 Public Class MainScreenTests
 
-    Private Shared Function Principale() As frmMainScreen
+    Private Shared Function Principale(Optional famiglia As String = Nothing) As frmMainScreen
         Dim start = CALSAZA.My.MyProject.Forms.frmStartScreen
         start.Show()
-        start.box_Family.SelectedIndex = 0
+        start.box_Family.SelectedIndex = If(famiglia Is Nothing, 0, start.box_Family.FindStringExact(famiglia))
         start.cmd_Start.PerformClick()
         Return CALSAZA.My.MyProject.Forms.frmMainScreen
     End Function
@@ -36,6 +37,30 @@ Public Class MainScreenTests
         f.cmd_info_1.PerformClick()
         Assert.True(righe > 5)
         Assert.Equal(f.box_Comp_1.Text, nome)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AirUnitMode_ShowsFanSpeedAndPrintAllAndDrawsTheEnvelope()
+        LibreriaGrafica.gbMinX = 0 : LibreriaGrafica.gbMaxX = 0 ' the envelope limits of a program just started
+        Dim f = Principale("Air cooled condensing units")
+        Assert.True(f.gbIsAirCondUnit)
+        Assert.True(f.box_fanSpeed.Visible AndAlso f.lbl_fanSpeed.Visible AndAlso f.cmd_PrintAllEcoDesignDec.Visible)
+        Assert.True(LibreriaGrafica.gbMaxX > LibreriaGrafica.gbMinX)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub InfoMenu_OpensTheAboutWindow()
+        Dim f = Principale()
+        Dim about = CALSAZA.My.MyProject.Forms.frmAbout
+        Dim logo As Object = Nothing
+        AddHandler about.Shown, Sub()
+                                    logo = about.pBox_Logo.Image
+                                    about.Close()
+                                End Sub
+        f.mInfo.PerformClick()
+        Assert.NotNull(logo)
         f.Close()
     End Sub
 
