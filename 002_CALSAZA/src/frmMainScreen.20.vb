@@ -71,7 +71,7 @@ Partial Public Class frmMainScreen
 #Region "Righe compressori e opzioni"
 
     ''' <summary>
-    ''' Rows 2 to 6: checking ck_Cn shows row n (taking row 1's compressor if none is chosen) and
+    ''' Rows 2 to 6: checking ck_Cn checks the rows above, shows row n (taking row 1's compressor if none is chosen) and
     ''' scrolls ck_C(n+1) into view; unchecking hides it, unchecks the rows below and scrolls back to
     ''' row 1, so the active rows are always 1..contaCompName. Then supplies, envelope and performance follow.
     ''' </summary>
@@ -85,8 +85,9 @@ Partial Public Class frmMainScreen
         Next
 
         If ck.Checked Then
-            contaCompName = n
             If box.SelectedIndex < 0 AndAlso box.Items.Count > 0 Then box.SelectedIndex = Math.Max(box_Comp_1.SelectedIndex, 0)
+            If n > 2 Then CType(Panel2.Controls("ck_C" & (n - 1)), CheckBox).Checked = True
+            contaCompName = n
             If n < 6 Then
                 Panel2.AutoScroll = True
                 Panel2.ScrollControlIntoView(Panel2.Controls("ck_C" & (n + 1)))

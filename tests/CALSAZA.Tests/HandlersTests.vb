@@ -52,6 +52,11 @@ Public Class HandlersTests
         f.ck_C2.Checked = False
         Assert.Equal(1, f.contaCompName)
         Assert.Equal(q1, frmMainScreen.Ciclo.PTotalComp.CoolingCapacity_FS, 3)
+        ' ticking row 4 takes the rows above with it
+        f.ck_C4.Checked = True
+        Assert.True(f.ck_C3.Checked AndAlso f.ck_C2.Checked)
+        Assert.Equal(4, frmMainScreen.Ciclo.CountSingleComp)
+        f.ck_C2.Checked = False
     End Sub
 
     <Fact>
