@@ -388,7 +388,7 @@ Partial Public Class frm_Main
             ud_P3.Value = ud_P3.Minimum
             p3 = gbUM(7).ReverseCustomUM(ud_P3.Value)
         Else
-            ud_P3.Value = gbUM(7).CustomUM(pOptLiao(gbUM(7).ReverseCustomUM(ud_1MT_t0.Value), t3 + tGC))
+            ud_P3.Value = gbUM(7).CustomUM(pOptLiao(gbUM(5).ReverseCustomUM(ud_1MT_t0.Value), t3 + tGC))
             p3 = gbUM(7).ReverseCustomUM(ud_P3.Value)
         End If
 
