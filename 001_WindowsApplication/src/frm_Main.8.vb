@@ -27,7 +27,7 @@ Partial Public Class frm_Main
             ' dot; the code below needs at least one file.
             For Each foundFile As String In My.Computer.FileSystem.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments) & "\PRIBEVIO-CO2\Weather Data\")
 
-                box_refCity.Items.Add(foundFile.Split("\").Last.Split(".")(0))
+                box_refCity.Items.Add(IO.Path.GetFileName(foundFile).Split(".")(0))
                 ' A hidden desktop.ini in the folder would show up as "desktop", so it is dropped
                 ' from the list.
                 If box_refCity.Items.Contains("desktop") Then

@@ -41,4 +41,16 @@ Public Class FrmMainCalcTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub Seasonal_CityBoxListsTheWeatherFiles()
+        Dim f = Principale()
+        f.sbloccato = True ' the seasonal mode behind the licence check
+        f.cmd_Seasonal.PerformClick()
+        Assert.Equal({"Milan", "Rome"}, f.box_refCity.Items.Cast(Of String).OrderBy(Function(c) c))
+        Assert.Equal("Milan", f.box_refCity.SelectedItem)
+        f.box_refCity.SelectedItem = "Rome"
+        Assert.Contains("Rome", f.lbl_weatherSource.Text)
+        f.Close()
+    End Sub
+
 End Class
