@@ -53,4 +53,18 @@ Public Class FrmMainCalcTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub Seasonal_YearlyEnergyShownFromKJ()
+        Dim f = Principale()
+        For r = 1 To 12 : f.tbl_seasYearResults.Rows(f.tbl_seasYearResults.Rows.Add("0")).HeaderCell.Value = "-" : Next
+        Dim priv = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(frm_Main).GetMethod("UMExport", priv).Invoke(f, {f.gbUM})
+        ' The yearly MT energy of the seasonal run, kJ (10 kW x 8760 h x 3600 s), in the slot after the 64 inputs
+        CType(GetType(frm_Main).GetField("gbTempUM", priv).GetValue(f), List(Of Double))(64) = 10 * 8760 * 3600
+        GetType(frm_Main).GetMethod("InitUMInput", priv).Invoke(f, {f.gbUM})
+        Assert.Equal("Refrigerating Energy MT [MWh]", f.tbl_seasYearResults.Rows(0).HeaderCell.Value)
+        Assert.Equal("88", f.tbl_seasYearResults(0, 0).Value.Trim) ' 87.6 MWh, shown without decimals
+        f.Close()
+    End Sub
+
 End Class
