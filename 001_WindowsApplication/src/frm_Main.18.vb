@@ -354,6 +354,7 @@ Partial Public Class frm_Main
         Me.tblHeatRecovery.RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.AutoSizeToAllHeaders
         Me.tblHeatRecovery.RowTemplate.ReadOnly = True
         Me.tblHeatRecovery.RowTemplate.Resizable = DataGridViewTriState.[False]
+        Me.tblHeatRecovery.ScrollBars = ScrollBars.Vertical
         Me.tblHeatRecovery.SelectionMode = DataGridViewSelectionMode.FullRowSelect
         Me.tblHeatRecovery.Size = New System.Drawing.Size(510, 145)
         Me.tblHeatRecovery.TabIndex = 11
