@@ -140,7 +140,7 @@ Partial Public Class frm_Main
             Using myWriter As New StreamWriter(saveFileDialog1.FileName, False)
                 myWriter.WriteLine("Seasonal Results" & vbTab & box_refCity.Text)
                 For Each r As DataGridViewRow In tbl_seasYearResults.Rows
-                    myWriter.WriteLine(String.Join(vbTab, r.Cells.Cast(Of DataGridViewCell).Select(Function(c) If(c.FormattedValue, "").ToString)))
+                    myWriter.WriteLine(r.HeaderCell.Value & vbTab & String.Join(vbTab, r.Cells.Cast(Of DataGridViewCell).Select(Function(c) If(c.FormattedValue, "").ToString)))
                 Next
                 For Each t As DataTable In tblSeasonal.Tables
                     If t.Rows.Count = 0 Then Continue For
@@ -148,7 +148,7 @@ Partial Public Class frm_Main
                     myWriter.WriteLine(t.TableName)
                     myWriter.WriteLine(String.Join(vbTab, t.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)))
                     For Each r As DataRow In t.Rows
-                        myWriter.WriteLine(String.Join(vbTab, r.ItemArray.Select(Function(x) x.ToString)))
+                        myWriter.WriteLine(String.Join(vbTab, r.ItemArray.Select(Function(x) x.ToString.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " "))))
                     Next
                 Next
             End Using
