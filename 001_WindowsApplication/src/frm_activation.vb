@@ -14,7 +14,6 @@ Public Class frm_activation
         End Try
         If txt_MachineCode.Text = "" Then
             lbl_info.Text = "The machine code of this computer cannot be read: the software cannot be activated here."
-            cmd_Activate.Enabled = False
         End If
     End Sub
 
