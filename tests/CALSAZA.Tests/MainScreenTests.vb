@@ -3,6 +3,7 @@
 Public Class MainScreenTests
 
     Private Shared Function Principale(Optional famiglia As String = Nothing) As frmMainScreen
+        CALSAZA.My.MyProject.Forms.frmMainScreen.Close() ' one left open by another test would keep its family
         Dim start = CALSAZA.My.MyProject.Forms.frmStartScreen
         start.Show()
         start.box_Family.SelectedIndex = If(famiglia Is Nothing, 0, start.box_Family.FindStringExact(famiglia))
