@@ -108,6 +108,8 @@ Public Class Compressor
                 PolyfCurr(i) = MyReader1.Item("tblCapCoef.currcon_C" & i + 1)
             Next
         End If
+        MyReader1.Close()
+        Cmd.Dispose()
 
     End Sub
 
@@ -543,7 +545,7 @@ Public Class Compressor
 
         ' The vertex list ends at the first entry whose x equals its y. LastRow is the last real
         ' vertex before it.
-        Do While ly(xStart) <> lx(xStart) AndAlso xStart < 8
+        Do While xStart < 8 AndAlso ly(xStart) <> lx(xStart)
             xStart = xStart + 1
         Loop
         LastRow = xStart - 1 'indica l'ultima riga di riferimento per la verifica limiti
