@@ -347,7 +347,7 @@ Partial Public Class Cycle
                             ' give 0.3. H8s equal to H5s divides by zero.
                             x4 = (H4 - H5s) / (H8s - H5s)
                             If xConfig(2) Then
-                                H1 = (mTOT * x4 * H9 + (mTOT * (1 - x4) - mTK_LT) * H7dot + mTK_LT * H2_LT) / mTOT
+                                H1 = (mTOT * x4 * H9 + (mTOT * (1 - x4) - mTK_LT) * H7dot + mTK_LT * H3_LT) / mTOT
                             Else
                                 ' Without LT, mTOT cancels out of the mix.
                                 H1 = x4 * H9 + (1 - x4) * H7dot
@@ -422,7 +422,8 @@ Partial Public Class Cycle
 
                                     p(id(p, "LT1")).m = MassFlow(p(id(p, "LT1")), p(id(p, "9")), p(id(p, "LT0")), CompSK, "B", p(id(p, "LT1")).H)
                                     mTK_LT = p(id(p, "LT1")).m
-                                    p(id(p, "LT2")).Calc("ph", pHP, CalcEnthalpyH2(p(id(p, "LT1")), xPLT))
+                                    H2_LT = CalcEnthalpyH2(p(id(p, "LT1")), xPLT)
+                                    p(id(p, "LT2")).Calc("ph", pHP, H2_LT)
                                     If (xB.isDOT) Then
                                         If (p(id(p, "LT2")).T > xB.DesuperheaterOT) Then
                                             p(id(p, "LT2'")).Calc("Tp", xB.DesuperheaterOT, pHP)
@@ -568,6 +569,7 @@ Partial Public Class Cycle
                                         H6 = H5med
                                     Else
                                         itH5med_old = H5s
+                                        Dim itmTOT_outer As Double = itmTOT_old
                                         ' Inner loop of at most 51 rounds with tolerance tol_H3.
                                         ' H3med, x4, H5med and mTOT are solved together because
                                         ' the booster term depends on H4_LT, which follows H5med.
@@ -599,6 +601,7 @@ Partial Public Class Cycle
                                             mTOT = (MT(0).Q / (H7 - H6) + Boost.Q / (H5_LT - H4_LT)) / (1 - x4) * 3600
                                             It_H3 = It_H3 + 1
                                         Loop
+                                        itmTOT_old = itmTOT_outer
                                     End If
                                 Else
                                     If Not xConfig(2) Then
@@ -707,6 +710,7 @@ Partial Public Class Cycle
                                     Else
                                         If it_NegativeEcoMaxMass = 1 Then
                                             itH5med_old = H5s
+                                            Dim itmTOT_outer As Double = itmTOT_old
                                             Do Until Abs(itH4_old - H4) < tol_H3 And Abs(itmTOT_old - mTOT) < tol_H3 And Abs(itH5med_old - H5med) < tol_H3 And Abs(itH3med_old - H3med) < tol_H3 Or It_H3 > 50
                                                 itH3med_old = H3med
                                                 itH4_old = H4
@@ -728,6 +732,7 @@ Partial Public Class Cycle
                                                 mTOT = (MT(0).Q / (H7 - H6) + Boost.Q / (H5_LT - H4_LT)) / (1 - x4) * 3600
                                                 It_H3 = It_H3 + 1
                                             Loop
+                                            itmTOT_old = itmTOT_outer
                                         Else
                                             H3med = H3 - mECO * (H8ECO - H8s) / mTOT
                                             H5 = H3med
@@ -786,6 +791,7 @@ Partial Public Class Cycle
                                             H6 = H5med
                                         Else
                                             itH5med_old = H5s
+                                            Dim itmTOT_outer As Double = itmTOT_old
                                             Do Until Abs(itH4_old - H4) < tol_H3 And Abs(itmTOT_old - mTOT) < tol_H3 And Abs(itH5med_old - H5med) < tol_H3 Or It_H3 > 50
                                                 itH4_old = H4
                                                 itH5med_old = H5med
@@ -804,6 +810,7 @@ Partial Public Class Cycle
                                                 mTOT = (MT(0).Q / (H7 - H6) + Boost.Q / (H5_LT - H4_LT)) / (1 - x4) * 3600
                                                 It_H3 = It_H3 + 1
                                             Loop
+                                            itmTOT_old = itmTOT_outer
                                         End If
                                     Else
                                         mTOT = (Eco.QAC * 1000 + B12 + A12 + A10 * B12) / (H8s * A10 - B10 - H3ECOmed + H8s) * 3600
@@ -873,6 +880,7 @@ Partial Public Class Cycle
                                         H6 = H5med
                                     Else
                                         itH5med_old = H5s
+                                        Dim itmTOT_outer As Double = itmTOT_old
                                         Do Until Abs(itmTOT_old - mTOT) < tol_H3 And Abs(itH5med_old - H5med) < tol_H3 Or It_H3 > 50
                                             itH5med_old = H5med
                                             itmTOT_old = mTOT
@@ -887,6 +895,7 @@ Partial Public Class Cycle
                                             mTOT = (MT(0).Q / (H7 - H6) + Boost.Q / (H5_LT - H4_LT)) / (1 - x4) * 3600
                                             It_H3 = It_H3 + 1
                                         Loop
+                                        itmTOT_old = itmTOT_outer
                                     End If
                                 Else
                                     mTOT = (A12 + B12 + A10 * B12) / (H8s * A10 - B10 - H3ECOmed + H8s) * 3600
