@@ -104,7 +104,7 @@ Partial Public Class Cycle
                             infoErrore &= "Warning: MT compressors discharge temperature > " & frm_Main.gbUM(5).CustomUM(Tmax_lim) & " " & frm_Main.gbUM(5).Unità
                             n_war += 1
                         End If
-                        If (wp1.T - wpSuc.T) / 2 > TOil_lim Then
+                        If (wp1.T + wpSuc.T) / 2 > TOil_lim Then
                             If n_war > 0 Then infoErrore &= vbCr
                             infoErrore &= "Warning: MT compressors oil temperature too high (> " & frm_Main.gbUM(5).CustomUM(TOil_lim) & " " & frm_Main.gbUM(5).Unità & ")!"
                             n_war += 1
@@ -122,7 +122,7 @@ Partial Public Class Cycle
                                 infoErrore &= "Warning: MT2 compressors discharge temperature > " & frm_Main.gbUM(5).CustomUM(Tmax_lim) & " " & frm_Main.gbUM(5).Unità
                                 n_war += 1
                             End If
-                            If (Wps(id(Wps, "MT2.2")).T - Wps(id(Wps, "MT2.1")).T) / 2 > TOil_lim Then
+                            If (Wps(id(Wps, "MT2.2")).T + Wps(id(Wps, "MT2.1")).T) / 2 > TOil_lim Then
                                 If n_war > 0 Then infoErrore &= vbCr
                                 infoErrore &= "Warning: MT2 compressors oil temperature too high (> " & frm_Main.gbUM(5).CustomUM(TOil_lim) & " " & frm_Main.gbUM(5).Unità & ")!"
                                 n_war += 1
