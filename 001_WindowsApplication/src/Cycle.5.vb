@@ -516,6 +516,7 @@ Partial Public Class Cycle
         For j = 0 To LimiteC
 
             'Define maximum step
+            CompMaxCapaFlex = 100
             If CompMaxCapaFlex > Eco.StepParz(j) Then CompMaxCapaFlex = Eco.StepParz(j)
 
             ' Sizing starts with one variable-capacity unit.
