@@ -433,6 +433,18 @@ Partial Public Class Cycle
             End If
         End If
 
+        For i = 0 To Comp1
+            If isIterative Then
+                fs(i) = Eco.FSinput(i)
+                cs(i) = Eco.VSinput(i)
+            Else
+                fs(i) = Eco.FS(i)
+                cs(i) = Eco.Capa(i)
+            End If
+
+            sumOfStep += fs(i) + cs(i)
+        Next
+
         fq(0) = maxFreq
         fq(1) = maxFreq
         ' Step capacity is scaled by both MotorFactor and StepFactorQ, unlike the frequency
