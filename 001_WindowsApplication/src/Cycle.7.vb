@@ -533,7 +533,7 @@ Partial Public Class Cycle
                         For i = 0 To C2index
                             outCap(i) = Boost.FS(i)
                             outFS(i) = Boost.VS(i)
-                            sommaFS = outCap(i) + outFS(i)
+                            sommaFS += outCap(i) + outFS(i)
                         Next
                     End If
                 End If
