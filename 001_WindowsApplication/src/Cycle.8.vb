@@ -331,8 +331,8 @@ Partial Public Class Cycle
 
 
         mMTTKtarget = MassFlow(p(id(p, "7'")), p(id(p, "3")), p(id(p, "0")), CompTK, "1", -1)
-        If Ejector Then mMTTKtarget = mMTTKtarget * (1 + xg4 * (1 + xEntrRatio) / (1 - xg4 - xg4 * xEntrRatio)) * (1 - xg4) * (1 + xEntrRatio)
         xg4 = p(id(p, "4")).Q
+        If Ejector Then mMTTKtarget = mMTTKtarget * (1 + xg4 * (1 + xEntrRatio) / (1 - xg4 - xg4 * xEntrRatio)) * (1 - xg4) * (1 + xEntrRatio)
         ' This is negative if the LT flow exceeds the compressor flow.
         mEtarget = mMTTKtarget - mLTtarget
         WP7linea = p(id(p, "7'"))
