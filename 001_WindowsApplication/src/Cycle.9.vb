@@ -222,7 +222,7 @@ Partial Public Class Cycle
                             p(id(p, "5")).Calc("ph", xpMD, pC)
 
                         ElseIf FGBOHConfig = 1 Then
-                            x4 = (hTH - p(id(p, "3'")).H) / (hTH - hDoldm - (p(id(p, "8s")).H - p(id(p, "8'")).H))
+                            x4 = (hTH - p(id(p, "3'")).H) / (hTH - hDoldm - (p(id(p, "8'")).H - p(id(p, "8s")).H))
                             p(id(p, "4")).Calc("pQ", xpMD, x4)
                             p(id(p, "3")).Calc("ph", xpHD, p(id(p, "4")).H)
 
