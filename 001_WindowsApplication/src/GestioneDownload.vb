@@ -2,14 +2,14 @@ Imports System.Net
 Imports System.Management
 Module GestioneDownload
     ''' <summary>
-    ''' Returns -1 when a different release was announced, 0 when the check failed, and 1 otherwise,
+    ''' Returns -1 when a newer release was announced, 0 when the check failed, and 1 otherwise,
     ''' including when the file does not start with "CO2".
     ''' </summary>
     Public Function CheckUpdate() As Integer
         Dim ris As Integer = 1
 
         Try
-            Dim client As New WebClient
+            Using client As New WebClient
             Dim proxyURL As New WebProxy()
 
             proxyURL = WebProxy.GetDefaultProxy()
@@ -27,17 +27,16 @@ Module GestioneDownload
 
             If fileLett(0) = "CO2" Then
                 If fileLett(1) = My.Application.Info.Version.Major Then
-                    ' Any differing minor number, higher or lower, is reported as a new version.
-                    If fileLett(2) <> My.Application.Info.Version.Minor Then
+                    If fileLett(2) > My.Application.Info.Version.Minor Then
                         MsgBox("New Version of this Software is now available!" & vbCr & vbCr & "You can download Welrevio - Carbon Dioxide v" & fileLett(1) & "." & fileLett(2) & " on our web site", vbInformation, "Welrevio Selection Software - CO2")
                         ris = -1
                     End If
-                Else
+                ElseIf fileLett(1) > My.Application.Info.Version.Major Then
                     MsgBox("New Version of this Software is now available!" & vbCr & vbCr & "You can download Welrevio - Carbon Dioxide v" & fileLett(1) & "." & fileLett(2) & " on our web site", vbInformation, "Welrevio Selection Software - CO2")
                     ris = -1
                 End If
             End If
-            client.Dispose()
+            End Using
         Catch ex As Exception
             MsgBox("Warning: Silent Check Update can't work." & vbCr & "Check your connection and then restart this program" & vbCr & "Some Firewall and Proxy Server could create problem to this function", MsgBoxStyle.Critical, "Welrevio Selection Software - CO2")
             ris = 0
