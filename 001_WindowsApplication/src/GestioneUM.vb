@@ -27,6 +27,7 @@ Module GestioneUM
         ' The Catch branch leaves fs at arr.Count, so it is reset here before being used as the
         ' line counter.
         fs = 0
+        Try
         Do Until fileStream.Peek < 0
             Dim UMRiga As String = fileStream.ReadLine
             Dim arrUMRiga() As String = UMRiga.Split("_")
@@ -34,7 +35,9 @@ Module GestioneUM
             UMLista(fs).Precision = arrUMRiga(1)
             fs = fs + 1
         Loop
+        Finally
         fileStream.Close()
+        End Try
 
     End Sub
     ''' <summary>
