@@ -83,6 +83,7 @@ Module LibreriaDatabase
         ' then reads them as 0. ORDER BY key gives a stable catalogue order.
         cmd = New OleDbCommand(SQL1, Cn)
         dr1 = cmd.ExecuteReader
+        Try
         Do While dr1.Read
             ' Rows whose name starts with "(" are skipped. Name must be non-null and non-empty, or
             ' taking its first character fails.
@@ -142,7 +143,9 @@ Module LibreriaDatabase
                 Next
             End If
         Loop
+        Finally
         dr1.Close()
+        End Try
         If CompData.Count > 0 Then
             createCompressorData = True
         Else
