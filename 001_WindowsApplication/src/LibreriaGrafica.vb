@@ -60,8 +60,8 @@ Module LibreriaGrafica
             cstart_rectangle.Width = cstart_rectangle.Width + cselected_rectangle.Width
         Next
 
-        If cstart_rectangle.Width > table.Width Then
-            cstart_rectangle.Width = table.Width - 1
+        If cstart_rectangle.Right > table.Right Then
+            cstart_rectangle.Width = table.Right - cstart_rectangle.X - 1
             cstart_rectangle.Height = cstart_rectangle.Height - 1
         Else
             cstart_rectangle.Width = (cstart_rectangle.Width) - 1
