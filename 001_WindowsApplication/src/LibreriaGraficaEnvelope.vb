@@ -129,7 +129,7 @@ Module LibreriaGraficaEnvelope
                 gbMinX = gbMinX - gbStepE
             Else
                 If gbMinX > 0 Then
-                    gbMinX = (CLng(gbMinX) \ CLng(gbStepE)) * gbStepE
+                    gbMinX = Math.Floor(gbMinX / gbStepE) * gbStepE
                 Else
                     gbMinX = (CLng(gbMinX) \ CLng(gbStepE) - 1) * gbStepE
                 End If
@@ -140,7 +140,7 @@ Module LibreriaGraficaEnvelope
                 gbMinY = gbMinY - gbStepC
             Else
                 If gbMinY > 0 Then
-                    gbMinY = (CLng(gbMinY) \ CLng(gbStepC)) * gbStepC
+                    gbMinY = Math.Floor(gbMinY / gbStepC) * gbStepC
                 Else
                     gbMinY = (CLng(gbMinY) \ CLng(gbStepC) - 1) * gbStepC
                 End If
