@@ -161,7 +161,11 @@ Module LibreriaGrafico
             For col = 1 To c2 - 1 Step 2
                 For riga = 0 To c1 - 1
                     frm_Main.ph_Chart.Series("Isotherms (" & (-50 + 10 * (col - 1)) & ")").Points(riga) = New DataVisualization.Charting.DataPoint(frm_Main.gbUM(17).CustomUM(frm_Main.tblIsotherms.Tables(0).Rows(riga)(col)), frm_Main.gbUM(7).CustomUM(frm_Main.tblIsotherms.Tables(0).Rows(riga)(0)))
-                    If frm_Main.tblIsotherms.Tables(0).Rows(riga)(0) = 150 Then frm_Main.ph_Chart.Series("Isotherms (" & (-50 + 10 * (col - 1)) & ")").Points(riga).Label = frm_Main.gbUM(5).CustomUM(-50 + 10 * (col - 1))
+                    If frm_Main.tblIsotherms.Tables(0).Rows(riga)(0) = 150 Then
+                        frm_Main.ph_Chart.Series("Isotherms (" & (-50 + 10 * (col - 1)) & ")").Points(riga).Label = frm_Main.gbUM(5).CustomUM(-50 + 10 * (col - 1))
+                        frm_Main.ph_Chart.Series("Isotherms (" & (-50 + 10 * (col - 1)) & ")").Points(riga).CustomProperties = "LabelStyle=Top"
+                        frm_Main.ph_Chart.Series("Isotherms (" & (-50 + 10 * (col - 1)) & ")").Points(riga).LabelForeColor = If(-50 + 10 * (col - 1) < 140, Color.OrangeRed, Color.Black)
+                    End If
                 Next
             Next
         Catch ex As Exception
@@ -259,7 +263,7 @@ Module LibreriaGrafico
                             W.CustomProperties = "LabelStyle=Left"
                         End If
                     Case "8s"
-                        If C.EcoConfig And C.Eco.isActive And (C.FGBOHConfig = 0 Or C.FGBOHConfig = 3 Or C.FGBOHConfig = 2) Then
+                        If C.EcoConfig AndAlso C.Eco.isActive AndAlso ((C.FGBOHConfig = 0 AndAlso Wps(ex_id(Wps, "E1")).m > 0) OrElse ((C.FGBOHConfig = 3 Or C.FGBOHConfig = 2) AndAlso C.Eco.isECOIHE())) Then
                             ' The marker stays but its label is cleared, leaving the name to the
                             ' combined "8=8s" label on "8".
                             W.Label = ""
