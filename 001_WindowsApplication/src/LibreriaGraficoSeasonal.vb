@@ -174,9 +174,8 @@ Module LibreriaGraficoSeasonal
 
         For i As Integer = 0 To Wps.Count - 1
             If Wps(i).IsVisible Then
-                ' Enthalpy is divided by 1000 and pressure is used as stored, with no unit
-                ' conversion.
-                newPointSer = New DataVisualization.Charting.DataPoint(Wps(i).H / 1000, Wps(i).p)
+                ' Enthalpy is divided by 1000, then both values are converted to the display units.
+                newPointSer = New DataVisualization.Charting.DataPoint(frm_Main.gbUM(17).CustomUM(Wps(i).H / 1000), frm_Main.gbUM(7).CustomUM(Wps(i).p))
                 newPointSer.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
                 newPointSer.MarkerColor = Color.SteelBlue
                 newPointSer.MarkerSize = 10
@@ -233,9 +232,9 @@ Module LibreriaGraficoSeasonal
                     Case "8s"
                         If frm_Main.Ciclo.EcoConfig Then
                             If frm_Main.Ciclo.Eco.isActive Then
-                                If frm_Main.Ciclo.FGBOHConfig = CondConfig.FGBOH_STANDARD Or
-                                   frm_Main.Ciclo.FGBOHConfig = CondConfig.FGBOH_INTEGRATED_HYBRID_NORMAL Or
-                                   frm_Main.Ciclo.FGBOHConfig = CondConfig.FGBOH_INTEGRATED_HYBRID_INVERTED Then
+                                If (frm_Main.Ciclo.FGBOHConfig = CondConfig.FGBOH_STANDARD AndAlso Wps(ex_id(Wps, "E1")).m > 0) Or
+                                   ((frm_Main.Ciclo.FGBOHConfig = CondConfig.FGBOH_INTEGRATED_HYBRID_NORMAL Or
+                                   frm_Main.Ciclo.FGBOHConfig = CondConfig.FGBOH_INTEGRATED_HYBRID_INVERTED) AndAlso frm_Main.Ciclo.Eco.isECOIHE) Then
                                     newPointSer.Label = ""
                                 End If
                             End If
