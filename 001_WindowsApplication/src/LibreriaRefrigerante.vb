@@ -229,7 +229,7 @@ Module LibreriaRefrigerante
             ' as any text it returns.
             Dim Output As New String(Chr(0), 500)
             Result = dll_library_info(Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 ' The text is returned without trimming.
@@ -245,7 +245,7 @@ Module LibreriaRefrigerante
             Dim Result As UShort
             Dim Output As New String(Chr(0), 500)
             Result = dll_library_version(Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -264,7 +264,7 @@ Module LibreriaRefrigerante
             ' name exactly as given.
             Data = Refrigerant
             Result = dll_fluid_file_author(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -281,7 +281,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_date(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -298,7 +298,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_gui_version(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -315,7 +315,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_data_source_eos(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -332,7 +332,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_data_source_trs(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -349,7 +349,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_data_version_eos(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -366,7 +366,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_data_version_trs(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -384,7 +384,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_fluid_name(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -401,7 +401,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_file_description(Data, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
@@ -424,7 +424,7 @@ Module LibreriaRefrigerante
             Dim Data As New String(Chr(0), 500)
             Data = Refrigerant
             Result = dll_fluid_equation_type(Data, PhID, PrpTp, Output)
-            If Result = -1 Then
+            If Result <> CUShort(0) Then
                 Return ResultToErrorStr(Result)
             Else
                 Return Output
