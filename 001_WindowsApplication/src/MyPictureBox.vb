@@ -18,11 +18,16 @@ Public Class MyPictureBox
     Dim BordoY As Double = 10
 
     ''' <summary>
-    ''' These are worked out once from the starting size and leave out the borders. After that, only
-    ''' ReScale changes them, and nothing here calls it when the control is resized.
+    ''' These are worked out from the starting size, with the borders. After that, ReScale changes
+    ''' them, and it is called again whenever the control is resized.
     ''' </summary>
-    Dim xScalarX As Double = Width / (xMaxX - xMinX)
-    Dim xScalarY As Double = Height / (xMinY - xMaxY)
+    Dim xScalarX As Double = Width / (xMaxX - xMinX + BordoX)
+    Dim xScalarY As Double = Height / (xMinY - xMaxY - BordoY)
+
+    Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
+        MyBase.OnResize(e)
+        Call ReScale()
+    End Sub
 
     ''' <summary>
     ''' Example: Width 530, X from 100 to 600, BordoX 30 gives 530/530 = 1 pixel per unit. Height
@@ -35,7 +40,7 @@ Public Class MyPictureBox
     End Sub
 
     ''' <summary>
-    ''' Any of the limit or border setters overwrites a value set here.
+    ''' Any of the limit or border setters, or a resize, overwrites a value set here.
     ''' </summary>
     Public Property ScalarX() As Double
         Get
