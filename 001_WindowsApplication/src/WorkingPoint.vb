@@ -198,7 +198,7 @@ Public Class WorkingPoint
                 ' Enthalpy is blended linearly by the quality x2. For example, x2 = 0.3 takes 70%
                 ' of the value at -xp and 30% of the value at xp.
                 xH = h_Tp(xRefrigerant, xT, -xp) * (1 - x2) + h_Tp(xRefrigerant, xT, xp) * x2
-                xS = s_Tp(xRefrigerant, xT, xp)
+                xS = s_Tp(xRefrigerant, xT, -xp) * (1 - x2) + s_Tp(xRefrigerant, xT, xp) * x2
                 xD = 1 / v_px(xRefrigerant, xp, x2)
                 xQ = x2
         End Select
