@@ -8,4 +8,10 @@ Public Class frmAbout
         'information about the software 
         Me.lbl_Version.Text = "Welrevio Selection Software - Carbon Dioxide (Version: " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & ")"
     End Sub
+
+    Private Sub frmAbout_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Dim img_Logo As Image = Me.pBox_Logo.Image
+        Me.pBox_Logo.Image = Nothing
+        If img_Logo IsNot Nothing Then img_Logo.Dispose()
+    End Sub
 End Class
