@@ -18,11 +18,12 @@ Public Class frmOption
             ' check if no choice for the selection has been made
             If (ck_OptionSelection_2.CheckState = CheckState.Unchecked And ck_OptionSelection_1.CheckState = CheckState.Unchecked) Then
                 MsgBox("Warning: No option selected, please check at least one of the box to perform the selection correctly.", MsgBoxStyle.Critical, "Welrevio Selection Software - CO2")
+                Exit Sub
             Else
                 .gbOptionSelect(0) = ck_OptionSelection_1.Checked
                 .gbOptionSelect(1) = ck_OptionSelection_2.Checked
                 ' Close runs only when a mode is checked. With neither box checked the form stays
-                ' open, but every value below is still written back to the main window.
+                ' open and no value below is written back to the main window.
                 Me.Close()
             End If
 
