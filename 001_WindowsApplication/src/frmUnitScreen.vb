@@ -135,7 +135,15 @@ Public Class frmUnitScreen
         Me.Close()
         Exit Sub
 eh:
+        CloseWriterQuietly(objWriter)
         MsgBox("UM.txt not found", vbCritical)
+    End Sub
+
+    Private Sub CloseWriterQuietly(w As StreamWriter)
+        Try
+            If w IsNot Nothing Then w.Close()
+        Catch
+        End Try
     End Sub
 
     Private Sub box_StandardSettings_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_StandardSettings.SelectedIndexChanged
