@@ -120,11 +120,11 @@ Partial Public Class frm_Main
                 Next
 
                 ' At or above the critical pressure there is no condensing temperature. Below it,
-                ' Tc is the saturation temperature at hTout and subcooling is Tc minus THD.
+                ' Tc is the saturation temperature at pHD and subcooling is Tc minus THD.
                 If .pHD >= LibreriaRefrigerante.p_crit(.Refrigerant) / 100000 Then
                     .TK_Application = True
                 Else
-                    .Tc = LibreriaRefrigerante.T_D(.Refrigerant, hTout * 100000) - 273.15
+                    .Tc = LibreriaRefrigerante.T_D(.Refrigerant, .pHD * 100000) - 273.15
                     .Subcooling = .Tc - .THD
                     .TK_Application = False
                 End If
