@@ -65,7 +65,7 @@ Partial Public Class frm_Main
             ud_pMax.Minimum = gbUM(7).CustomUM(gbTempMinUM(iCount))
             ud_pMax.DecimalPlaces = gbUM(7).Precision
             ud_pMax.Value = gbUM(7).CustomUM(gbTempUM(iCount))
-            lbl_pHD.Text = lbl_pHD.Text.Split("[")(0) & "[" & gbUM(7).Unità & "]:"
+            If opt_Calc_4.Checked Then lbl_pHD.Text = lbl_pHD.Text.Split("[")(0) & "[" & gbUM(7).Unità & "]:"
             iCount += 1
         End If
 
