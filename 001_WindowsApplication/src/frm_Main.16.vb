@@ -20,7 +20,7 @@ Partial Public Class frm_Main
         Try
             ' The flag is set only when a line of this file reads exactly "isCina". A missing or
             ' unreadable file leaves it False.
-            Dim objReader As New System.IO.StreamReader(System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonDocuments) & "\PRIBEVIO-CO2\Init_CALSAZA.txt")
+            Using objReader As New System.IO.StreamReader(System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonDocuments) & "\PRIBEVIO-CO2\Init_CALSAZA.txt")
             isCina = False
             Do While objReader.Peek() >= 0
                 Dim tmp As String = objReader.ReadLine
@@ -29,6 +29,7 @@ Partial Public Class frm_Main
                         isCina = True
                 End Select
             Loop
+            End Using
         Catch ex As Exception
             isCina = False
         End Try
