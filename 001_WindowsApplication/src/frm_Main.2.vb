@@ -287,6 +287,7 @@ Partial Public Class frm_Main
         Dim mystring As String
         Dim ckObbligatorio As String
         Dim Esito, EsitoSel1, EsitoSel2, Codice As Integer
+        Dim WpsMaxCap As New List(Of WorkingPoint)
 
         ' Impostazione tipo di calcolo
         isSeasonalCalc = False
@@ -417,8 +418,10 @@ Partial Public Class frm_Main
 
                             If gbOptionSelect(1) Then
                                 ' WPs is shared by both selections and is cleared before the
-                                ' second one runs. Afterwards it holds the working points of the
-                                ' last selection that ran.
+                                ' second one runs, after its points are kept in WpsMaxCap.
+                                ' Afterwards it holds the working points of the last selection
+                                ' that ran.
+                                WpsMaxCap.AddRange(WPs)
                                 WPs.Clear()
                                 ' Selezione ciclo massima efficienza
                                 CicliSel(1) = New Cycle
@@ -439,7 +442,7 @@ Partial Public Class frm_Main
 
                             ' Esito
                             If EsitoSel1 <> -1 AndAlso EsitoSel2 <> -1 Then
-                                If EsitoSel1 <> -1 Then
+                                If EsitoSel1 <> 1000 Then
                                     Codice = EsitoSel1
                                 Else
                                     Codice = EsitoSel2
@@ -497,6 +500,10 @@ Partial Public Class frm_Main
                     tabC.SelectedTab = tabSelection
 
                 ElseIf EsitoSel1 = -1 Then
+                    If gbOptionSelect(1) Then
+                        WPs.Clear()
+                        WPs.AddRange(WpsMaxCap)
+                    End If
                     GestioneHeatRecovery(mystring, WPs, 0)
                     HideTabPage(tabC, "tabSelection")
                     ShowTabPage(tabC, "tabOutput", -1)
