@@ -31,6 +31,7 @@ Partial Public Class frm_Main
             Dim i As Integer
             Dim Nomp As Integer = 1
             If ck_1MT_C2.Checked Then Nomp += 1
+            Dim limitFound As Boolean = False
             For i = 1 To Nomp
                 ' This finds box_1MT_CN1, and box_1MT_CN2 when ck_1MT_C2 is checked. Each must
                 ' exist in gBox_1MT and have a selection, since a SelectedIndex of -1 is outside
@@ -42,6 +43,7 @@ Partial Public Class frm_Main
                 ' is skipped and the Do loop ends after this pass.
                 If Comp1LT.LimitCk(pLim_Max, pHDcond, True) = False Then
                     isT0Done = True
+                    limitFound = False
                     Exit For
                 End If
                 'Evaporating temperature of EKVs could be reduced to ensure superheating higher than 5 K.
@@ -71,8 +73,8 @@ Partial Public Class frm_Main
 
                 num = -1
                 Capa1Tmin = -1
-                ' This is reset for each compressor, so after the For it tells only whether the
-                ' last compressor found a segment. That decides whether T1 and T2 are adjusted
+                ' This is reset for each compressor, so limitFound keeps whether any compressor
+                ' found a segment. That decides whether T1 and T2 are adjusted
                 ' below.
                 isT0Done = True
                 While ((Capa1Tmin <= 0) And (num < (numMax - 1)))
@@ -97,7 +99,9 @@ Partial Public Class frm_Main
                 ' MaxpLimApp starts at 0 and keeps the highest limit pressure over the
                 ' compressors.
                 MaxpLimApp = Math.Max(MaxpLimApp, pLim_App)
+                If isT0Done = False Then limitFound = True
             Next
+            isT0Done = Not limitFound
             If isT0Done = False Then
                 Dim T_1MT_Cond As Double = LibreriaRefrigerante.T_D(refr, MaxpLimApp * 100000) - 273.15 ''Temperatura pHD MT 1
                 ' Example: a saturation temperature of 30 with an approach of 3 and a subcooling
