@@ -28,6 +28,11 @@ Partial Public Class frm_Main
         ' The cycle is calculated before the heat recovery, output and input refresh below, which
         ' all read its results.
         calcOk = CicliSel(idx).Calc(WPs, Compressors, SK_Compressors, "")
+        If Not calcOk Then
+            HideTabPage(tabC, "tabOutput")
+            mPrint.Enabled = False
+            Exit Sub
+        End If
 
         GestioneHeatRecovery(head, WPs, 0)
 
@@ -204,7 +209,7 @@ Partial Public Class frm_Main
         End If
     End Sub
     Private Sub mPrint_Click(sender As System.Object, e As System.EventArgs) Handles mPrint.Click
-        On Error Resume Next
+        Try
         frm_print.ck_tdnTable.Visible = True
         frm_print.ck_IO.Visible = True
         frm_print.ck_Diagrams.Visible = True
@@ -246,6 +251,9 @@ Partial Public Class frm_Main
                 End If
             End If
         End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         frm_print.Dispose()
     End Sub
 
