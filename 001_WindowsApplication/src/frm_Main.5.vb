@@ -111,8 +111,12 @@ Partial Public Class frm_Main
         centerStringFormat.LineAlignment = StringAlignment.Center
         ' Both logos are loaded from the figures\logo folder under the startup path on every page.
         ' A missing file makes Image.FromFile throw.
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\logo_welrevio.emf"), Left + 70, 50, 157, 64)
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\Logo CO2 48x48 pixel.gif"), Left, 50, 64, 64)
+        Using imgLogo As Image = Image.FromFile(Application.StartupPath & "\figures\logo\logo_welrevio.emf")
+            e.Graphics.DrawImage(imgLogo, Left + 70, 50, 157, 64)
+        End Using
+        Using imgLogo As Image = Image.FromFile(Application.StartupPath & "\figures\logo\Logo CO2 48x48 pixel.gif")
+            e.Graphics.DrawImage(imgLogo, Left, 50, 64, 64)
+        End Using
 
         yPos = 134
         e.Graphics.DrawString(lbl_form_title.Text & " - " & DateTime.Today, fontTitleSmall, Brushes.SteelBlue, Right, yPos, centerStringFormat)
@@ -1094,19 +1098,23 @@ Partial Public Class frm_Main
 
                             Dim pos As Integer = 0
                             Dim count As Integer = 140
+                            Dim minPos As Integer = 0
 
                             Dim nLines = 1
                             If count < txtsplitted(i).Length Then
                                 While pos + count < txtsplitted(i).Length
-                                    pos = pos + count
+                                    Dim cut As Integer = pos + count
+                                    pos = cut
                                     ' Walks back from the cut to the nearest space so words are
-                                    ' not split. The inserted newline is followed by a four-space
+                                    ' not split, unless the line has no space, where it cuts hard. The inserted newline is followed by a four-space
                                     ' indent, and nLines counts the added lines so yPos moves past
                                     ' all of them.
-                                    While txtsplitted(i).Substring(pos, 1) <> " "
+                                    While pos > minPos AndAlso txtsplitted(i).Substring(pos, 1) <> " "
                                         pos = pos - 1
                                     End While
+                                    If pos = minPos Then pos = cut - 1
                                     txtsplitted(i) = txtsplitted(i).Insert(pos + 1, System.Environment.NewLine & "    ")
+                                    minPos = pos + System.Environment.NewLine.Length + 4
                                     nLines += 1
                                 End While
                             End If
@@ -1120,15 +1128,19 @@ Partial Public Class frm_Main
 
                             Dim pos As Integer = 0
                             Dim count As Integer = 60
+                            Dim minPos As Integer = 0
 
                             Dim nLines = 1
                             If count < txtsplitted(i).Length Then
                                 While pos + count < txtsplitted(i).Length
-                                    pos = pos + count
-                                    While txtsplitted(i).Substring(pos, 1) <> " "
+                                    Dim cut As Integer = pos + count
+                                    pos = cut
+                                    While pos > minPos AndAlso txtsplitted(i).Substring(pos, 1) <> " "
                                         pos = pos - 1
                                     End While
+                                    If pos = minPos Then pos = cut - 1
                                     txtsplitted(i) = txtsplitted(i).Insert(pos + 1, System.Environment.NewLine & "    ")
+                                    minPos = pos + System.Environment.NewLine.Length + 4
                                     nLines += 1
                                 End While
                             End If
@@ -1385,14 +1397,18 @@ Partial Public Class frm_Main
                 yPos = yPos + yInterSection
 
 
-                e.Graphics.DrawLine(New Pen(Color.Red, 3), MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                Using legendPen As New Pen(Color.Red, 3)
+                    e.Graphics.DrawLine(legendPen, MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                End Using
                 yPos = yPos + yInterSection
 
                 If CicloStampato.Config(4) Then
                     yPos = yPos + yInterval
                     e.Graphics.DrawString("Intermediate Pressure: " & gbUM(7).CustomUM(CicloStampato.pMD) & " " & gbUM(7).Unità, fontSmallFont, Brushes.Black, MarginX + MarginPressure * 2, yPos)
                     yPos = yPos + yInterSection
-                    e.Graphics.DrawLine(New Pen(Color.Gold, 3), MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    Using legendPen As New Pen(Color.Gold, 3)
+                        e.Graphics.DrawLine(legendPen, MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    End Using
                     yPos = yPos + yInterSection
                 End If
 
@@ -1402,7 +1418,9 @@ Partial Public Class frm_Main
                     ' is divided by 100000 before unit conversion.
                     e.Graphics.DrawString("MT Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", CicloStampato.MT(0).t0 + 273.15) / 100000) & " " & gbUM(7).Unità, fontSmallFont, Brushes.Black, MarginX + MarginPressure * 2, yPos)
                     yPos = yPos + yInterSection
-                    e.Graphics.DrawLine(New Pen(Color.LightBlue, 3), MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    Using legendPen As New Pen(Color.LightBlue, 3)
+                        e.Graphics.DrawLine(legendPen, MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    End Using
                     yPos = yPos + yInterSection
                 End If
 
@@ -1410,7 +1428,9 @@ Partial Public Class frm_Main
                     yPos = yPos + yInterval
                     e.Graphics.DrawString("LT Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", CicloStampato.Boost.t0 + 273.15) / 100000) & " " & gbUM(7).Unità, fontSmallFont, Brushes.Black, MarginX + MarginPressure * 2, yPos)
                     yPos = yPos + yInterSection
-                    e.Graphics.DrawLine(New Pen(Color.SteelBlue, 3), MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    Using legendPen As New Pen(Color.SteelBlue, 3)
+                        e.Graphics.DrawLine(legendPen, MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    End Using
                     yPos = yPos + yInterSection
                 End If
 
@@ -1418,7 +1438,9 @@ Partial Public Class frm_Main
                     yPos = yPos + yInterval
                     e.Graphics.DrawString("MT2 Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", CicloStampato.MT(1).t0 + 273.15) / 100000) & " " & gbUM(7).Unità, fontSmallFont, Brushes.Black, MarginX + MarginPressure * 2, yPos)
                     yPos = yPos + yInterSection
-                    e.Graphics.DrawLine(New Pen(Color.OliveDrab, 3), MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    Using legendPen As New Pen(Color.OliveDrab, 3)
+                        e.Graphics.DrawLine(legendPen, MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    End Using
                     yPos = yPos + yInterSection
                 End If
 
@@ -1426,7 +1448,9 @@ Partial Public Class frm_Main
                     yPos = yPos + yInterval
                     e.Graphics.DrawString("MT3 Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", CicloStampato.MT(2).t0 + 273.15) / 100000) & " " & gbUM(7).Unità, fontSmallFont, Brushes.Black, MarginX + MarginPressure * 2, yPos)
                     yPos = yPos + yInterSection
-                    e.Graphics.DrawLine(New Pen(Color.Purple, 3), MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    Using legendPen As New Pen(Color.Purple, 3)
+                        e.Graphics.DrawLine(legendPen, MarginX + MarginPressure, yPos, MarginX + CInt(MarginPressure * 1.5), yPos)
+                    End Using
                     yPos = yPos + yInterSection
                 End If
 
@@ -1531,6 +1555,7 @@ Partial Public Class frm_Main
         If frm_print.ck_printSeas.Checked Then
             If IndexPage = 4 Then
 
+                s = ""
                 If CicloStampatoSeas.Config(4) Then
                     If CicloStampatoSeas.Config(2) Then
                         s = "Booster + "
@@ -1545,7 +1570,7 @@ Partial Public Class frm_Main
                         nCycles += 1
                         twoMT = True
                     ElseIf CicloStampatoSeas.Config(3) Then
-                        s = s & "Eco + FGB"
+                        s = s & "Parallel compression"
                         If CicloStampatoSeas.Eco.isAC = True Then
                             s = s & " + A/C"
                         End If
@@ -2274,6 +2299,9 @@ Partial Public Class frm_Main
         IndexPage += 1
 
         fontSmallestFont.Dispose() : fontSmallFont.Dispose() : fontTitle.Dispose() : fontTitleSmall.Dispose() : myPen.Dispose() : centerStringFormat.Dispose()
+        fontSmallBold.Dispose() : fontFirstPageTitle.Dispose() : fontFirstPagePar.Dispose() : fontSmallAndBold.Dispose() : fontTicks.Dispose() : centerStringFormat2.Dispose()
+        myPen1.Dispose() : myPen2.Dispose() : myPen3.Dispose() : myPen4.Dispose() : myPen5.Dispose() : myPen6.Dispose() : myPen7.Dispose() : myPen8.Dispose() : myPen9.Dispose()
+        myPen10.Dispose() : myPen12.Dispose() : myPen13.Dispose() : myPen14.Dispose() : myPen15.Dispose() : myPen16.Dispose() : myPen17.Dispose() : myPen18.Dispose()
 
     End Sub
 
