@@ -465,7 +465,7 @@ Partial Public Class frm_Main
         'disegna immagine e linee
         e.Graphics.DrawImage(ImgSystem, 0, 0, width, height)
         currentHeight = height
-        e.Graphics.DrawLine(New Pen(Color.LightGray, 1), 0, currentHeight, width, currentHeight)
+        e.Graphics.DrawLine(Pens.LightGray, 0, currentHeight, width, currentHeight)
 
         'disegna pressioni
 
@@ -485,13 +485,17 @@ Partial Public Class frm_Main
         End If
 
         currentHeight = currentHeight + spaceRow
-        e.Graphics.DrawLine(New Pen(Color.Red, 3), Offset, currentHeight, Offset * 2, currentHeight)
+        Using penLinea As New Pen(Color.Red, 3)
+            e.Graphics.DrawLine(penLinea, Offset, currentHeight, Offset * 2, currentHeight)
+        End Using
 
         If ck_FGas.Checked = True Then
             currentHeight = currentHeight + spaceRow
             e.Graphics.DrawString("Intermediate Pressure: " & ud_pMD.Value & " " & gbUM(7).Unità, FontTesto, Brushes.Black, Offset * 3, currentHeight)
             currentHeight = currentHeight + spaceRow
-            e.Graphics.DrawLine(New Pen(Color.Gold, 3), Offset, currentHeight, Offset * 2, currentHeight)
+            Using penLinea As New Pen(Color.Gold, 3)
+                e.Graphics.DrawLine(penLinea, Offset, currentHeight, Offset * 2, currentHeight)
+            End Using
         End If
 
         ' The critical layout has no MT pressure row.
@@ -500,7 +504,9 @@ Partial Public Class frm_Main
             e.Graphics.DrawString("MT Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_1MT_t0.Value) + 273.15) / 100000) & " " & gbUM(7).Unità, FontTesto, Brushes.Black, Offset * 3, currentHeight)
 
             currentHeight = currentHeight + spaceRow
-            e.Graphics.DrawLine(New Pen(Color.LightBlue, 3), Offset, currentHeight, Offset * 2, currentHeight)
+            Using penLinea As New Pen(Color.LightBlue, 3)
+                e.Graphics.DrawLine(penLinea, Offset, currentHeight, Offset * 2, currentHeight)
+            End Using
 
         End If
 
@@ -509,7 +515,9 @@ Partial Public Class frm_Main
             e.Graphics.DrawString("LT Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_B_t0.Value) + 273.15) / 100000) & " " & gbUM(7).Unità, FontTesto, Brushes.Black, Offset * 3, currentHeight)
 
             currentHeight = currentHeight + spaceRow
-            e.Graphics.DrawLine(New Pen(Color.SteelBlue, 3), Offset, currentHeight, Offset * 2, currentHeight)
+            Using penLinea As New Pen(Color.SteelBlue, 3)
+                e.Graphics.DrawLine(penLinea, Offset, currentHeight, Offset * 2, currentHeight)
+            End Using
 
         End If
 
@@ -518,7 +526,9 @@ Partial Public Class frm_Main
             e.Graphics.DrawString("MT2 Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_2MT_t0.Value) + 273.15) / 100000) & " " & gbUM(7).Unità, FontTesto, Brushes.Black, Offset * 3, currentHeight)
 
             currentHeight = currentHeight + spaceRow
-            e.Graphics.DrawLine(New Pen(Color.OliveDrab, 3), Offset, currentHeight, Offset * 2, currentHeight)
+            Using penLinea As New Pen(Color.OliveDrab, 3)
+                e.Graphics.DrawLine(penLinea, Offset, currentHeight, Offset * 2, currentHeight)
+            End Using
 
         End If
 
@@ -527,13 +537,16 @@ Partial Public Class frm_Main
             e.Graphics.DrawString("MT3 Pressure: " & gbUM(7).CustomUM(LibreriaRefrigerante.p_D("R744", gbUM(5).ReverseCustomUM(ud_3MT_t0.Value) + 273.15) / 100000) & " " & gbUM(7).Unità, FontTesto, Brushes.Black, Offset * 3, currentHeight)
 
             currentHeight = currentHeight + spaceRow
-            e.Graphics.DrawLine(New Pen(Color.Purple, 3), Offset, currentHeight, Offset * 2, currentHeight)
+            Using penLinea As New Pen(Color.Purple, 3)
+                e.Graphics.DrawLine(penLinea, Offset, currentHeight, Offset * 2, currentHeight)
+            End Using
 
         End If
 
         With pBox_System
             e.Graphics.DrawRectangle(System.Drawing.Pens.LightGray, .ClientRectangle.X, .ClientRectangle.Y, .Width - 1, .Height - 1)
         End With
+        FontTesto.Dispose()
     End Sub
 
 #End Region
@@ -613,6 +626,16 @@ Partial Public Class frm_Main
 
     End Sub
 
+    Private FontGrassettoTabella As Font
+
+    Private Function FontGrassetto(base As Font) As Font
+        If FontGrassettoTabella Is Nothing OrElse FontGrassettoTabella.Name <> base.Name OrElse FontGrassettoTabella.Size <> base.Size OrElse FontGrassettoTabella.Unit <> base.Unit Then
+            If FontGrassettoTabella IsNot Nothing Then FontGrassettoTabella.Dispose()
+            FontGrassettoTabella = New Font(base, FontStyle.Bold)
+        End If
+        Return FontGrassettoTabella
+    End Function
+
     ''' <summary>
     ''' A row with text in column 0 and columns 1 to 4 empty is drawn as a section title. It gets
     ''' bold text on a white band across the whole grid width, with a steel blue underline.
@@ -624,7 +647,7 @@ Partial Public Class frm_Main
                                 String.IsNullOrEmpty(tblSystem.Rows(e.RowIndex).Cells(3).Value) And
                                 String.IsNullOrEmpty(tblSystem.Rows(e.RowIndex).Cells(4).Value) Then
             If e.ColumnIndex = 0 Then
-                Dim gridFont As New Font(e.CellStyle.Font, FontStyle.Bold)
+                Dim gridFont As Font = FontGrassetto(e.CellStyle.Font)
                 e.Graphics.FillRectangle(Brushes.White, e.CellBounds.X, e.CellBounds.Y, tblSystem.Width, e.CellBounds.Height - 1)
                 e.Graphics.DrawString(e.Value.ToString, gridFont, Brushes.Black, e.CellBounds.X + 2, e.CellBounds.Y + 3, StringFormat.GenericDefault)
                 e.Graphics.DrawLine(Pens.SteelBlue, e.CellBounds.X, e.CellBounds.Y + e.CellBounds.Height - 1, e.CellBounds.X + tblSystem.Width, e.CellBounds.Y + e.CellBounds.Height - 1)
@@ -633,7 +656,7 @@ Partial Public Class frm_Main
             ' shows.
             e.Handled = True
         ElseIf e.RowIndex = 0 Then
-            e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+            e.CellStyle.Font = FontGrassetto(e.CellStyle.Font)
         End If
     End Sub
 
