@@ -250,6 +250,11 @@ Partial Public Class frm_Main
                     ' info and point lists keep one entry per step at matching indexes.
                     cicloSeas = New Cycle()
                     WP = New List(Of WorkingPoint)
+                    CkL = ""
+                    qHR(0) = 0
+                    qHR(1) = 0
+                    H_crit1 = 0
+                    H_crit2 = 0
                 End If
 
                 listaCicli.Add(New Cycle())
