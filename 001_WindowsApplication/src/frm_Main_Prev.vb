@@ -47,7 +47,9 @@ Public Class frm_Main_Prev
         ' file or Image.FromFile throws.
         BNName = "CO2" + BNName.ToString.Substring(3)
 
+        Dim oldLogo As Image = System_Logo
         System_Logo = Image.FromFile(Application.StartupPath + "\figures\CO2\" + BNName + ".emf")
+        If oldLogo IsNot Nothing Then oldLogo.Dispose()
         ' Assigning System_Logo alone does not repaint. Refresh runs pBox_System_Prev_Paint right
         ' away so the new schematic appears.
         pBox_System_Prev.Refresh()
@@ -58,7 +60,9 @@ Public Class frm_Main_Prev
 
 
         ' Restores the default picture shown whenever no layout button is hovered or focused.
+        Dim oldLogo As Image = System_Logo
         System_Logo = Image.FromFile(Application.StartupPath + "\figures\CO2\TK.png")
+        If oldLogo IsNot Nothing Then oldLogo.Dispose()
         pBox_System_Prev.Refresh()
 
 
