@@ -7,9 +7,8 @@ Public Class frm_ZoomHP
 
     Private Sub cmd_Print_Click(sender As Object, e As EventArgs) Handles cmd_PrintZoom.Click
 
-        ' Any failing statement is skipped, so the dialog chain stops quietly and
-        ' frm_print.Dispose below still runs.
-        On Error Resume Next                   'Dalla funzione Print_Diagrams
+        ' A failure is reported, and frm_print.Dispose below still runs.
+        Try
 
         'Creo il form dpe chiedere se stampa tutto o solo una parte, o...
         frm_print.ck_tdnTable.Visible = False
@@ -33,6 +32,9 @@ Public Class frm_ZoomHP
         End If
         ' Disposing the default instance means the next use creates a fresh form with all options
         ' visible again.
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         frm_print.Dispose()
     End Sub
 
@@ -75,8 +77,12 @@ Public Class frm_ZoomHP
         drawFormat.LineAlignment = StringAlignment.Center        'allinemamento del drawing paragrafo
         ' Images are loaded from the executable folder; a missing file raises an exception in the
         ' page handler.
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath + "\figures\logo\logo_welrevio.emf"), printXStart + 70, 50, 157, 64)
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath + "\figures\logo\Logo CO2 48x48 pixel.gif"), printXStart, 50, 64, 64)
+        Using logoWelrevio As Image = Image.FromFile(Application.StartupPath + "\figures\logo\logo_welrevio.emf")
+            e.Graphics.DrawImage(logoWelrevio, printXStart + 70, 50, 157, 64)
+        End Using
+        Using logoCO2 As Image = Image.FromFile(Application.StartupPath + "\figures\logo\Logo CO2 48x48 pixel.gif")
+            e.Graphics.DrawImage(logoCO2, printXStart, 50, 64, 64)
+        End Using
         ' Starts the title below the logos, which span y 50 to 114.
         y = 80 + riga + 40
 
