@@ -20,7 +20,7 @@ Module goldenSection
             Else
                 maxX = Upper
             End If
-        Loop Until Abs(Lower - Upper) <= toll
+        Loop Until Upper - Lower <= toll
 
         Return (Upper + Lower) / 2
     End Function
