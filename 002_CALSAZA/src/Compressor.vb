@@ -1866,7 +1866,7 @@ Public Class Compressor
                         x = TestLim(te_comp, tc, lEcox_Maroon(j), lEcox_Maroon(j + 1), lEcoy_Maroon(j), lEcoy_Maroon(j + 1))
                     Case 100
                         If frmMainScreen.Compressori.ModelDef = 158 Then
-                            x = TestLim(te_comp, tc, lx_Inj(j), lx_Inj(j + 1), ly_Inj(j), ly_Inj(j + 1))
+                            x = TestLim(te_comp, tc, lEcox_Inj(j), lEcox_Inj(j + 1), lEcoy_Inj(j), lEcoy_Inj(j + 1))
                         Else
                             x = 1
                         End If
@@ -2057,6 +2057,9 @@ Public Class Compressor
             'Simulazione VFD: f viene ignorato
             f = -1
         End If
+        If f > 0 Then
+            P = PowerInput(p0, pc) * FrequencyFactorP(p0, pc, f) / 1000
+        End If
         Current = OLDCurrent(P, f)
         If Current > xMRA(xNMotor) Then
             CurrentCk = False
@@ -2202,7 +2205,7 @@ Public Class Compressor
         ' From here on a missing f means the motor's nominal frequency, so the f < NomF test below
         ' is false for the default.
         If f = -1 Then f = xMotors.Item(nMotore).NomF
-        If frmMainScreen.Famiglie(frmMainScreen.gbFamigliaSelezionata, "index").key = 157 And frmMainScreen.Famiglie(frmMainScreen.gbFamigliaSelezionata, "index").key = 156 And frmMainScreen.Famiglie(frmMainScreen.gbFamigliaSelezionata, "index").key = 155 Then
+        If frmMainScreen.Famiglie(frmMainScreen.gbFamigliaSelezionata, "index").key = 157 OrElse frmMainScreen.Famiglie(frmMainScreen.gbFamigliaSelezionata, "index").key = 156 OrElse frmMainScreen.Famiglie(frmMainScreen.gbFamigliaSelezionata, "index").key = 155 Then
             'cerco rif_max_cur_tot = max_cur_tot per le softstarter a 20°C
             FFC = frmMainScreen.Compressori(n_comp, "index").CName.ToString()
             Select Case FFC
