@@ -103,9 +103,9 @@ Public Class Condenser
             ' Branches on the sign of the cubic discriminant. When it is negative, the Tc argument
             ' is returned unchanged.
             If xp > 0 Then
-                xt1 = -xB2 / 2 + (xp ^ 0.5) ^ (1 / 3)
-                xt2 = -xB2 / 2 - (xp ^ 0.5) ^ (1 / 3)
-                xNewTc = xt1 + xt2
+                xt1 = -xR / 2 + xp ^ 0.5
+                xt2 = -xR / 2 - xp ^ 0.5
+                xNewTc = Math.Sign(xt1) * Math.Abs(xt1) ^ (1 / 3) + Math.Sign(xt2) * Math.Abs(xt2) ^ (1 / 3) - xB2 / 3
             ElseIf xp = 0 Then
                 xr1 = -2 * (xR / 2) ^ (1 / 3)
                 xr2 = (xR / 2) ^ (1 / 3)
@@ -127,9 +127,9 @@ Public Class Condenser
             xR = xD / xA3 - xB2 * xC1 / 3 + 2 * xB2 ^ 3 / (27 * xA3 ^ 3)
             xp = xR ^ 2 / 4 + xQ ^ 3 / 27
             If xp > 0 Then
-                xt1 = -xB2 / 2 + (xp ^ 0.5) ^ (1 / 3)
-                xt2 = -xB2 / 2 - (xp ^ 0.5) ^ (1 / 3)
-                xNewTc = xt1 + xt2
+                xt1 = -xR / 2 + xp ^ 0.5
+                xt2 = -xR / 2 - xp ^ 0.5
+                xNewTc = Math.Sign(xt1) * Math.Abs(xt1) ^ (1 / 3) + Math.Sign(xt2) * Math.Abs(xt2) ^ (1 / 3) - xB2 / 3
             ElseIf xp = 0 Then
                 xr1 = -2 * (xR / 2) ^ (1 / 3)
                 xr2 = (xR / 2) ^ (1 / 3)
@@ -200,8 +200,8 @@ Public Class ListaCondensatori
     '
     Public Function CreateList(ByVal Refrigerant As String) As Integer
         Dim myConnection As OleDb.OleDbConnection
-        Dim myCommand As OleDb.OleDbCommand
-        Dim myReader As OleDb.OleDbDataReader
+        Dim myCommand As OleDb.OleDbCommand = Nothing
+        Dim myReader As OleDb.OleDbDataReader = Nothing
         Dim sql As String
         Dim i As Integer
         '
@@ -211,6 +211,7 @@ Public Class ListaCondensatori
         xLista.Clear()
         '
         myConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cPercorso & ";Jet OLEDB:Database Password=" & cPassword & ";Persist Security Info=False")
+        Try
         myConnection.Open()
         'prepara il riferimento del refrigerante per la ricerca
         xRef = xRefrigeranti(Refrigerant)
@@ -247,9 +248,11 @@ Public Class ListaCondensatori
         Loop
         ' Count is refreshed only here, so it stays 0 until the first CreateList.
         xCount = xLista.Count
-        myReader.Close()
-        myConnection.Close()
-        myCommand.Dispose()
+        Finally
+            If myReader IsNot Nothing Then myReader.Close()
+            myConnection.Close()
+            If myCommand IsNot Nothing Then myCommand.Dispose()
+        End Try
         '
         Return 0
         '
