@@ -15,7 +15,7 @@ Module GestioneDownload
         ' ends in the network-error message and a return of 0.
         Try
             'Query al server
-            Dim objRead As New WebClient 'Classe per le chiamate Internet
+            Using objRead As New WebClient 'Classe per le chiamate Internet
             Dim objProxy As New System.Net.WebProxy()
             'Proxy Settings
             objProxy = System.Net.WebProxy.GetDefaultProxy()
@@ -34,7 +34,7 @@ Module GestioneDownload
                 'Analisi solo sulla major release
                 If ArrSource(1) = My.Application.Info.Version.Major Then
                     'Analisi minor e build
-                    If Not ((ArrSource(2) = My.Application.Info.Version.Minor) AndAlso (ArrSource(3) = My.Application.Info.Version.Revision)) Then
+                    If (ArrSource(2) > My.Application.Info.Version.Minor) OrElse ((ArrSource(2) = My.Application.Info.Version.Minor) AndAlso (ArrSource(3) > My.Application.Info.Version.Revision)) Then
                         'Update trovato
                         Dim ret As MsgBoxResult
                         ret = MsgBox(frmStartScreen.gbDizionario(20008) & vbCr & vbCr & frmStartScreen.gbDizionario(20009) & ArrSource(1) & "." & ArrSource(2) & "." & ArrSource(3) & frmStartScreen.gbDizionario(20010), vbYesNo, "Welrevio Selection Software 3 v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision)
@@ -54,7 +54,7 @@ Module GestioneDownload
                             UpdateScreen.Show()
                         End If
                     End If
-                Else
+                ElseIf ArrSource(1) > My.Application.Info.Version.Major Then
                     'Major update available
                     Dim ret As MsgBoxResult
                     ret = MsgBox(frmStartScreen.gbDizionario(20008) & vbCr & vbCr & frmStartScreen.gbDizionario(20009) & ArrSource(1) & "." & ArrSource(2) & "." & ArrSource(3) & frmStartScreen.gbDizionario(20010), vbYesNo, "Welrevio Selection Software 3 v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision)
@@ -72,7 +72,7 @@ Module GestioneDownload
                     CheckUpdate = -1
                 End If
             End If
-            objRead.Dispose()
+            End Using
         Catch ex As Exception
             MsgBox(frmStartScreen.gbDizionario(20011) & Chr(13) & frmStartScreen.gbDizionario(20012) & Chr(13) & frmStartScreen.gbDizionario(20013), vbCritical, "Welrevio Selection Software 3 v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision)
             CheckUpdate = 0
