@@ -87,6 +87,9 @@ Public Class GestioneLingua
     Public ReadOnly Property Desc2EN(ByVal captionsLing As String) As String
         Get
             Dim Ndx As Integer? = New Integer?(xCaptionsLing.FindIndex(Function(str As String) str = captionsLing))
+            If Ndx.Value < 0 Then
+                Return xCaptionsEng(0)
+            End If
             Return xCaptionsEng(Ndx)
         End Get
     End Property
