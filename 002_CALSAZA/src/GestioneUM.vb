@@ -87,6 +87,7 @@ Module GestioneUM
             UMReader = New StreamReader(PercorsoFile & "\UM2.txt")
         End Try
         i = 0
+        Try
         ' More lines than UMs throws on the list lookup, fewer leave the remaining UMs untouched,
         ' and a line without "_" throws on RiferimentoUM(1).
         Do Until UMReader.Peek() < 0
@@ -102,7 +103,9 @@ Module GestioneUM
 
         Loop
 
-        UMReader.Close()
+        Finally
+            UMReader.Close()
+        End Try
 
     End Sub
 
