@@ -76,6 +76,7 @@ Public Class ListWelrevioModels
             Dim dbfLang As String = xPercorso & "frlang.fdb"
             oleConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Dbfdata & ";Jet OLEDB:Database Password=" & strPw & ";Persist Security Info=False")
             oleConn.Open()
+            Try
             oleConn2 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbfLang & ";Jet OLEDB:Database Password=" & strPw & ";Persist Security Info=False")
             oleConn2.Open()
             strSQL = "SELECT tblSetStart.t0, tblSetStart.tC, tblModelDef.* FROM tblModelDef LEFT JOIN tblSetStart ON tblModelDef.SetStart_key = tblSetStart.key"
@@ -169,9 +170,12 @@ Public Class ListWelrevioModels
                     Next
                 End If
             Loop
-            oleReader.Close()
-            oleConn.Close()
-            oleConn2.Close()
+            Finally
+                If oleReaderElconnect IsNot Nothing Then oleReaderElconnect.Close()
+                If oleReader IsNot Nothing Then oleReader.Close()
+                oleConn.Close()
+                If oleConn2 IsNot Nothing Then oleConn2.Close()
+            End Try
         Else
             ' Each of the five keys must already be in the list. If one is missing, FindIndex
             ' returns -1 and the indexer throws before the remaining keys are removed.
@@ -209,6 +213,7 @@ Public Class ListWelrevioModels
 
         oleConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Dbfdata & ";Jet OLEDB:Database Password=" & strPw & ";Persist Security Info=False")
         oleConn.Open()
+        Try
         oleConn2 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbfLang & ";Jet OLEDB:Database Password=" & strPw & ";Persist Security Info=False")
         oleConn2.Open()
         strSQL = "SELECT tblSetStart.t0, tblSetStart.tC, tblModelDef.* FROM tblModelDef LEFT JOIN tblSetStart ON tblModelDef.SetStart_key = tblSetStart.key"
@@ -283,9 +288,12 @@ Public Class ListWelrevioModels
                 Next
             End If
         Loop
-        oleReader.Close()
-        oleConn.Close()
-        oleConn2.Close()
+        Finally
+            If oleReaderElconnect IsNot Nothing Then oleReaderElconnect.Close()
+            If oleReader IsNot Nothing Then oleReader.Close()
+            oleConn.Close()
+            If oleConn2 IsNot Nothing Then oleConn2.Close()
+        End Try
         Return xLista.Count
     End Function
 
@@ -472,6 +480,7 @@ Public Class LinguaList
 
         oleConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbfLang & ";Jet OLEDB:Database Password=" & strPw & ";Persist Security Info=False")
         oleConn.Open()
+        Try
 
         strSQL = "SELECT lnID, lang_2 FROM tblCaptions"
         olecmd = New OleDbCommand(strSQL, oleConn)
@@ -497,7 +506,10 @@ Public Class LinguaList
         Loop
         oleReader.Close()
         olecmd.Dispose()
-        oleConn.Close()
+        Finally
+            If oleReader IsNot Nothing Then oleReader.Close()
+            oleConn.Close()
+        End Try
     End Sub
 
 
