@@ -55,6 +55,7 @@ Module LibreriaDatabase
         strSQL = "SELECT tblSRClist.key,tblSRClist.Name,tblSRClist.mdd_key,tblSRClist.disp, tblPerformance.refCap_C1,tblPerformance.refCap_C2,tblPerformance.refCap_C3,tblPerformance.refCap_C4,tblPerformance.refCap_C5,tblPerformance.refCap_C6,tblPerformance.refCap_C7,tblPerformance.refCap_C8,tblPerformance.refCap_C9,tblPerformance.refCap_C10, tblPerformance.powads_C1,tblPerformance.powads_C2,tblPerformance.powads_C3,tblPerformance.powads_C4,tblPerformance.powads_C5,tblPerformance.powads_C6,tblPerformance.powads_C7,tblPerformance.powads_C8,tblPerformance.powads_C9,tblPerformance.powads_C10, tblLimits.a1_x, tblLimits.a1_y,tblLimits.b1_x, tblLimits.b1_y,tblLimits.c1_x, tblLimits.c1_y,tblLimits.d1_x, tblLimits.d1_y,tblLimits.e1_x, tblLimits.e1_y,tblLimits.f1_x, tblLimits.f1_y,tblLimits.g1_x, tblLimits.g1_y,tblLimits.h1_x, tblLimits.h1_y, tblCapControl.min_frequency, tblCapControl.max_frequency, tblCapCoef.refcap_C1,tblCapCoef.refcap_C2,tblCapCoef.refcap_C3,tblCapCoef.refcap_C4,tblCapCoef.refcap_C5,tblCapCoef.refcap_C6,tblCapCoef.refcap_C7,tblCapCoef.refcap_C8,tblCapCoef.refcap_C9,tblCapCoef.refcap_C10, tblCapCoef.powads_C1,tblCapCoef.powads_C2,tblCapCoef.powads_C3,tblCapCoef.powads_C4,tblCapCoef.powads_C5,tblCapCoef.powads_C6,tblCapCoef.powads_C7,tblCapCoef.powads_C8,tblCapCoef.powads_C9,tblCapCoef.powads_C10, tblSRCList.MRA_1, tblMotors_1.volt, tblMotors_1.phase, tblMotors_1.freq, tblMotors_1.KWIN1, tblMotors_1.KWIN2, tblMotors_1.KWIN3, tblMotors_1.KWIN4, tblMotors_1.KWIN5,tblMotors_1.KWIN6, tblMotors_1.AMPERE1, tblMotors_1.AMPERE2, tblMotors_1.AMPERE3, tblMotors_1.AMPERE4, tblMotors_1.AMPERE5, tblMotors_1.AMPERE6, tblSRCList.MRA_2, tblMotors_2.volt, tblMotors_2.phase, tblMotors_2.freq, tblMotors_2.KWIN1, tblMotors_2.KWIN2, tblMotors_2.KWIN3, tblMotors_2.KWIN4, tblMotors_2.KWIN5,tblMotors_2.KWIN6, tblMotors_2.AMPERE1, tblMotors_2.AMPERE2, tblMotors_2.AMPERE3, tblMotors_2.AMPERE4, tblMotors_2.AMPERE5, tblMotors_2.AMPERE6 FROM (((((((tblSRCList INNER JOIN tblCapLists ON tblSRClist.clist_key = tblCaplists.key) INNER JOIN tblPerformance ON tblCapLists.per_key_1 = tblPerformance.key) INNER JOIN  tblLimits ON tblCapLists.lim_key_1 = tblLimits.key) LEFT JOIN tblCapControl ON tblCapLists.ccrc_key_1 = tblCapControl.key) LEFT JOIN tblCapCoef ON tblCapControl.frequency_coef_key = tblCapCoef.key) LEFT JOIN tblMotors as tblMotors_1 ON tblSRCList.mot_key_1 = tblMotors_1.key) LEFT JOIN tblMotors as tblMotors_2 ON tblSRCList.mot_key_2 = tblMotors_2.key) WHERE tblSRClist.mdd_key = " & mddKey & " ORDER BY tblSRClist.key"
         cmd2 = New OleDbCommand(strSQL, Cn)
         dr2 = cmd2.ExecuteReader
+        Try
         While dr2.Read
             System.Windows.Forms.Application.DoEvents()
             ' CompData is appended to, not cleared. Each row fills the entry just added.
@@ -93,6 +94,9 @@ Module LibreriaDatabase
                 Next
             Next
         End While
+        Finally
+            dr2.Close()
+        End Try
         ' The count includes entries already in CompData, so True can come back even when no rows
         ' were read.
         If CompData.Count > 0 Then
