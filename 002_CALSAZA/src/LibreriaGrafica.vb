@@ -291,7 +291,7 @@ Module LibreriaGrafica
 
             ' The axis title uses unit 5 for SK and unit 7 otherwise, matching how the Y values
             ' are converted.
-            If compressorList(0, "index").Type = "SK" Then
+            If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                 gbStringhe.Last.AddString(frmMainScreen.gbDizionario.Desc2(101) & " [" & frmMainScreen.gbUM(5).Unità & "]", st_font, st_style, st_size, P1, drawFormat)
             Else
                 gbStringhe.Last.AddString(frmMainScreen.gbDizionario.Desc2(2092) & " [" & frmMainScreen.gbUM(7).Unità & "]", st_font, st_style, st_size, P1, drawFormat)
@@ -425,7 +425,7 @@ Module LibreriaGrafica
                 ' every limit block below.
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -442,8 +442,8 @@ Module LibreriaGrafica
 
             'Disegno eventuali grafici limiti della fabbrica aggiuntivi alla combinazione di base e li aggiungo alla lista che rappresenta il grafico
             For i = 2 To 6
-                ' The extra combinations convert their Y values by the type of the first list
-                ' entry, as the base block does.
+                ' The extra combinations convert their Y values by the type of the compressor
+                ' selected in box_Comp_1, as the base block does.
                 box_Ck = .Panel2.Controls("ck_C" & i)
                 If box_Ck.Checked Then
                     lim_Coords.Clear()
@@ -460,7 +460,7 @@ Module LibreriaGrafica
                         End If
                         If temp1Min <> temp1Max Then
                             temp1Min = .gbUM(5).CustomUM(temp1Min)
-                            If compressorList(0, "index").Type = "SK" Then
+                            If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                                 temp1Max = .gbUM(5).CustomUM(temp1Max)
                             Else
                                 temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -489,7 +489,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -524,7 +524,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -555,7 +555,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -592,7 +592,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -620,7 +620,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -646,7 +646,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -744,7 +744,7 @@ Module LibreriaGrafica
             Else
                 compressorList = .gbUnitàCondensantiAria.Compressori
             End If
-            If compressorList(0, "index").Type = "SK" Then
+            If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                 gbStringhe.Last.AddString(frmMainScreen.gbDizionario.Desc2(101) & " [" & frmMainScreen.gbUM(5).Unità & "]", st_font, st_style, st_size, P1, drawFormat)
             Else
                 gbStringhe.Last.AddString(frmMainScreen.gbDizionario.Desc2(2092) & " [" & frmMainScreen.gbUM(7).Unità & "]", st_font, st_style, st_size, P1, drawFormat)
@@ -869,7 +869,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -900,7 +900,7 @@ Module LibreriaGrafica
                         End If
                         If temp1Min <> temp1Max Then
                             temp1Min = .gbUM(5).CustomUM(temp1Min)
-                            If compressorList(0, "index").Type = "SK" Then
+                            If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                                 temp1Max = .gbUM(5).CustomUM(temp1Max)
                             Else
                                 temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -928,7 +928,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -959,7 +959,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -990,7 +990,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -1025,7 +1025,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -1051,7 +1051,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -1077,7 +1077,7 @@ Module LibreriaGrafica
                 End If
                 If temp1Min <> temp1Max Then
                     temp1Min = .gbUM(5).CustomUM(temp1Min)
-                    If compressorList(0, "index").Type = "SK" Then
+                    If compressorList(.box_Comp_1.SelectedIndex, "index").Type = "SK" Then
                         temp1Max = .gbUM(5).CustomUM(temp1Max)
                     Else
                         temp1Max = .gbUM(7).CustomUM(temp1Max)
@@ -1146,10 +1146,10 @@ Module LibreriaGrafica
         Loop
 
         'riempimento della cella
-        If r_final.Width > table.Width Then
+        If r_final.Right > table.Right Then
             ' The merged cell is capped to the grid width. Both branches shrink the size by 1 px
             ' so the border line stays visible.
-            r_final.Width = table.Width - 1
+            r_final.Width = table.Right - r_final.X - 1
             r_final.Height = r_final.Height - 1
         Else
             r_final.Width = r_final.Width - 1
@@ -1178,6 +1178,7 @@ Module LibreriaGrafica
             ' Comparing a String with Nothing treats Nothing as an empty string, so both Nothing
             ' and "" are returned unchanged.
             If aCapo Then
+                Dim ultimoSpazio As Integer = -1
 
                 'While inserisce gli a capo
                 While (i + maxCaratteri) < testo.Length
@@ -1185,12 +1186,18 @@ Module LibreriaGrafica
                     ' Jumps maxCaratteri characters ahead, then moves back to the nearest space.
                     i = i + maxCaratteri
                     'A partire da x meno un char indietro cerca lo spazio tra le parole e ci mette un a capo
-                    While testo.Substring(i, 1) <> " "
+                    While i > ultimoSpazio AndAlso testo.Substring(i, 1) <> " "
                         i = i - 1
                     End While
+                    ' A word longer than the line breaks at the first space after it.
+                    If i = ultimoSpazio Then
+                        i = testo.IndexOf(" "c, ultimoSpazio + 1)
+                        If i < 0 Then Exit While
+                    End If
                     ' The break goes after the space, so the space stays at the end of the line.
                     ' The inserted newline counts toward the next line's length.
                     testo = testo.Insert(i + 1, System.Environment.NewLine)
+                    ultimoSpazio = i
                     j = j + 1
                 End While
             End If
