@@ -133,8 +133,8 @@ Public Class ListaModelDef_AirUnit
     Public Function CreateList() As Integer
         'apre il database in cui soo contenute le informazioni delle modeldef, inizializza le modeldef
         Dim myConnection As OleDb.OleDbConnection
-        Dim myCommand As OleDb.OleDbCommand
-        Dim myReader As OleDb.OleDbDataReader
+        Dim myCommand As OleDb.OleDbCommand = Nothing
+        Dim myReader As OleDb.OleDbDataReader = Nothing
         Dim sql As String
         Dim cPassword As String = "DB_PASSWORD"
         Dim cPercorso As String = xPercorso & "frCond.mdb"
@@ -143,6 +143,7 @@ Public Class ListaModelDef_AirUnit
         '
         myConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cPercorso & ";Jet OLEDB:Database Password=" & cPassword & ";Persist Security Info=False")
         '
+        Try
         myConnection.Open()
         '
         sql = "SELECT * FROM tblModelDef "
@@ -167,9 +168,11 @@ Public Class ListaModelDef_AirUnit
 
         Loop
         '
-        myConnection.Close()
-        myReader.Close()
-        myCommand.Dispose()
+        Finally
+            myConnection.Close()
+            If myReader IsNot Nothing Then myReader.Close()
+            If myCommand IsNot Nothing Then myCommand.Dispose()
+        End Try
         '
         Return 0
         '
