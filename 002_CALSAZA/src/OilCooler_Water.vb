@@ -252,7 +252,7 @@ Public Class OilCooler_Water
 
                 ' A NaN difference compares false in every test. A NaN on the first pass therefore
                 ' returns 0, on the second pass returns -1, and during bisection ends the loop
-                ' after one more halving.
+                ' after one more halving, and the result is then 0.
                 If actualValue = maxValue Then  'Prima verifica
                     If (S - LMTD) < 0 Then
                         actualValue = minValue      'Inizializzazione dell'algoritmo di bisezione
@@ -285,6 +285,9 @@ Public Class OilCooler_Water
                     End If
                 End If
             Loop While Math.Abs(S - LMTD) > Precisione
+            If Double.IsNaN(S - LMTD) And actualValue > 0 Then
+                actualValue = 0
+            End If
         End If
 
         WaterFlow = actualValue
@@ -325,7 +328,7 @@ Public Class OilCooler_Water
         'ConfigPassi    : 0 = 1 passo; 1= 2 passi
 
         Dim xnew As Double
-        Dim oldValue As Double = 1
+        Dim oldValue As Double = 0
         Dim xold As Double
         Dim Cfin As Double
         Dim condition As Boolean        'Condizione che determina la terminazione del ciclo
@@ -394,10 +397,11 @@ Public Class OilCooler_Water
                 End If
                 xnew = (oldValue + Kmax) / 2
             End If
-        Loop While Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Qoil - LMTD)
+        Loop While (Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Qoil - LMTD)) And (K > 0 Or (xnew <> oldValue And xnew <> Kmax))
 
         ' The result is a duty in the unit of Q, not a flow. The loop keeps running while the
-        ' difference is NaN and has no iteration limit.
+        ' difference is NaN, until the bisection interval can no longer shrink, and has no
+        ' iteration limit.
         MaxHeatExchange = xnew
 
     End Function
@@ -434,7 +438,7 @@ Public Class OilCooler_Water
         Dim Parametro As Double
 
         ' Same search as MaxHeatExchange, but the caller's water flow vH2O is used in both hH2O
-        ' and the outlet temperature. oldValue starts at 0 here instead of 1.
+        ' and the outlet temperature.
         hH2O = xCoeff_hH2O(ConfigPassi, 0) + xCoeff_hH2O(ConfigPassi, 1) * vH2O + xCoeff_hH2O(ConfigPassi, 2) * TinWater + xCoeff_hH2O(ConfigPassi, 3) * vH2O ^ 2 + xCoeff_hH2O(ConfigPassi, 4) * TinWater ^ 2 + xCoeff_hH2O(ConfigPassi, 5) * vH2O * TinWater
         hOil = xCoeff_hOil(ConfigPassi, 0) + xCoeff_hOil(ConfigPassi, 1) * vOil + xCoeff_hOil(ConfigPassi, 2) * TinOil + xCoeff_hOil(ConfigPassi, 3) * vOil ^ 2 + xCoeff_hOil(ConfigPassi, 4) * TinOil ^ 2 + xCoeff_hOil(ConfigPassi, 5) * vOil * TinOil
         Cfin = 1 / (1 / hH2O + 1 / hOil) / 1000 'Coefficiente di scambio complessivo calcolato secondo la regola della conduttanza in parallelo[kW/m²K]
@@ -473,7 +477,7 @@ Public Class OilCooler_Water
                 End If
                 xnew = (oldValue + Kmax) / 2
             End If
-        Loop While Math.Abs(Qoil - LMTD) > Avanzamento OrElse Double.IsNaN(Qoil - LMTD)
+        Loop While (Math.Abs(Qoil - LMTD) > Avanzamento OrElse Double.IsNaN(Qoil - LMTD)) And (K > 0 Or (xnew <> oldValue And xnew <> Kmax))
 
         HeatExchange = xnew
     End Function        'Restituisce lo scambio temico ottenibile con vH2O e TinWater
@@ -549,7 +553,7 @@ Public Class OilCooler_Water
         Loop While (Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Math.Abs(Qoil - LMTD))) And condizionale < 100
 
         'Verifica della soluzione
-        If Math.Abs(Qoil - LMTD) > Precisione Then
+        If Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Qoil - LMTD) Then
             TinWater = -1        'Nessuna soluzione possibile
         End If
         IncreaseTinWater = TinWater
@@ -635,7 +639,7 @@ Public Class OilCooler_Water
         Loop While (Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Math.Abs(Qoil - LMTD))) And condizionale < 100
 
         'Verifica della soluzione
-        If Math.Abs(Qoil - LMTD) > Precisione Then
+        If Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Qoil - LMTD) Then
             TinWater = -1        'Nessuna soluzione possibile
         End If
 
@@ -652,7 +656,7 @@ Public Class OilCooler_Water
         'ConfigPassi    : 0 = 1 passo; 1= 2 passi
 
         Dim xnew As Double
-        Dim oldValue As Double = 1
+        Dim oldValue As Double = 0
         Dim xold As Double
         Dim Cfin As Double
         Dim condition As Boolean
@@ -714,7 +718,7 @@ Public Class OilCooler_Water
                 End If
                 xnew = (oldValue + Kmax) / 2
             End If
-        Loop While Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Qoil - LMTD)
+        Loop While (Math.Abs(Qoil - LMTD) > Precisione Or Double.IsNaN(Qoil - LMTD)) And (K > 0 Or (xnew <> oldValue And xnew <> Kmax))
 
         MinHeatExchange = xnew
     End Function
