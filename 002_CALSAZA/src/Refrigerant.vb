@@ -310,7 +310,7 @@ Public Class ListWelrevioCompressors
                     j = 0
 
                     ' The point list ends at the first Tc of 0 or after 8 points, so a real point
-                    ' at Tc 0 would end it. The TeMin passes below look for a Te of 0 instead.
+                    ' at Tc 0 would end it. The TeMin passes below use the same end marker.
                     Do Until xLista(i).Tc_limit(j) = 0
                         j = j + 1
                         If j >= 8 Then Exit Do
@@ -374,7 +374,7 @@ Public Class ListWelrevioCompressors
                                 If xLista(0).Refrigerant = "R448A" Or xLista(0).Refrigerant = "R449A" Or xLista(0).Refrigerant = "R452A" Then 'Hp Case
                                         j = 0
 
-                                        Do Until xLista(i).Te_limit(j) = 0
+                                        Do Until xLista(i).Tc_limit(j) = 0
                                             j = j + 1
                                             If j >= 8 Then Exit Do
                                         Loop
@@ -418,7 +418,7 @@ Public Class ListWelrevioCompressors
 
                                     j = 0
 
-                                    Do Until xLista(i).Te_limit(j) = 0
+                                    Do Until xLista(i).Tc_limit(j) = 0
                                         j = j + 1
                                         If j >= 8 Then Exit Do
                                     Loop
@@ -480,7 +480,7 @@ Public Class ListWelrevioCompressors
 
                                 j = 0
 
-                                Do Until xLista(i).Te_limit(j) = 0
+                                Do Until xLista(i).Tc_limit(j) = 0
                                     j = j + 1
                                     If j >= 8 Then Exit Do
                                 Loop
@@ -517,7 +517,7 @@ Public Class ListWelrevioCompressors
                             Case "A05-4Y", "A1-6Y"
                                 j = 0
 
-                                Do Until xLista(i).Te_limit(j) = 0
+                                Do Until xLista(i).Tc_limit(j) = 0
                                     j = j + 1
                                     If j >= 8 Then Exit Do
                                 Loop
@@ -553,7 +553,7 @@ Public Class ListWelrevioCompressors
                             Case "A05-4Y", "A1-6Y"
                                 j = 0
 
-                                Do Until xLista(i).Te_limit(j) = 0
+                                Do Until xLista(i).Tc_limit(j) = 0
                                     j = j + 1
                                     If j >= 8 Then Exit Do
                                 Loop
