@@ -547,7 +547,7 @@ Partial Class TecData
 
             gbRettangoliLegenda.Add(New Drawing2D.GraphicsPath)
 
-            If gbCampoExtd.Count > 0 Then
+            If gbCampoExtd.Count > 0 OrElse (CompResSing.ContWelrevio_FLAG <> 0 AndAlso Not frmMainScreen.gbIsAirCondUnit) Then
                 gbRettangoliLegenda2 = New List(Of Drawing2D.GraphicsPath)
                 gbRettangoliLegenda2.Add(New Drawing2D.GraphicsPath)
             End If
