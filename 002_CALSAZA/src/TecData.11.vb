@@ -28,6 +28,7 @@ Partial Public Class TecData
             For I = 1 To gbCampo.Count - 1
                 gbCampoFR = New Region(gbCampo(I))
                 e.Graphics.IntersectClip(gbCampoFR)
+                gbCampoFR.Dispose()
             Next
             'CAMPO
             e.Graphics.FillRectangle(Brushes.LightGray, pBox_AppEnvelope.ClientRectangle)
@@ -202,6 +203,7 @@ Partial Public Class TecData
             e.Graphics.DrawPath(PenBlack, gbPuntoSelezionato)
             e.Graphics.FillPath(Brushes.Red, gbPuntoSelezionato)
         End If
+        PenBlack.Dispose()
 
     End Sub
 
@@ -241,7 +243,13 @@ Partial Public Class TecData
         tblMotoreGiuntoCoprigiunto.Columns.Clear()
         If boxMotoreGiuntoCoprigiunto.Items.Count > 0 Then
             Dim I As Integer = boxMotoreGiuntoCoprigiunto.SelectedIndex
-            With frmMainScreen.Compressori(gbComp).MotoreGiuntoCoprigiuntoItem(I)
+            Dim Cmp As Compressor
+            If Not frmMainScreen.gbIsAirCondUnit Then
+                Cmp = frmMainScreen.Compressori(gbComp)
+            Else
+                Cmp = frmMainScreen.gbUnitàCondensantiAria.Compressori(gbComp)
+            End If
+            With Cmp.MotoreGiuntoCoprigiuntoItem(I)
                 arr(0) = .kWMotore.ToString & " kW"
                 ' The shaft value is divided by 1000 before unit conversion: 15000 becomes 15.
                 arr(1) = frmMainScreen.gbUM(UM.MECHANICAL_POWER).CustomUM(.AlberoMotore / 1000) & " " & frmMainScreen.gbUM(UM.MECHANICAL_POWER).Unità
@@ -350,7 +358,9 @@ Partial Public Class TecData
         Try
             ' The bitmap is blank; the picture itself is painted in pbox_Drawing_Paint at gbZoom.
             ' Only this bitmap's size follows the zoom.
+            Dim OldImg As Image = pbox_Drawing.Image
             pbox_Drawing.Image = New Bitmap(W, H)
+            If OldImg IsNot Nothing Then OldImg.Dispose()
             pbox_Drawing.Refresh()
         Catch ex As OutOfMemoryException
             ' When the larger bitmap cannot be allocated, the previous zoom is restored and its
@@ -367,7 +377,13 @@ Partial Public Class TecData
         gbZoom = gbZoom / 1.25
         Dim W As Integer = ImgHigh.Width * gbZoom
         Dim H As Integer = ImgHigh.Height * gbZoom
+        If W < 1 Or H < 1 Then
+            gbZoom = gbZoom * 1.25
+            Exit Sub
+        End If
+        Dim OldImg As Image = pbox_Drawing.Image
         pbox_Drawing.Image = New Bitmap(W, H)
+        If OldImg IsNot Nothing Then OldImg.Dispose()
         pbox_Drawing.Refresh()
     End Sub
 
@@ -403,7 +419,10 @@ Partial Public Class TecData
 
         Dim W As Integer = ImgHigh.Width * gbZoom
         Dim H As Integer = ImgHigh.Height * gbZoom
+        If W < 1 Or H < 1 Then Exit Sub
+        Dim OldImg As Image = pbox_Drawing.Image
         pbox_Drawing.Image = New Bitmap(W, H)
+        If OldImg IsNot Nothing Then OldImg.Dispose()
         pbox_Drawing.Refresh()
     End Sub
 
