@@ -61,10 +61,11 @@ Partial Public Class TecData
             vlore = "-"
             gbMax_c = 11 'inizialmente imposto alla massima larghezza
             While i < (Me.tblPerformanceDetails.RowCount - 1)
+                vlore = "-"
                 ' Each block has Ceiling((end - start) / inc) temperature rows, e.g. 30 to 50 by 5
                 ' gives 4. An increment of zero raises DivideByZeroException in this Decimal
                 ' division.
-                While (vlore = "-") And (i < (1 + ((ar + 1) * Math.Ceiling((ud_TcEnd.Value - ud_TcStart.Value) / ud_TcInc.Value))))
+                While (vlore = "-") And (i < (1 + ((ar + 1) * Math.Ceiling((ud_TcEnd.Value - ud_TcStart.Value) / ud_TcInc.Value)) + (ar * 2)))
                     While (vlore = "-") And (ic < Me.tblPerformanceDetails.ColumnCount - 1)
                         vlore = Me.tblPerformanceDetails.Item(ic, i).Value.ToString 'per scorrere la tabella orizzontalmente, esco al primo valore diverso da "-"
                         ic += 1
