@@ -83,7 +83,9 @@ Partial Public Class TecData
         Align_lr_c.LineAlignment = StringAlignment.Center
 
 
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf"), Left0, 50, 157, 64)
+        Using logoImg As Image = Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf")
+            e.Graphics.DrawImage(logoImg, Left0, 50, 157, 64)
+        End Using
 
         Dim Upper As Integer = 134
         ' The version and date line is right-aligned and centred on y 134. The rule under it is
@@ -252,6 +254,7 @@ Partial Public Class TecData
                         For i = 1 To gbCampo.Count - 1
                             Dim region2solu = New Region(gbCampo(i))
                             e.Graphics.IntersectClip(region2solu)
+                            region2solu.Dispose()
                         Next
                         ' The offset is cleared because region below is in page coordinates. The
                         ' existing clip keeps its page position, so the gray fill covers only the
@@ -523,7 +526,10 @@ Partial Public Class TecData
         If gbIndexGroup = 2 Then
             If frm_printTech.ck_dim.Checked Then
                 Upper += rowspace
+                Dim paginaLegenda As Boolean = aggiungiPag
+                aggiungiPag = False
                 If aggiungiPag = False Then
+                    If paginaLegenda = False Then
                     e.Graphics.FillRectangle(Brushes.SteelBlue, Left0, Upper, Right0 - Left0, 18)
                     e.Graphics.DrawString(frmMainScreen.gbDizionario.Desc2(113) & ":", TextFontBigB, Brushes.White, Left0, Upper)
 
@@ -548,9 +554,9 @@ Partial Public Class TecData
                         gbIndexPage += 1
                         If frmMainScreen.gbIsAirCondUnit Or is2stageECO > 0 Then
                             If box_DrawingsOption.SelectedIndex = 1 Then
-                                e.Graphics.DrawImage(ImgHigh2, region)
-                            Else
                                 e.Graphics.DrawImage(ImgHigh, region)
+                            Else
+                                e.Graphics.DrawImage(ImgHigh2, region)
                             End If
                         Else
 
@@ -570,6 +576,7 @@ Partial Public Class TecData
                         End If
                         Upper += 18
                         aggiungiPag = False
+                    End If
                     End If
 
                     If aggiungiPag = False Then
@@ -814,6 +821,7 @@ Partial Public Class TecData
                         For i = 1 To gbCampo.Count - 1
                             Dim region2solu = New Region(gbCampo(i))
                             e.Graphics.IntersectClip(region2solu)
+                            region2solu.Dispose()
                         Next
                         e.Graphics.ResetTransform()
 
@@ -1321,6 +1329,7 @@ Partial Public Class TecData
                     Upper += rowspace_EcoD
 
                     Dim img As Image = New Bitmap(5, 5)
+                    img.Dispose()
                     img = Image.FromFile(Application.StartupPath & "\figures\logo\ERP.emf")
                     If frmMainScreen.EcoDesignCert = 3 Then
                         ' The logo is scaled to the height of the title block, 28 + 21 + 18 + 14 =
@@ -1328,6 +1337,7 @@ Partial Public Class TecData
                         ' EcoDesignCert is 3.
                         e.Graphics.DrawImage(img, Right0 - (Upper - Upper1) * img.Width \ img.Height, Upper1, (Upper - Upper1) * img.Width \ img.Height, Upper - Upper1)
                     End If
+                    img.Dispose()
 
                     Upper += rowspace_EcoD * 0.5
 
@@ -1404,6 +1414,7 @@ Partial Public Class TecData
                     ' TextFontLG, while later blocks set TextFont back for rows 0 and 1, because
                     ' the previous block leaves the bold font in place.
                     For i As Integer = 0 To 2
+                        TextFontEcodesignTitle.Dispose()
                         If i = 2 Then
                             TextFontCurrent = TextFontB
 
@@ -1464,6 +1475,7 @@ Partial Public Class TecData
                     End If
 
                     For i As Integer = 0 To 2
+                        TextFontEcodesignTitle.Dispose()
                         If i = 2 Then
                             TextFontCurrent = TextFontB
 
@@ -1513,6 +1525,7 @@ Partial Public Class TecData
                         e.Graphics.DrawString(.gbDizionario(710) & " 15°C (" & .gbDizionario(711) & " C)", TextFontB, Brushes.White, Left0 + margin, Upper, Align_lr_c)
 
                         For i As Integer = 0 To 2
+                            TextFontEcodesignTitle.Dispose()
                             If i = 2 Then
                                 TextFontCurrent = TextFontB
 
@@ -1559,6 +1572,7 @@ Partial Public Class TecData
                         Align_lr_c.Alignment = StringAlignment.Near
                         e.Graphics.DrawString(.gbDizionario(710) & " 5°C (" & .gbDizionario(711) & " D)", TextFontB, Brushes.White, Left0 + margin, Upper, Align_lr_c)
                         For i As Integer = 0 To 2
+                            TextFontEcodesignTitle.Dispose()
                             If i = 2 Then
                                 TextFontCurrent = TextFontB
 
@@ -1608,6 +1622,7 @@ Partial Public Class TecData
                     Align_lr_c.Alignment = StringAlignment.Near
                     e.Graphics.DrawString(.gbDizionario(709) & " 43°C (" & .gbDizionario(711) & " 3)", TextFontB, Brushes.White, Left0 + margin, Upper, Align_lr_c)
                     For i As Integer = 0 To 2
+                        TextFontEcodesignTitle.Dispose()
                         If i = 2 Then
                             TextFontCurrent = TextFontB
 
@@ -1994,7 +2009,7 @@ Partial Public Class TecData
 
                             If (tmpstr.Length > 1) Then
                                 If tmpstr(0).Length + 1 + tmpstr(1).Length <= 10 Then
-                                    e.Graphics.DrawString(tmpstr(2) & " " & tmpstr(3), TextFontBFFJ, Brushes.Black, Left0 + ((Right0 - Left0) / (gbMax_c + 1)) * (i - gbP1_c + 2), Upper + rowspace, Align_lr_c)
+                                    e.Graphics.DrawString(If(tmpstr.Length > 3, tmpstr(2) & " " & tmpstr(3), tmpstr(2)), TextFontBFFJ, Brushes.Black, Left0 + ((Right0 - Left0) / (gbMax_c + 1)) * (i - gbP1_c + 2), Upper + rowspace, Align_lr_c)
                                 Else
                                     e.Graphics.DrawString(tmpstr(1), TextFontBFFJ, Brushes.Black, Left0 + ((Right0 - Left0) / (gbMax_c + 1)) * (i - gbP1_c + 2), Upper + rowspace, Align_lr_c)
 
@@ -2230,6 +2245,18 @@ Partial Public Class TecData
         TextFontI.Dispose()
         BlackPen.Dispose()
         Align_lr_c.Dispose()
+        TextFontBFFJ.Dispose()
+        TextFontBig.Dispose()
+        TextFontBigB.Dispose()
+        TextFontTitleGroup.Dispose()
+        TextFontLG.Dispose()
+        TextFontEcodesignTitle.Dispose()
+        TextFontEcodesignScope.Dispose()
+        TextFontEcodesignFoot.Dispose()
+        TextFontGov.Dispose()
+        BottomPen.Dispose()
+        Align_rc.Dispose()
+        Align_lc.Dispose()
     End Sub
 
 End Class
