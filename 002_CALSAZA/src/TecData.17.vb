@@ -248,6 +248,7 @@ Partial Public Class TecData
             strformat.Alignment = StringAlignment.Center
             ' The text is centred on the drawn image height, not on the box height.
             e.Graphics.DrawString(stringapress, PIFont, Brushes.Black, New Point(pBox_PI.Width / 2, pi_h / 2), strformat)
+            strformat.Dispose()
         End If
 
         With Me.pBox_PI
@@ -258,6 +259,7 @@ Partial Public Class TecData
                                       .Width - 1, .Height - 1)
 
         End With
+        PIFont.Dispose()
 
     End Sub
 
