@@ -61,7 +61,8 @@ Partial Public Class TecData
         ' Models with ErrorCode "10" or ModelDef 166 keep their name, but UL_ID was still cleared
         ' above, so gbMotorConnectionID becomes empty for them.
         If SingleComp.ErrorCode <> "10" And frmMainScreen.Compressori.ModelDef <> 166 Then
-            If (frmMainScreen.Compressori.ModelDef > 99 And frmMainScreen.Compressori.ModelDef < 151) Or
+            If (frmMainScreen.Compressori.ModelDef > 99 And frmMainScreen.Compressori.ModelDef < 151 AndAlso
+                Not (frmMainScreen.Compressori.ModelDef = 120 AndAlso frmMainScreen.gbUM(16).Unità = "60 Hz" AndAlso Not (SingleComp.MotorDescription Like "* UL"))) Or
         frmMainScreen.Compressori.ModelDef = 210 Or frmMainScreen.Compressori.ModelDef = 215 Then
                 Select Case SingleComp.MotorDescription
                     Case "575/3/60/DOL UL"
