@@ -68,8 +68,8 @@ Partial Public Class TecData
         ' The grid runs in display units, ten steps per axis. For example, -10 to 10 gives a step
         ' of 2 and visits -10, -8, ... 10. Each value is converted back before the performance
         ' calculation.
-        For Text1 = Tasp_min To Tasp_max Step Abs((Tasp_max - Tasp_min) / 10)
-            For Tc1 = Pgd_min To Pgd_max Step Abs((Pgd_max - Pgd_min) / 10)
+        For Text1 = Tasp_min To Tasp_max + Abs((Tasp_max - Tasp_min) / 20) Step Abs((Tasp_max - Tasp_min) / 10)
+            For Tc1 = Pgd_min To Pgd_max + Abs((Pgd_max - Pgd_min) / 20) Step Abs((Pgd_max - Pgd_min) / 10)
                 ' Keeps the form responsive during up to 121 performance evaluations.
                 Application.DoEvents()
                 With frmMainScreen
