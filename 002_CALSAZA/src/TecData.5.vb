@@ -613,10 +613,10 @@ Partial Public Class TecData
                         If SingleComp.Flag_OilCooler <> 0 Then
                             ' With an oil cooler the discharge temperature is capped at
                             ' OilMaxTemp, so a Tdis of 110 with an OilMaxTemp of 90 gives 90.
-                            gbz(8).Add(.gbUM(5).CustomUM(Math.Min(SingleComp.Tdis_FS, SingleComp.OilMaxTemp)))
+                            If Not (.gbIsAirCondUnit AndAlso gbIsCatalogCompleto) Then gbz(8).Add(.gbUM(5).CustomUM(Math.Min(SingleComp.Tdis_FS, SingleComp.OilMaxTemp)))
                             gbz(9).Add(.gbUM(0).CustomUM(SingleComp.CondenserCapacity_FS / 1000))
                         Else
-                            gbz(8).Add("-")
+                            If Not (.gbIsAirCondUnit AndAlso gbIsCatalogCompleto) Then gbz(8).Add("-")
                             gbz(9).Add("-")
                         End If
 
@@ -654,10 +654,10 @@ Partial Public Class TecData
                         gbz(7).Add(.gbUM(0).CustomUM(SingleComp.EvaporatorCapacity_VS / 1000))
 
                         If SingleComp.Flag_OilCooler <> 0 Then
-                            gbz(8).Add(.gbUM(5).CustomUM(Math.Min(SingleComp.Tdis_VS, SingleComp.OilMaxTemp)))
+                            If Not (.gbIsAirCondUnit AndAlso gbIsCatalogCompleto) Then gbz(8).Add(.gbUM(5).CustomUM(Math.Min(SingleComp.Tdis_VS, SingleComp.OilMaxTemp)))
                             gbz(9).Add(.gbUM(0).CustomUM(SingleComp.CondenserCapacity_VS / 1000))
                         Else
-                            gbz(8).Add("-")
+                            If Not (.gbIsAirCondUnit AndAlso gbIsCatalogCompleto) Then gbz(8).Add("-")
                             gbz(9).Add("-")
                         End If
 
