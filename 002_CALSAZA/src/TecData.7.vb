@@ -297,6 +297,7 @@ Partial Public Class TecData
             End If
         Else
             Me.lbl_F_UM.Text = frmMainScreen.gbUM(8).Unità
+            Me.lbl_F_UM_poly.Text = frmMainScreen.gbUM(8).Unità
 
             'mostra la pagina 
             If Not tabInfo.TabPages.Contains(Me.tabCoupling) Then
