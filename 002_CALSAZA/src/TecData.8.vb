@@ -50,6 +50,15 @@ Partial Public Class TecData
 
         ' Removes the controls of a previous build, so repeated calls do not stack overlays on the
         ' tab.
+        For ctlIndex As Integer = tabEcoDesign.Controls.Count - 1 To 0 Step -1
+            Dim oldCtl As Control = tabEcoDesign.Controls(ctlIndex)
+            Dim oldFont As Font = Nothing
+            If oldCtl.Font IsNot tabEcoDesign.Font Then oldFont = oldCtl.Font
+            Dim oldImage As Image = oldCtl.BackgroundImage
+            oldCtl.Dispose()
+            If oldImage IsNot Nothing Then oldImage.Dispose()
+            If oldFont IsNot Nothing Then oldFont.Dispose()
+        Next
         tabEcoDesign.Controls.Clear()
 
         ' Gestion Titolo EcoDesign
@@ -67,7 +76,7 @@ Partial Public Class TecData
             MyLink.Size = New System.Drawing.Size(572, 20)
             MyLink.Text = frmMainScreen.gbDizionario(30000 + Index) & ": " & bs.DocumentName(Index)
 
-            MyLink.Links.Add(frmMainScreen.gbDizionario(30000 + Index).Length + 3, bs.DocumentName(Index).ToString.Length, "https://www.manufacturer.example/sites/default/files/" & bs.DocumentData(Index) & "/" & bs.FileName(Index))
+            MyLink.Links.Add(frmMainScreen.gbDizionario(30000 + Index).Length + 2, bs.DocumentName(Index).ToString.Length, "https://www.manufacturer.example/sites/default/files/" & bs.DocumentData(Index) & "/" & bs.FileName(Index))
             AddHandler MyLink.LinkClicked, AddressOf LinkLabel1_LinkClicked
 
         Else
@@ -79,7 +88,7 @@ Partial Public Class TecData
             MyLink.Size = New Size(572, 20)
             MyLink.Text = frmMainScreen.gbDizionario(30000 + Index) & ": " & bs.DocumentName(Index)
 
-            MyLink.Links.Add(frmMainScreen.gbDizionario(30000 + Index).Length + 3, bs.DocumentName(Index).ToString.Length, "https://www.manufacturer.example/sites/default/files/" & bs.DocumentData(Index) & "/" & bs.FileName(Index))
+            MyLink.Links.Add(frmMainScreen.gbDizionario(30000 + Index).Length + 2, bs.DocumentName(Index).ToString.Length, "https://www.manufacturer.example/sites/default/files/" & bs.DocumentData(Index) & "/" & bs.FileName(Index))
             AddHandler MyLink.LinkClicked, AddressOf LinkLabel1_LinkClicked
 
         End If
