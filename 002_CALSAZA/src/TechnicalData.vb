@@ -322,7 +322,7 @@ Public Class TechnicalData
         ' PercorsoDB is prefixed unchanged, so it must end with a path separator.
         Dim cFilePath As String = PercorsoDB & "frdata.fdb"
         Dim strSQL As String
-        Dim xconn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cFilePath & ";Jet OLEDB:Database Password=" & xpwd & ";Persist Security Info=False")
+        Using xconn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cFilePath & ";Jet OLEDB:Database Password=" & xpwd & ";Persist Security Info=False")
         xconn.Open()
 
 
@@ -387,7 +387,7 @@ Public Class TechnicalData
             Else
                 If tblComp = "tblDoubleSRClist" Then
                     xPiston(0) = xDs.Item("pist_num_L").ToString
-                    xPiston(1) = xDs.Item("pist_num_H")
+                    xPiston(1) = xDs.Item("pist_num_H").ToString
                 Else
                     xPiston(0) = xDs.Item("pist_num").ToString
                 End If
@@ -484,6 +484,7 @@ Public Class TechnicalData
         xDs_2.Close()
         xparam_2.Dispose()
         xconn.Close()
+        End Using
     End Sub
 
 

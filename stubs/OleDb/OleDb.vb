@@ -8,6 +8,7 @@
 Namespace Global.System.Data.OleDb
 
     Public Class OleDbConnection
+        Implements IDisposable
         Private xConnectionString As String
         Friend Db As Mono.Data.Sqlite.SqliteConnection
 
@@ -37,6 +38,10 @@ Namespace Global.System.Data.OleDb
         Public Sub Close()
             If Db IsNot Nothing Then Db.Dispose()
             Db = Nothing
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
     End Class
 
