@@ -26,6 +26,7 @@ Public Class UpdateScreen
     End Sub
 
     Private Sub cmd_DwnNoAdmin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_DwnNoAdmin.Click, cmd_DwnAdmin.Click
+        If W.IsBusy Then Exit Sub
         pbar_Download.Visible = True
 
         Dim sDestFileLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\CALSAZA-Setup.exe"
