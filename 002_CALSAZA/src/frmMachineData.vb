@@ -21,7 +21,11 @@ Partial Public Class TecData
                 End If
                 Dim W1 As Integer = CInt(ImgHigh.Width * gbZoom)
                 Dim H1 As Integer = CInt(ImgHigh.Height * gbZoom)
-                pbox_Drawing.Image = New Bitmap(W1, H1)
+                If W1 > 0 AndAlso H1 > 0 Then
+                    Dim OldImage As Image = pbox_Drawing.Image
+                    pbox_Drawing.Image = New Bitmap(W1, H1)
+                    If OldImage IsNot Nothing AndAlso OldImage IsNot ImgHigh Then OldImage.Dispose()
+                End If
                 pbox_Drawing.Refresh()
             End If
         End If
