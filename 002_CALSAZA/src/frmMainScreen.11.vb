@@ -81,7 +81,9 @@ Partial Public Class frmMainScreen
 
         ' logo
         '********************************************************************
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf"), MyLeft2, 50, 157, 64)
+        Using logoImg As Image = Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf")
+            e.Graphics.DrawImage(logoImg, MyLeft2, 50, 157, 64)
+        End Using
 
         YposSystem = 134
         If TentDataPrint Then
@@ -336,6 +338,7 @@ Partial Public Class frmMainScreen
                         For i = 1 To gbCampo.Count - 1
                             Dim DisegPath As New Drawing.Region(gbCampo(i))
                             e.Graphics.IntersectClip(DisegPath)
+                            DisegPath.Dispose()
                         Next
 
                         ' qui stampo il campo
@@ -1917,10 +1920,12 @@ Partial Public Class frmMainScreen
 
                 Dim ErPress As Image
                 ErPress = New Bitmap(5, 5)
+                ErPress.Dispose()
                 ErPress = Image.FromFile(Application.StartupPath & "\figures\logo\ERP.emf")
                 If EcoDesignCert = 3 Then
                     e.Graphics.DrawImage(ErPress, MyRight2 - (YposSystem - MyBottom3) * ErPress.Width \ ErPress.Height, MyBottom3, (YposSystem - MyBottom3) * ErPress.Width \ ErPress.Height, YposSystem - MyBottom3)
                 End If
+                ErPress.Dispose()
 
                 YposSystem += CInt(dim_font14 * 0.5)
                 MyBottom3 = YposSystem + dim_font11
@@ -1984,7 +1989,9 @@ Partial Public Class frmMainScreen
                 Dim ARRAY1 As String
                 Dim ARRAY2 As String
                 For kl As Integer = 0 To 2
+                    MyFont10.Dispose()
                     If kl = 2 Then
+                        MyFont16a.Dispose()
                         MyFont16a = MyFont16b
                         MyFont10 = New Font("Arial", 5, FontStyle.Bold)
                     Else
@@ -2035,6 +2042,7 @@ Partial Public Class frmMainScreen
                 End If
 
                 For kl As Integer = 0 To 2
+                    MyFont10.Dispose()
                     If kl = 2 Then
                         MyFont16a = MyFont16b
                         MyFont10 = New Font("Arial", 5, FontStyle.Bold)
@@ -2080,6 +2088,7 @@ Partial Public Class frmMainScreen
                     MyFormat.Alignment = StringAlignment.Near
                     e.Graphics.DrawString(gbDizionario(710) & " 15°C (" & gbDizionario(711) & " C)", MyFont16b, Brushes.White, MyLeft2 + deltaLine, YposSystem, MyFormat)
                     For kl As Integer = 0 To 2
+                        MyFont10.Dispose()
                         If kl = 2 Then
                             MyFont16a = MyFont16b
                             MyFont10 = New Font("Arial", 5, FontStyle.Bold)
@@ -2126,6 +2135,7 @@ Partial Public Class frmMainScreen
 
                     e.Graphics.DrawString(gbDizionario(710) & " 5°C (" & gbDizionario(711) & " D)", MyFont16b, Brushes.White, MyLeft2 + deltaLine, YposSystem, MyFormat)
                     For kl As Integer = 0 To 2
+                        MyFont10.Dispose()
                         If kl = 2 Then
                             MyFont16a = MyFont16b
                             MyFont10 = New Font("Arial", 5, FontStyle.Bold)
@@ -2172,6 +2182,7 @@ Partial Public Class frmMainScreen
                 MyFormat.Alignment = StringAlignment.Near
                 e.Graphics.DrawString(gbDizionario(709) & " 43°C (" & gbDizionario(711) & " 3)", MyFont16b, Brushes.White, MyLeft2 + deltaLine, YposSystem, MyFormat)
                 For kl As Integer = 0 To 2
+                    MyFont10.Dispose()
                     If kl = 2 Then
                         MyFont16a = MyFont16b
                         MyFont10 = New Font("Arial", 5, FontStyle.Bold)
@@ -2286,8 +2297,20 @@ Partial Public Class frmMainScreen
         MyFont14.Dispose()
         MyFont16b.Dispose()
         MyFont16i.Dispose()
+        MyFont12b.Dispose()
         MyPen.Dispose()
         MyFormat.Dispose()
+        MyFont20.Dispose()
+        MyFont22b.Dispose()
+        MyFont20i.Dispose()
+        MyFont18b.Dispose()
+        MyFont15.Dispose()
+        MyFont16.Dispose()
+        MyFont16a.Dispose()
+        MyFont10.Dispose()
+        MyPen2.Dispose()
+        MyFormat2.Dispose()
+        format.Dispose()
     End Sub
 
 
