@@ -346,6 +346,7 @@ Partial Public Class frmMainScreen
             For i = 1 To iind
                 Dim reg As New Region(gbCampo(i))
                 g.IntersectClip(reg)
+                reg.Dispose()
             Next
             g.FillRectangle(Brushes.LightGray, New Rectangle(0, 0, 1000, 1000))
             g.ResetClip()
@@ -503,6 +504,8 @@ Partial Public Class frmMainScreen
             g.FillPath(Brushes.Red, gbPuntoSelezionato)
         End If
 
+        pp.Dispose()
+        g.Dispose()
         gb_b.Save("C:\Prova_PNG.png")
 
     End Sub
