@@ -473,11 +473,17 @@ Partial Public Class frmMainScreen
                 box_Comp_6.Items.Clear()
                 Dim j As Integer
                 For i = 0 To Compressori.Count - 1
+                    Dim shownName As String = Nothing
+                    If Compressori(i, "index").CName.Chars(0) <> "$" Then
+                        shownName = Compressori(i, "index").CName
+                    ElseIf Me.Show_compTeko Then
+                        shownName = Split(Compressori(i, "index").CName, "$-")(1)
+                    End If
                     For j = 0 To 5
-                        ' Matches on the full CName, including any "$" prefix, so OldCompIndex is
-                        ' a position in Compressori.
-                        If (OldComp(j) = Compressori(i, "index").CName) Then
-                            OldCompIndex(j) = i
+                        ' Matches on the name as listed in the boxes, so OldCompIndex is a
+                        ' position in the boxes.
+                        If (shownName IsNot Nothing AndAlso OldComp(j) = shownName) Then
+                            OldCompIndex(j) = box_Comp_1.Items.Count
                         End If
                     Next
                     ' Names starting with "$" are listed only when Show_compTeko is set, and are
