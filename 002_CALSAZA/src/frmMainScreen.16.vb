@@ -125,6 +125,7 @@ Partial Public Class frmMainScreen
 
             ' The ambient-temperature caption is centred on the box.
             e.Graphics.DrawString(myString, myFont, Brushes.Black, New Point(pBox_PI.Width / 2, pBox_PI.Height / 2), sf)
+            sf.Dispose()
         End If
 
         With pBox_PI
@@ -136,6 +137,8 @@ Partial Public Class frmMainScreen
             ' control.
             e.Graphics.DrawRectangle(Pens.SteelBlue, .ClientRectangle.X, .ClientRectangle.Y, .Width - 1, .Height - 1)
         End With
+
+        myFont.Dispose()
     End Sub
 
     Private Sub tabPI_Env_Selected(sender As Object, e As TabControlEventArgs) Handles tabPI_Env.Selected
