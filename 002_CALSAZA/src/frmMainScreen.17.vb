@@ -90,7 +90,9 @@ Partial Public Class frmMainScreen
         AzAligner.Alignment = StringAlignment.Far
         AzAligner.LineAlignment = StringAlignment.Center
         'RETTANGOLO SUPERIORE: INTESTAZIONE
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf"), leftMargin, 50, 157, 64)
+        Using logoImg As Image = Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf")
+            e.Graphics.DrawImage(logoImg, leftMargin, 50, 157, 64)
+        End Using
         ' The header text starts below the logo, which occupies y 50 to 114.
         tmpY = 134
         e.Graphics.DrawString("Welrevio Selection Software 3 v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision & " - " & Date.Today,
@@ -252,12 +254,14 @@ Partial Public Class frmMainScreen
             '****************** Affix the image to the right position on the Page
             Dim ERPimg As Image
             ERPimg = New Bitmap(5, 5)
+            ERPimg.Dispose()
             ERPimg = Image.FromFile(Application.StartupPath & "\figures\logo\ERP.emf")
             ' The ERP image is scaled to the height of the title block, tmpY - tmpYS, keeping its
             ' aspect ratio, and is right-aligned at RightMargin. With the fixed steps above, the
             ' block runs from 156 to 237, which is 81 units. A 300 by 150 image is therefore drawn
             ' 162 wide. Integer division truncates the width.
             e.Graphics.DrawImage(ERPimg, RightMargin - (tmpY - tmpYS) * ERPimg.Width \ ERPimg.Height, tmpYS, (tmpY - tmpYS) * ERPimg.Width \ ERPimg.Height, tmpY - tmpYS)
+            ERPimg.Dispose()
 
             ' Half a cell, 7 units, separates the title block from the first table.
             tmpY += HCellBase * 0.5
@@ -353,7 +357,9 @@ Partial Public Class frmMainScreen
             ' was declared with.
             For i As Integer = 0 To 2
 
+                TxtFontSm.Dispose()
                 If i = 2 Then
+                    TxtFont2.Dispose()
                     TxtFont2 = TitleBFont
                     TxtFontSm = New Font("Arial", 5, FontStyle.Bold)
                 Else
@@ -424,6 +430,8 @@ Partial Public Class frmMainScreen
 
             For i As Integer = 0 To 2
 
+                TxtFontSm.Dispose()
+
                 If i = 2 Then
                     TxtFont2 = TitleBFont
                     TxtFontSm = New Font("Arial", 5, FontStyle.Bold)
@@ -487,6 +495,8 @@ Partial Public Class frmMainScreen
 
                 For i As Integer = 0 To 2
 
+                    TxtFontSm.Dispose()
+
                     If i = 2 Then
                         TxtFont2 = TitleBFont
                         TxtFontSm = New Font("Arial", 5, FontStyle.Bold)
@@ -546,6 +556,8 @@ Partial Public Class frmMainScreen
                 e.Graphics.DrawString(gbDizionario(710) & " 5" & Chr(176) & "C (" & gbDizionario(711) & " D)", TitleBFont, System.Drawing.Brushes.White, leftMargin + ColSpacer, tmpY, AzAligner)
 
                 For i As Integer = 0 To 2
+
+                    TxtFontSm.Dispose()
 
                     If i = 2 Then
                         TxtFont2 = TitleBFont
@@ -607,6 +619,8 @@ Partial Public Class frmMainScreen
             e.Graphics.DrawString(gbDizionario(709) & " 43" & Chr(176) & "C (" & gbDizionario(711) & " 3)", TitleBFont, System.Drawing.Brushes.White, leftMargin + ColSpacer, tmpY, AzAligner)
 
             For i As Integer = 0 To 2
+
+                TxtFontSm.Dispose()
 
                 If i = 2 Then
                     TxtFont2 = TitleBFont
@@ -732,6 +746,14 @@ Partial Public Class frmMainScreen
         TxtFontB.Dispose()
         TitleBFont.Dispose()
         TitleFont.Dispose()
+        Txt5Font.Dispose()
+        TxtFontITitle.Dispose()
+        TxtFontTitle.Dispose()
+        TxtFont2.Dispose()
+        TxtFontSm.Dispose()
+        TxtFontSmB.Dispose()
+        TxtFontR.Dispose()
+        TxtFont6Title.Dispose()
         myPen.Dispose()
         AzAligner.Dispose()
     End Sub
