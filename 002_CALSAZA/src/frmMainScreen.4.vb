@@ -11,6 +11,7 @@ Partial Public Class frmMainScreen
         ' shrinks as DPI rises. For example, 144 DPI gives 1.5 and a font of about 5.33 pt. The
         ' same size is pushed to every secondary form so they all match this one.
         Dim dpiX As Double = g.DpiX / 96
+        g.Dispose()
         ' The scale mode is set to Font before the font is replaced, so the form rescales from the
         ' new font size.
         Me.AutoScaleMode = Windows.Forms.AutoScaleMode.Font
@@ -150,10 +151,10 @@ Partial Public Class frmMainScreen
     ''' </summary>
     Private Sub ApriSelezione(ByVal percorso As String)
             'Carico tutti i dati passati dall'apertura file
+            Dim r1 As StreamReader = Nothing
             Try
                 'gestione della versione del file di apertura
                 Dim versionGuide As String
-                Dim r1 As StreamReader
                 Dim version As String
 
                 ' The first line of the file must equal this header, which uses Major.Minor only.
@@ -167,8 +168,12 @@ Partial Public Class frmMainScreen
                     MsgBox("Warning: The version of this file is not compatible with the version of Welrevio Transcritical Cycle Simulation Software you are running. Some errors may occur.", vbCritical, "Welrevio Selection Software - CO2")
                 End If
 
+                Dim fileMinor As Integer
+                Dim versionParts() As String = Split(Mid(version & "", InStrRev(version & "", "v") + 1), ".")
+                If versionParts.Length < 2 OrElse Not Integer.TryParse(versionParts(1), fileMinor) Then fileMinor = My.Application.Info.Version.Minor
+
                 ' apertura standard dei dati quando non AIR CONDITION
-                If My.Application.Info.Version.Minor >= 11 Then
+                If fileMinor >= 11 Then
                     ' Each ReadLine consumes one line, converted implicitly from its text ("True",
                     ' "3", ...). The read order must match the writer line for line, or every
                     ' later field shifts.
@@ -476,6 +481,7 @@ Partial Public Class frmMainScreen
             Catch ex As Exception
                 ' Any failure while reading shows this message and requests exit. Application.Exit
                 ' does not return from this handler, so the statements after End Try still run.
+                If r1 IsNot Nothing Then r1.Close()
                 MsgBox("Impossibile leggere il file", vbCritical)
                 Application.Exit()
             End Try
