@@ -321,7 +321,11 @@ Partial Public Class frmMainScreen
                     pBox_info.Visible = True
                     ' info.png must exist under figures\logo in the startup folder, or the Bitmap
                     ' constructor throws.
-                    pBox_info.BackgroundImage = New Bitmap(Application.StartupPath & "\figures\logo\info.png")
+                    Dim oldInfoImage As Image = pBox_info.BackgroundImage
+                    Using infoSource As New Bitmap(Application.StartupPath & "\figures\logo\info.png")
+                        pBox_info.BackgroundImage = New Bitmap(infoSource)
+                    End Using
+                    If oldInfoImage IsNot Nothing Then oldInfoImage.Dispose()
                     pBox_info.BackgroundImageLayout = ImageLayout.Zoom
 
                     'inizializzazione valore sottoraffreddamento in aspirazione per compressore ad iniezione a vite 120 VSDi AX
@@ -574,11 +578,11 @@ Partial Public Class frmMainScreen
             box_Comp_5.Items.Clear()
             box_Comp_6.Items.Clear()
 
-            ' oldIndexComp(j) is the position in Compressori of the name slot j+1 showed before
+            ' oldIndexComp(j) ends as the position in the boxes of the name slot j+1 showed before
             ' the rebuild. It stays -1 when that name is gone.
             For i = 0 To Compressori.Count - 1
                 For j = 0 To 5
-                    If listaComp(j) = Compressori(i, "index").CName Then oldIndexComp(j) = i
+                    If listaComp(j) = Compressori(i, "index").CName OrElse (Compressori(i, "index").CName.StartsWith("$-") AndAlso listaComp(j) = Split(Compressori(i, "index").CName, "$-")(1)) Then oldIndexComp(j) = i
                 Next j
 
                 ' Names starting with "$" are listed only when Show_compTeko is set, and then
@@ -635,6 +639,10 @@ Partial Public Class frmMainScreen
                 End If
 
             Next i
+
+            For j = 0 To 5
+                If oldIndexComp(j) <> -1 Then oldIndexComp(j) = box_Comp_1.Items.IndexOf(listaComp(j))
+            Next j
 
             ' Both flags stay False while the six boxes are filled. They are set back to True
             ' before the final box_Comp_1 pick, and that order must be kept.
