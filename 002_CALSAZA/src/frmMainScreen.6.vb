@@ -75,7 +75,7 @@ Partial Public Class frmMainScreen
             box = Panel2.Controls("box_conn_" + n.ToString)
             ' The motor fields are set only when both lists have a selection; otherwise they are
             ' left as they are.
-            If box_pSupDisp.SelectedIndex <> -1 And box.SelectedIndex <> -1 Then
+            If box_powerSup.SelectedIndex <> -1 And box.SelectedIndex <> -1 Then
                 Ciclo(n).MotorAlimentazione = box_powerSup.SelectedItem.ToString
                 Ciclo(n).MotorDescription = box_powerSup.SelectedItem.ToString + "/" + box.SelectedItem.ToString
                 Ciclo(n).MotorConnessione = box.SelectedItem.ToString
