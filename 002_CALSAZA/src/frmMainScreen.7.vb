@@ -139,6 +139,7 @@ Partial Public Class frmMainScreen
                 gbOKCalcUnit = True
                 Ciclo.Clear()
                 Ciclo = New PerformanceTOT
+                nCompInput = 0
                 For i = 1 To 6
                     ' The inputs are re-read from the form after the unit choice.
                     If AcquisizioneSingleInput(Ciclo, i) Then nCompInput += 1
@@ -483,7 +484,7 @@ Partial Public Class frmMainScreen
             noteCount += 1
         End If
 
-        If ud_FS_1.Value <> 0 And ud_FS_1.Value <> 0 Then
+        If ud_FS_1.Value <> 0 Or Ciclo.Coll(1).VS <> 0 Then
             'Gestione dell'eventuale warning su A2L con inverter > 50Hz
             If Compressori.ModelDef = 100 AndAlso Not Ciclo.PTotalComp.CName.Contains("AXY") AndAlso (Ciclo.PTotalComp.Refrigerant = "R1234ze" OrElse Ciclo.PTotalComp.Refrigerant = "R1234yf" OrElse Ciclo.PTotalComp.Refrigerant = "R455A" OrElse Ciclo.PTotalComp.Refrigerant = "R454C") AndAlso gbUM(16).Unità = "50 Hz" Then
                 warning_A2L = True
