@@ -633,7 +633,7 @@ Partial Public Class frmMainScreen
                     ' critical pressure (divided by 100000) Tc is set to 30.97 °C; below it, Tc is
                     ' the saturation temperature in kelvin converted to °C.
                     If Compressori(0, "index").Type = "TK" Then
-                        If nuova_Tck >= p_crit("R744") / 100000 Then
+                        If gbUM(id_pu.U_Pressure).ReverseCustomUM(nuova_Tck) >= p_crit("R744") / 100000 Then
                             ud_Tc.Value = gbUM(id_pu.U_Temperature).CustomUM(30.97)
                         Else
                             'pressione minima condensazione = 50 bar, temperatura corrispondente circa -32°C
