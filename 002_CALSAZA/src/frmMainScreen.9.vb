@@ -50,6 +50,7 @@ Partial Public Class frmMainScreen
                 Dim r As New Region(gbCampo(i))
 
                 e.Graphics.IntersectClip(r)
+                r.Dispose()
             Next
             e.Graphics.FillRectangle(Brushes.LightGray, pBox_AppEnvelope.ClientRectangle)
             e.Graphics.ResetClip()
@@ -244,7 +245,7 @@ Partial Public Class frmMainScreen
                         e.Graphics.FillPath(Brushes.LightSteelBlue, gbRettangoliLegenda(i))
                         e.Graphics.DrawPath(MyPen, gbRettangoliLegenda(i))
                     ElseIf gbCampoOnlyCooling.Count > 0 Then
-                        e.Graphics.FillPath(Brushes.WhiteSmoke, gbRettangoliLegenda(i))
+                        e.Graphics.FillPath(If(Compressori.ModelDef = 158, Brushes.WhiteSmoke, Brushes.SteelBlue), gbRettangoliLegenda(i))
                         e.Graphics.DrawPath(MyPen, gbRettangoliLegenda(i))
                     End If
                 Next
@@ -280,6 +281,7 @@ Partial Public Class frmMainScreen
             ' one to keep the right and bottom edges inside the box.
             e.Graphics.DrawRectangle(System.Drawing.Pens.SteelBlue, .ClientRectangle.X, .ClientRectangle.Y, .Width - 1, .Height - 1)
         End With
+        MyPen.Dispose()
     End Sub
 
 
