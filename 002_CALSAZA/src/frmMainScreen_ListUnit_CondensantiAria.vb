@@ -95,12 +95,13 @@ Public Class ListaUnitàCondensantiAria
         Dim pw As String = "<DB_PASSWORD>"
         Dim percorso_CondAria As String = xPercorso & "frCond.mdb"
         Dim conn As OleDbConnection
-        Dim oleDbCmd As OleDbCommand
-        Dim oleDbDtr As OleDbDataReader
+        Dim oleDbCmd As OleDbCommand = Nothing
+        Dim oleDbDtr As OleDbDataReader = Nothing
 
         xLista.Clear()
         conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & percorso_CondAria & ";Jet OLEDB:Database Password=" & pw & ";Persist Security Info=False")
         conn.Open()
+        Try
 
         Dim qry As String = "SELECT tblUnit.key, tblUnit.key_serie,tblUnit.nome,tblUnit.comp, tblUnit.velRated_key,tblUnit.cond_1,tblUnit.vent_1,tblUnit.cond_2,tblUnit.vent_2,tblUnit.cond_3,tblUnit.vent_3,tblUnit.cond_4,tblUnit.vent_4,tblUnit.nVent,tblUnit.peso,tblUnit.PowerLevelNoise,tblUnit.Cert_Asercom,tblUnit.Ref_Cert_Asercom,tblDim.lunghezza,tblDim.larghezza,tblDim.altezza,tblDim.LunghezzaBase_D,tblDim.AltezzaCond_E,tblDim.interasse_F,tblDim.interasse_G,tblRic.nome,tblRic.volume,tblRub.rAsp,tblRub.rAspInch,tblRub.rLiq,tblRub.rLiqInch,tblRub.rLiqSep,tblRub.rLiqSepInch,tblFiles.PDF_50,tblFiles.PDF_60,tblFiles.Page_50,tblFiles.Page_60,tblFiles.Img1,tblFiles.Img2,tblFiles.Drawing2D,tblCarena.nome,tblCarena.lunghezza,tblCarena.larghezza,tblCarena.altezza,tblCarena.peso" & _
                     " FROM ((((tblUnit LEFT JOIN tblDim ON tblUnit.dim = tblDim.key) LEFT JOIN tblRic ON tblUnit.ric = tblRic.key) LEFT JOIN tblRub ON tblUnit.rub = tblRub.key) LEFT JOIN tblCarena ON tblUnit.carena = tblCarena.key) LEFT JOIN tblFiles ON tblUnit.files = tblFiles.key" & _
@@ -134,7 +135,7 @@ Public Class ListaUnitàCondensantiAria
                 .Name = oleDbDtr.Item("tblUnit.nome").ToString()
                 .nVent = CInt(oleDbDtr.Item("nVent").ToString())
                 .RicName = oleDbDtr.Item("tblRic.nome").ToString
-                .RicVolume = CDbl(oleDbDtr.Item("volume").ToString)
+                .RicVolume = DtN(oleDbDtr.Item("volume"))
                 .Altezza = DtN(oleDbDtr.Item("tblDim.altezza"))
                 .Lunghezza = DtN(oleDbDtr.Item("tblDim.lunghezza"))
                 .Larghezza = DtN(oleDbDtr.Item("tblDim.larghezza"))
@@ -168,9 +169,11 @@ Public Class ListaUnitàCondensantiAria
             End With
         Loop
         xCount = xLista.Count
-        conn.Close()
-        oleDbDtr.Close()
-        oleDbCmd.Dispose()
+        Finally
+            If oleDbDtr IsNot Nothing Then oleDbDtr.Close()
+            If oleDbCmd IsNot Nothing Then oleDbCmd.Dispose()
+            conn.Close()
+        End Try
         ' The folder path must be set on each sub-list before its CreateList call.
         xCompressori.percorso = xPercorso
         xCondensatori.percorso = xPercorso
@@ -416,7 +419,10 @@ Public Class ListaUnitàCondensantiAria
 
         For i = 0 To xLista.Count - 1
             ' velRatedKey is 1-based, while velIndex is a 0-based key offset.
+            Dim TcPrec As Double = xPerformance(1).Tc
+            xPerformance(1).Tc = Double.NaN
             CalcTc(i, Ta, xLista(i).velRatedKey - 1)
+            If Double.IsNaN(xPerformance(1).Tc) Then xPerformance(1).Tc = TcPrec : Continue For
             If xPerformance(1).FS = 1 Then
                 ' A unit is offered only with no calculation error and no compressor limit
                 ' violation.
@@ -458,6 +464,8 @@ Public Class ListaUnitàCondensantiAria
             Tc(i) = 0.0 : Q(i) = 0.0 : P(i) = 0.0 : COP(i) = 0.0
         Next
         With xPerformance(1)
+            Aux_ModeI = .Mode : Aux_ReferanceTI = .ReferanceT : Aux_Flag_OHI = .Flag_OH : Aux_EvOH_PercI = .EvOH_Perc : Aux_TaspI = .Tasp : Aux_SCI = .SC : Aux_Flag_EvOHI = .Flag_EvOH
+            Aux_FSI = .FS : Aux_VSI = .VS : Aux_StepValueI = .StepValue : Aux_RatioI = .Ratio : Aux_TeI = .Te
             ' With ReferanceT = 0, CalcTc compares capacities at Tc directly and does not work
             ' back from pressure.
             .Mode = 0 : .ReferanceT = 0
