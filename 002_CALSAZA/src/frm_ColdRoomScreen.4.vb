@@ -104,7 +104,7 @@ Partial Public Class frm_ColdRoomScreen
             lbl_CRmaxstock_UM.Text = .gbUM(11).Unità
             ud_CRairtemp.Value = Math.Max(Math.Min(.gbUM(5).CustomUM(.CRairtemp), ud_CRairtemp.Maximum), ud_CRairtemp.Minimum)
             ud_CRairtemp.DecimalPlaces = .gbUM(5).Precision
-            lbl_CRprodtemp_UM.Text = .gbUM(5).Unità
+            lbl_CRairtemp_UM.Text = .gbUM(5).Unità
             ud_CRairrelhum.Value = .CRairrelhum
             box_CRopenings.SelectedIndex = .boxCRopenings
             ' The opening count is loaded only for index 3. For other choices the control keeps
