@@ -550,18 +550,18 @@ Partial Public Class frm_ColdRoomScreen
         Dim carbsperc As Double = carbperc / 100 * fibperc
         Dim carbfperc As Double = carbperc - carbsperc
 
-        Dim cphp As Double = 2.0082 + 1.2089 * tproduct * 0.001 - 1.3129 * tproduct * 0.000001 * tproduct ^ 2
-        Dim cphf As Double = 1.9842 + 1.4733 * tproduct * 0.001 - 4.8008 * tproduct * 0.000001 * tproduct ^ 2
-        Dim cphc As Double = 1.5488 + 1.9625 * tproduct * 0.001 - 5.9399 * tproduct * 0.000001 * tproduct ^ 2
-        Dim cphff As Double = 1.8459 + 1.8306 * tproduct * 0.001 - 4.6509 * tproduct * 0.000001 * tproduct ^ 2
-        Dim cphaa As Double = 1.0926 + 1.8896 * tproduct * 0.001 - 3.6817 * tproduct * 0.000001 * tproduct ^ 2
+        Dim cphp As Double = 2.0082 + 1.2089 * tproduct * 0.001 - 1.3129 * 0.000001 * tproduct ^ 2
+        Dim cphf As Double = 1.9842 + 1.4733 * tproduct * 0.001 - 4.8008 * 0.000001 * tproduct ^ 2
+        Dim cphc As Double = 1.5488 + 1.9625 * tproduct * 0.001 - 5.9399 * 0.000001 * tproduct ^ 2
+        Dim cphff As Double = 1.8459 + 1.8306 * tproduct * 0.001 - 4.6509 * 0.000001 * tproduct ^ 2
+        Dim cphaa As Double = 1.0926 + 1.8896 * tproduct * 0.001 - 3.6817 * 0.000001 * tproduct ^ 2
 
         Dim cphaw As Double
         ' Water uses one polynomial at or above 0 and another below.
         If tproduct >= 0 Then
-            cphaw = 4.1289 - 9.0864 * tproduct * 0.00001 - 5.4731 * tproduct * 0.000001 * tproduct ^ 2
+            cphaw = 4.1289 - 9.0864 * tproduct * 0.00001 - 5.4731 * 0.000001 * tproduct ^ 2
         Else
-            cphaw = 4.1289 - 5.3062 * tproduct * 0.001 - 9.9516 * tproduct * 0.0001 * tproduct ^ 2
+            cphaw = 4.1289 - 5.3062 * tproduct * 0.001 - 9.9516 * 0.0001 * tproduct ^ 2
         End If
 
         Dim cphai As Double = 2.0623 + 6.0769 * tproduct * 0.001
@@ -574,8 +574,8 @@ Partial Public Class frm_ColdRoomScreen
             wnf = wnf - wf
         End If
 
-        ' Components are combined with the same inverse sum as calcdensity.
-        calcspecheat = 1 / (wnf / 100 / cphaw + wf / 100 / cphai + protperc / 100 / cphp + fatperc / 100 / cphf + carbfperc / 100 / cphc + carbsperc / 100 / cphff + ashperc / 100 / cphaa)
+        ' Components are combined as a sum weighted by each component's mass fraction.
+        calcspecheat = wnf / 100 * cphaw + wf / 100 * cphai + protperc / 100 * cphp + fatperc / 100 * cphf + carbfperc / 100 * cphc + carbsperc / 100 * cphff + ashperc / 100 * cphaa
 
     End Function
 
