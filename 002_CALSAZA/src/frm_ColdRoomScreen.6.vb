@@ -45,8 +45,8 @@ Partial Public Class frm_ColdRoomScreen
     End Sub
 
     Private Sub cmd_CRprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_CRprint.Click
-        ' Errors are ignored so frm_print is still disposed.
-        On Error Resume Next
+        ' frm_print is disposed even when printing fails.
+        Try
 
         If frm_print.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The printer chosen here is kept on PrintDocument1 and used when printing from the
@@ -60,7 +60,11 @@ Partial Public Class frm_ColdRoomScreen
             End If
         End If
 
-        frm_print.Dispose()
+        Catch ex As Exception
+            Windows.Forms.MessageBox.Show(ex.Message)
+        Finally
+            frm_print.Dispose()
+        End Try
 
     End Sub
 
