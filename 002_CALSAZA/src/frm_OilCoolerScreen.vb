@@ -721,9 +721,8 @@ Public Class frm_OilCoolerScreen
     End Sub
 
     Private Sub cmd_Print_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Print.Click
-        ' Errors from any of the dialogs are ignored and execution continues, so frm_print is
-        ' still disposed.
-        On Error Resume Next
+        ' A failure in any of the dialogs is reported, and frm_print is still disposed.
+        Try
         If frm_print.ShowDialog = Windows.Forms.DialogResult.OK Then
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -733,6 +732,9 @@ Public Class frm_OilCoolerScreen
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         frm_print.Dispose()
     End Sub
 
@@ -800,7 +802,9 @@ Public Class frm_OilCoolerScreen
 
             sfRight.Alignment = StringAlignment.Far
             sfRight.LineAlignment = StringAlignment.Center
-            e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf"), marginoX, 50, 157, 64)
+            Using logo As Image = Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf")
+                e.Graphics.DrawImage(logo, marginoX, 50, 157, 64)
+            End Using
             Yposition4 = 134
             e.Graphics.DrawString("Welrevio Selection Software 3 v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision & " - " & Date.Today, titlefont2B, Brushes.SteelBlue, CInt(marginoX1), Yposition4, sfRight)
             Yposition4 += 8
@@ -895,6 +899,9 @@ Public Class frm_OilCoolerScreen
             subtitlefont.Dispose()
             defaultfontB.Dispose()
             titlefont2C.Dispose()
+            listfontB.Dispose()
+            pArial2.Dispose()
+            pArial3.Dispose()
             P.Dispose()
 
             sf.Dispose()
@@ -936,7 +943,7 @@ Public Class frm_OilCoolerScreen
         With frmMainScreen
             Try
                 ' If the file cannot be opened, the catch shows a message instead.
-                System.Diagnostics.Process.Start(Application.StartupPath & "\doc\Info - Oil Coolers.pdf", 3)
+                System.Diagnostics.Process.Start(New ProcessStartInfo(Application.StartupPath & "\doc\Info - Oil Coolers.pdf") With {.WindowStyle = ProcessWindowStyle.Maximized})
             Catch
                 MsgBox("PDF " & .gbDizionario.Desc2(281), MsgBoxStyle.Critical)
             End Try
