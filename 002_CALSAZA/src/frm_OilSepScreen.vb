@@ -172,7 +172,7 @@ Public Class frm_OilSepScreen
     End Sub
 
     Private Sub cmd_Print_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Print.Click
-        On Error Resume Next
+        Try
         Dim Dialog_var As Integer
         ' The print dialog and preview open only after frm_print returns OK. Printing itself
         ' starts from the preview.
@@ -187,6 +187,9 @@ Public Class frm_OilSepScreen
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         ' Disposing the default instance means the next click gets a new frm_print.
         frm_print.Dispose()
     End Sub
@@ -244,7 +247,9 @@ Public Class frm_OilSepScreen
 
         'Stampo testatina pagina
         'stampo logo
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf"), gbLeftPos, 50, 157, 64)
+        Using logo As Image = Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf")
+            e.Graphics.DrawImage(logo, gbLeftPos, 50, 157, 64)
+        End Using
 
         'Scritta in alto a destra
         cur_y = 134
@@ -362,8 +367,18 @@ Public Class frm_OilSepScreen
         font10.Dispose()
         font12b.Dispose()
         font12i.Dispose()
+        font14b.Dispose()
+        font18.Dispose()
+        font20b.Dispose()
+        font20i.Dispose()
+        font30b.Dispose()
+        font30ns.Dispose()
+        font12bns.Dispose()
         RighePen.Dispose()
+        gbBluePen2.Dispose()
         sf_DestraC.Dispose()
+        sf_CentroC.Dispose()
+        sf_DestraA.Dispose()
 
     End Sub
 
@@ -413,7 +428,10 @@ Public Class frm_OilSepScreen
         With frmMainScreen
             Try
                 ' Any failure to start the PDF is reported with one message.
-                Process.Start(Application.StartupPath & "\doc\" & .SeparatoriOlio.PDF, ProcessWindowStyle.Maximized)
+                PDF1.StartInfo.FileName = Application.StartupPath & "\doc\" & .SeparatoriOlio.PDF
+                PDF1.StartInfo.UseShellExecute = True
+                PDF1.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
+                PDF1.Start()
             Catch
                 MsgBox("PDF " & frmMainScreen.gbDizionario.Desc2(281), MsgBoxStyle.Critical)
             End Try
