@@ -167,7 +167,7 @@ Partial Class frm_info
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.ClientSize = New System.Drawing.Size(1018, 661)
+        Me.ClientSize = New System.Drawing.Size(1018, 727)
         Me.Controls.Add(Me.tblPerformanceDetails)
         Me.Controls.Add(Me.tblPerformance)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
