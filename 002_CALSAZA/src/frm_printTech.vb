@@ -153,7 +153,7 @@ Public Class frm_printTech
             ' Uses the same test that enables the box in Load, so the oil cooler is not ticked
             ' when it is disabled.
             If ck_oilCool.Visible Then ck_oilCool.Checked = frmMainScreen.box_Refrigerant.SelectedItem <> "R717" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R290" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R600a" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R1234yf" AndAlso frmMainScreen.Ciclo.PTotalComp.OilCoolingCapacity_FS <> 0
-            If ck_oilSep.Visible Then ck_oilSep.Checked = frmMainScreen.box_Refrigerant.SelectedItem <> "R717" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R290" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R600a" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R1234yf"
+            If ck_oilSep.Visible Then ck_oilSep.Checked = frmMainScreen.box_Refrigerant.SelectedItem <> "R717" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R290" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R600a" AndAlso frmMainScreen.box_Refrigerant.SelectedItem <> "R1234yf" AndAlso frmMainScreen.cmd_OilSep.Visible
             If ck_PI.Visible Then ck_PI.Checked = True
         Else
             ' Hidden or disabled boxes count as ticked here. Sections are cleared only when all
