@@ -26,7 +26,7 @@ Module goldenSection
                 maxX = x2
             End If
 
-        Loop Until Math.Abs(x1 - x2) <= toll
+        Loop Until x2 - x1 <= toll
 
         'Valore effettivo dell'estremante
         Dim result As Double = (x1 + x2) / 2
