@@ -24,6 +24,7 @@ Module LibreriaUtility
     Public Sub RecuperaImmagineDiQualità(ByRef p As PictureBox, ByRef Grafico As Image)
         Grafico = New Bitmap(p.Width, p.Height)
         Dim r As New Rectangle(0, 0, p.Width, p.Height)
+        Grafico.Dispose()
         ' Grafico ends up as the control's own Image object, not a copy, and is Nothing when the
         ' box shows no image.
         Grafico = p.Image
