@@ -132,7 +132,9 @@ Partial Public Class frm_ColdRoomScreen
         sf_DestraC.LineAlignment = StringAlignment.Center
 
         'Stampo testatina pagina
-        e.Graphics.DrawImage(Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf"), gbLeftPos, 50, 157, 64)
+        Using logo As Image = Image.FromFile(Application.StartupPath & "\figures\logo\Logo_welrevio.emf")
+            e.Graphics.DrawImage(logo, gbLeftPos, 50, 157, 64)
+        End Using
         cur_y = 134
         e.Graphics.DrawString("Welrevio Selection Software 3 v" & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision & " - " & Date.Today,
                               font12i, Brushes.SteelBlue, gbRightPos, cur_y, sf_DestraC)
