@@ -255,7 +255,11 @@ Partial Public Class frmMainScreen
             End If
             pBox_info.Visible = True
             ' The icon is read from disk on every change; a missing file throws here.
-            pBox_info.BackgroundImage = New Bitmap(Application.StartupPath & "\figures\logo\info.png")
+            Dim oldInfoImage As Image = pBox_info.BackgroundImage
+            Using infoSource As New Bitmap(Application.StartupPath & "\figures\logo\info.png")
+                pBox_info.BackgroundImage = New Bitmap(infoSource)
+            End Using
+            If oldInfoImage IsNot Nothing Then oldInfoImage.Dispose()
             pBox_info.BackgroundImageLayout = ImageLayout.Zoom
             ' For model 120 the subcooling is forced to zero, converted to the displayed unit, and
             ' locked.
@@ -322,8 +326,7 @@ Partial Public Class frmMainScreen
 #Region "pagina stampa"
 
     Private Sub cmd_Print_Click(sender As Object, e As EventArgs) Handles cmd_Print.Click
-        ' Any error from this point on is silently skipped, including failures in the dialogs.
-        On Error Resume Next
+        Try
         If frm_printTech.ShowDialog = Windows.Forms.DialogResult.OK Then
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -335,11 +338,14 @@ Partial Public Class frmMainScreen
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         frm_print.Dispose()
     End Sub
 
     Private Sub mPrint_Click(sender As Object, e As EventArgs) Handles mPrint.Click
-        On Error Resume Next
+        Try
         If frm_printTech.ShowDialog = Windows.Forms.DialogResult.OK Then
             PrintDialog1.Document = PrintDocument1
             If PrintDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -349,6 +355,9 @@ Partial Public Class frmMainScreen
                 PrintPreviewDialog1.ShowDialog()
             End If
         End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         frm_print.Dispose()
     End Sub
 
