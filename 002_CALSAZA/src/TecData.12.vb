@@ -410,13 +410,13 @@ Partial Public Class TecData
 
     End Sub
     ''' <summary>
-    ''' On Error Resume Next silences any error from the dialogs, so the Dispose call at the end
+    ''' An error from the dialogs is reported, and the Dispose call at the end
     ''' still runs. The preview opens only after both frm_printTech and the print dialog return OK,
     ''' and the settings chosen in the print dialog apply to the PrintDocument1 that the preview
     ''' then uses.
     ''' </summary>
     Private Sub cmd_print_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_print.Click
-        On Error Resume Next
+        Try
         If (frm_printTech.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             PrintDialog1.Document = PrintDocument1
             If (PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
@@ -428,6 +428,9 @@ Partial Public Class TecData
         End If
         ' Disposing the default form instance means the next access to frm_printTech builds a new
         ' one, so each print starts from fresh dialog state.
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
         frm_printTech.Dispose()
     End Sub
 
