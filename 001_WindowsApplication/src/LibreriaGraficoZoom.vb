@@ -230,7 +230,7 @@ Module LibreriaGraficoZoom
                             p.Label = "8=8s"
                         End If
                     Case "8s"
-                        If C.EcoConfig = True And C.Eco.isActive = True And (C.FGBOHConfig = 0 Or C.FGBOHConfig = 3 Or C.FGBOHConfig = 2) Then
+                        If C.EcoConfig = True And C.Eco.isActive = True And C.Eco.isECOIHE = True And (C.FGBOHConfig = 0 Or C.FGBOHConfig = 3 Or C.FGBOHConfig = 2) Then
                             p.Label = ""
                         End If
                     Case "8'"
