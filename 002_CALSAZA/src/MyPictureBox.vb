@@ -17,18 +17,23 @@ Public Class MyPictureBox
     Dim BordoX As Double = 30
     Dim BordoY As Double = 10
 
-    Dim xScalarX As Double = Width / (xMaxX - xMinX)
+    Dim xScalarX As Double = Width / (xMaxX - xMinX + BordoX)
     ''' <summary>
     ''' ScalarY is negative, so larger values are drawn higher on screen.
     ''' </summary>
-    Dim xScalarY As Double = Height / (xMinY - xMaxY)
+    Dim xScalarY As Double = Height / (xMinY - xMaxY - BordoY)
 
     Sub New()
 
     End Sub
 
+    Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
+        MyBase.OnResize(e)
+        ReScale()
+    End Sub
+
     ''' <summary>
-    ''' Only the range and border setters call this; resizing the control does not rescale. A zero
+    ''' The range and border setters and a resize call this. A zero
     ''' denominator gives an infinite scale, not an exception.
     ''' </summary>
     Private Sub ReScale()
