@@ -12,4 +12,10 @@ Public Class frmAbout
 
 
     End Sub
+
+    Private Sub frmAbout_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Dim logo As Image = pBox_Logo.Image
+        pBox_Logo.Image = Nothing
+        If logo IsNot Nothing Then logo.Dispose()
+    End Sub
 End Class
