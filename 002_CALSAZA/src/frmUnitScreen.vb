@@ -126,7 +126,15 @@ Public Class frmUnitScreen
         Me.Close()
         Exit Sub
 OpenError:
+        CloseWriterQuietly(fp)
         MsgBox("UM.txt not found", vbCritical)
+    End Sub
+
+    Private Sub CloseWriterQuietly(w As IO.StreamWriter)
+        Try
+            If w IsNot Nothing Then w.Close()
+        Catch
+        End Try
     End Sub
     Private Sub box_StandardSettings_SelectedIndexChanged(sender As Object, e As EventArgs) Handles box_StandardSettings.SelectedIndexChanged
         RefreshParameter()
