@@ -219,7 +219,9 @@ Partial Public Class TecData
     ''' </summary>
     Private Sub GestisciDocumentazione()
         Dim y As Integer = 25
-        TabDocumentation.Controls.Clear()
+        For k As Integer = TabDocumentation.Controls.Count - 1 To 0 Step -1
+            TabDocumentation.Controls(k).Dispose()
+        Next
         For Each s As String In frmMainScreen.Famiglie(frmMainScreen.gbFamigliaSelezionata, "index").Doc_list.Split(","c)
             Dim n As Integer = Val(s)
             If n < 1 OrElse n > frmMainScreen.numDoc OrElse bs.DocumentName(n) = "" Then Continue For
