@@ -86,11 +86,28 @@ Public Class CycleTests
         Dim wps As New List(Of WorkingPoint), note As String = ""
 
         Assert.True(c.Calc(wps, tk, sk, note))
-        Dim e1 = wps(c.id(wps, "E1")), flash = wps(c.id(wps, "3")).m * CDbl(wps(c.id(wps, "4")).Q)
+        Dim e1 = wps(c.id(wps, "E1")), w4 = wps(c.id(wps, "4")), flash = wps(c.id(wps, "3")).m * CDbl(w4.Q)
         Assert.Equal(flash, e1.m, 3)
+        ' the receiver inlet (4) blends liquid and vapour in entropy as in enthalpy
+        Dim pa As Double = w4.p * 100000
+        Dim sl As Double = LibreriaRefrigerante.s_B("R744", LibreriaRefrigerante.T_B("R744", pa)), sv As Double = LibreriaRefrigerante.s_D("R744", LibreriaRefrigerante.T_D("R744", pa))
+        Assert.Equal(sl + CDbl(w4.Q) * (sv - sl), w4.S, 0)
         Assert.True(c.P_Eco > 0)
         Assert.Equal(c.P_MT(0) + c.P_Eco, c.P_tot, 6)
         BilancioChiuso(c)
+    End Sub
+
+    <Fact>
+    Public Sub LimitCheck_EnvelopeOfAllEightVertices_InsideAndAbove()
+        Dim tk = CatalogoTK(), sk = CatalogoSK()
+        ' an envelope that fills the eight vertices of the limit table, with no closing x = y entry
+        For Each m In tk
+            m.Te_limit = {-20.0, -20, -10, 5, 15, 15, 5, -10} : m.Tc_limit = {35.0, 100, 120, 120, 110, 56, 45, 35}
+        Next
+        Dim c = Booster(tk, sk)
+        Assert.Equal(-1, c.LimitCkCycle(tk, sk))
+        c.pHD = 125 ' above the 120 bar edge: MT level (1) out of limits
+        Assert.Equal(1, c.LimitCkCycle(tk, sk))
     End Sub
 
     <Fact>

@@ -105,4 +105,37 @@ Public Class HandlersTests
         f.Close()
     End Sub
 
+    <Fact>
+    Public Sub Units_PressureInMPa_SubcriticalKeepsTheCondensingTemperature_EnvelopeAxisHoldsTheLimits()
+        Dim um2 As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments) & "\PRIBEVIO-CO2\UM2.txt"
+        Dim salvato As Byte() = File.ReadAllBytes(um2)
+        Dim f = Principale()
+        f.opt_SK.Checked = True
+        ' Options > Units: the pressure in MPa, then Save
+        Dim dialogo = WindowsApplication.My.MyProject.Forms.frmUnitScreen
+        Dim scegli As EventHandler = Sub(s, e)
+                                         Try
+                                             Dim box = CType(dialogo.Controls("box_7"), ComboBox)
+                                             box.SelectedIndex = box.Items.IndexOf("MPa")
+                                             dialogo.cmd_Save.PerformClick()
+                                         Finally
+                                             dialogo.Close()
+                                         End Try
+                                     End Sub
+        AddHandler dialogo.Shown, scegli
+        Try
+            f.mUnits.PerformClick()
+        Finally
+            RemoveHandler dialogo.Shown, scegli
+            File.WriteAllBytes(um2, salvato)
+        End Try
+        Assert.Equal("MPa", f.gbUM(7).Unità)
+        Assert.Equal("Condensing Temperature [" & f.gbUM(5).Unità & "]:", f.lbl_pHD.Text)
+        Assert.Equal("Intermediate Pressure [MPa]:", f.lbl_pMD.Text)
+        ' the booster's envelope reaches down to a condensing temperature of -25 °C (1.67 MPa): the axis starts a step (1 MPa) below
+        Dim pMin As Double = LibreriaRefrigerante.p_D("R744", 273.15 - 25) / 1000000
+        Assert.InRange(LibreriaGraficaEnvelope.gbMinY, pMin - 1, pMin)
+        f.Close()
+    End Sub
+
 End Class
