@@ -2,7 +2,7 @@
 ' the air-unit mode and the Info window.
 Public Class MainScreenTests
 
-    Private Shared Function Principale(Optional famiglia As String = Nothing) As frmMainScreen
+    Friend Shared Function Principale(Optional famiglia As String = Nothing) As frmMainScreen
         CALSAZA.My.MyProject.Forms.frmMainScreen.Close() ' one left open by another test would keep its family
         Dim start = CALSAZA.My.MyProject.Forms.frmStartScreen
         start.Show()
