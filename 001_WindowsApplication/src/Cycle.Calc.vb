@@ -2,7 +2,7 @@ Partial Public Class Cycle
 
     ' ------------------------------------------------------
     ' Entry points of the cycle: Calc (check, seasonal and after a selection) and Selection.
-    ' They build the state points and hand them to the routines of Cycle.vb ... Cycle.14.vb,
+    ' They build the state points and hand them to the routines of the other Cycle partial files,
     ' chosen by the configuration flags (ConfigInt, EcoConfig, FGBOHConfig, Ejector, C(5)).
     ' Pressures in bar, temperatures in °C, enthalpies in J/kg, mass flows in kg/h, results in W.
     ' ------------------------------------------------------

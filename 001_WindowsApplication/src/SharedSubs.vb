@@ -1,5 +1,5 @@
 ''' <summary>
-''' Helpers shared by the Cycle partials (Cycle.14.vb imports this module).
+''' Helpers shared by the Cycle partials (Cycle.ChecksAndProperties.vb imports this module).
 ''' </summary>
 Module SharedSubs
 
@@ -11,7 +11,7 @@ Module SharedSubs
 End Module
 
 ''' <summary>
-''' Values of Cycle.FGBOHConfig (layout of the flash gas by-pass overheating), as Cycle.10.vb sets them
+''' Values of Cycle.FGBOHConfig (layout of the flash gas by-pass overheating), as CalcEnthalpyH1_Seasonal sets them
 ''' from FGBOHConfigSeas: 1 heats the flash gas on the high pressure line (3'), 2 on the intermediate
 ''' pressure line (4'), 3 on the liquid line (5'').
 ''' </summary>
