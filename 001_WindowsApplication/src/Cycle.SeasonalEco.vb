@@ -28,10 +28,10 @@ Partial Public Class Cycle
         Dim q As Double
         Dim i As Integer
         Dim Comp1 As Integer
-        Dim sSuctionPress, sDischargePress, sSuctionV, sDischargeV As Double
-        ' Despite its name this holds the mass flow at point "1", the demand that the fixed and
-        ' variable speed units together must cover.
-        sSuctionPress = p(id(p, "1")).m
+        Dim sSuctionMassFlow, sDischargePress, sSuctionV, sDischargeV As Double
+        ' The mass flow at point "1", the demand that the fixed and variable speed units together
+        ' must cover.
+        sSuctionMassFlow = p(id(p, "1")).m
         sDischargePress = p(id(p, "0")).p
         q = p(id(p, "3")).p
         sSuctionV = p(id(p, "1")).D
@@ -58,7 +58,7 @@ Partial Public Class Cycle
                 capa(i) = 1
                 ' The \ operator rounds both operands to Long before dividing, so this counts
                 ' whole fixed-speed units; e.g. a demand of 1000 and a unit of 300 give 3.
-                fs(i) = sSuctionPress \ (mPresq(i) * Compr1(i).MotorFactor)
+                fs(i) = sSuctionMassFlow \ (mPresq(i) * Compr1(i).MotorFactor)
                 ' The loop stops once a variable-speed frequency of at least minStepFreq is found
                 ' (-1), or when the fixed count drops below zero.
                 While fs(i) >= 0 AndAlso Not isGapq(i) = -1
@@ -66,7 +66,7 @@ Partial Public Class Cycle
                     ' carry part of the load.
                     If fs(i) > 0 Then fs(i) -= 1 'non sono capace di usare il -- di default
                     volGap(i) = fs(i) * mPresq(i) * Compr1(i).MotorFactor
-                    dV(i) = (sSuctionPress - volGap(i)) / capa(i)
+                    dV(i) = (sSuctionMassFlow - volGap(i)) / capa(i)
                     ' Scans whole frequencies upward for the lowest one that covers dV. The
                     ' assignment forces an early exit, and Next still increments the counter
                     ' afterwards.
@@ -83,9 +83,9 @@ Partial Public Class Cycle
 
                     ' If the units still fall short at that frequency, a fixed unit is added back
                     ' and the frequency is searched again.
-                    If sSuctionPress > (mPresq(i) * fs(i) * Compr1(i).MotorFactor + mPresq(i) * Compr1(i).FrequencyFactorQ(sDischargePress, q, stepParz(i)) * capa(i)) Then
+                    If sSuctionMassFlow > (mPresq(i) * fs(i) * Compr1(i).MotorFactor + mPresq(i) * Compr1(i).FrequencyFactorQ(sDischargePress, q, stepParz(i)) * capa(i)) Then
                         fs(i) += 1
-                        dV(i) = (sSuctionPress - fs(i) * mPresq(i) * Compr1(i).MotorFactor) / capa(i)
+                        dV(i) = (sSuctionMassFlow - fs(i) * mPresq(i) * Compr1(i).MotorFactor) / capa(i)
                         For tmpfreq = minFreq To maxFreq(i)
                             If dV(i) <= mPresq(i) * Compr1(i).FrequencyFactorQ(sDischargePress, q, tmpfreq) Then
                                 stepParz(i) = tmpfreq
