@@ -33,7 +33,7 @@ Partial Public Class frm_Main
             Dim Vc, rho As Double
             Dim Ho, H1, hHR1, h2 As Double '(£¡£)11_04_2013
             Dim h1Boost, h2Boost, hTinBoost As Double 'Dichiarazioni variabili ciclo boost (£¡£)11_04_2013
-            Dim Qboost, PowerBoost, [To], hTout, hE0, hInEco, hOutEco, mInEco, hMT1MT, hLT1LT, hLT2LT, rhoSuc As Double
+            Dim Qboost, PowerBoost, [To], pHDTrial, hE0, hInEco, hOutEco, mInEco, hMT1MT, hLT1LT, hLT2LT, rhoSuc As Double
             Dim mHR, MaxmHR, TGc As Double
 
             ' The search ceiling for the high-side pressure in bar is the lower of the
@@ -62,15 +62,15 @@ Partial Public Class frm_Main
             Dim ncicli As Integer = 0, ciclo_flag As Integer = 0, ch As Boolean = False, conh As Boolean = False
             Dim h01, h02, hEnd As Double, betaEnd As Double = 0.0001
 #End Region
-            ' hTout holds the high-side pressure being tried, not an enthalpy. It starts from the
-            ' incoming pHD so that the first pass rates the cycle as given.
-            hTout = .pHD
+            ' The high-side pressure being tried starts from the incoming pHD, so that the first pass
+            ' rates the cycle as given.
+            pHDTrial = .pHD
             pintermalt = 0
             h1Boost = 0
             MaxmHR = 0
             Dim phd_set As Double = MaxHR
             ' pHD is pushed to the ceiling only so that LimitCkCycle can check compressor limits
-            ' there. The loop restores pHD from hTout on every pass.
+            ' there. The loop restores pHD from pHDTrial on every pass.
             .pHD = MaxHR
             If .EcoConfig Then
                 ritorno = .LimitCkCycle(Compressors, SK_Compressors, True)
@@ -82,7 +82,7 @@ Partial Public Class frm_Main
             If .pHD < phd_set Then MaxHR = .pHD
 
             Do
-                .pHD = hTout
+                .pHD = pHDTrial
                 ' From the second pass on, pHD has moved, so the intermediate pressure and the
                 ' economizer state are worked out again for the new high side.
                 If ciclo_flag > 0 AndAlso ciclo(4) Then
@@ -128,8 +128,8 @@ Partial Public Class frm_Main
                     .Subcooling = .Tc - .THD
                     .TK_Application = False
                 End If
-                hTout = .pHD
-                WPs(.id(WPs, "3'")).Calc("Tp", .THD, hTout)
+                pHDTrial = .pHD
+                WPs(.id(WPs, "3'")).Calc("Tp", .THD, pHDTrial)
                 Calcolocicloideale(ciclo, WPs, CompTK, CompSK, Tamb, mCalc, powComp, rho, Vc, [To], harmotore, Ho)
 
                 '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -153,17 +153,17 @@ Partial Public Class frm_Main
                 ' qui sotto controllo un passaggio in transcritico quando la pressione di alta coincide con quella interemdia
                 '
                 If Not ciclo(0) Then
-                    If hInEco = 0 AndAlso hTout >= MaxHR Then
+                    If hInEco = 0 AndAlso pHDTrial >= MaxHR Then
                         mInEco = Q0
                     End If
                 End If
 
                 '********************************************
-                hHR1 = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR1_Target(1) + apHR + 273.15, hTout * 100000)
-                hMT1MT = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR1_Target(0) + apHR + 273.15, hTout * 100000) '(£¡£)13_06_2013
-                h2 = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR2_Target(1) + apHR + 273.15, hTout * 100000)
-                hLT2LT = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR2_Target(0) + apHR + 273.15, hTout * 100000) '(£¡£)13_06_2013
-                hE0 = LibreriaRefrigerante.h_Tp(.Refrigerant, .THD + 273.15, hTout * 100000)
+                hHR1 = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR1_Target(1) + apHR + 273.15, pHDTrial * 100000)
+                hMT1MT = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR1_Target(0) + apHR + 273.15, pHDTrial * 100000) '(£¡£)13_06_2013
+                h2 = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR2_Target(1) + apHR + 273.15, pHDTrial * 100000)
+                hLT2LT = LibreriaRefrigerante.h_Tp(.Refrigerant, .T_HR2_Target(0) + apHR + 273.15, pHDTrial * 100000) '(£¡£)13_06_2013
+                hE0 = LibreriaRefrigerante.h_Tp(.Refrigerant, .THD + 273.15, pHDTrial * 100000)
                 ' H1 is the enthalpy left after the first recovery duty, which is given in kW. For
                 ' example, Ho = 480000 J/kg, a 50 kW target and mWork = 0.5 kg/s give H1 = 480000
                 ' - 100000 = 380000 J/kg.
@@ -184,14 +184,14 @@ Partial Public Class frm_Main
                 '(£¡£)07_06_2014
                 'verifico se sondino E0 misura temperatura tubo obliquo con vap saturo o cotroll. di sovraris.
                 If ((hMT1MT > H1 AndAlso System.Math.Abs(hMT1MT / H1 - 1) > betaEnd) OrElse _
-             (H1 > hMT1MT AndAlso System.Math.Abs(H1 / hMT1MT - 1) > betaEnd AndAlso ncicli <> 1) OrElse Ho < hHR1 AndAlso hTout < MaxHR) _
+             (H1 > hMT1MT AndAlso System.Math.Abs(H1 / hMT1MT - 1) > betaEnd AndAlso ncicli <> 1) OrElse Ho < hHR1 AndAlso pHDTrial < MaxHR) _
              AndAlso (.Q_HR_Target(0) > 0 AndAlso Not conh) Then 'conh serve a verificare che isola transcritico qd disposto condensatore in secondo stage (£¡£)29_01_2014
 
                     ' ch is set only on the pass after the jump to the ceiling, so it means the
                     ' target was still missed at maximum pressure.
                     If ncicli = 1 AndAlso ciclo_flag = 1 Then ch = True
 
-                    If hTout >= MaxHR AndAlso ch Then
+                    If pHDTrial >= MaxHR AndAlso ch Then
 
                         ' At the ceiling the pressure cannot rise further, so the recovery mass
                         ' flow is solved directly from the first-stage duty.
@@ -233,7 +233,7 @@ Partial Public Class frm_Main
                             TGc = CalcoloToutGC(ciclo, Tamb, mHR, Q0) '(£¡£)10_04_2013
                             .THD = LibreriaRefrigerante.T_ph(.Refrigerant, .pHD * 100000, TGc) - 273.15
 
-                            WPs(.id(WPs, "3'")).Calc("ph", hTout, TGc)
+                            WPs(.id(WPs, "3'")).Calc("ph", pHDTrial, TGc)
                         End If
                     Else
                         ' This is a bisection on the high-side pressure. The first step jumps to
@@ -243,21 +243,21 @@ Partial Public Class frm_Main
                         If ncicli = 1 Then
                             h01 = Math.Max(pHRmin, .pHD)
                             h02 = MaxHR
-                            hTout = h02
+                            pHDTrial = h02
 
                         ElseIf ncicli = 2 Then
-                            hTout = (h01 + h02) / 2
+                            pHDTrial = (h01 + h02) / 2
                             If .Q_HR_Target(1) > 0 Then conh = True
                         Else
                             ' If the target is still missed, the lower bound moves up, otherwise
                             ' the upper bound moves down. For example, bounds of 80 and 100 bar
                             ' give 90 bar, then 95 or 85 bar.
                             If hMT1MT > H1 OrElse Ho < hHR1 Then
-                                h01 = hTout
-                                hTout = (hTout + h02) / 2
+                                h01 = pHDTrial
+                                pHDTrial = (pHDTrial + h02) / 2
                             Else
-                                h02 = hTout
-                                hTout = (h01 + hTout) / 2
+                                h02 = pHDTrial
+                                pHDTrial = (h01 + pHDTrial) / 2
                             End If
                         End If
                     End If
@@ -270,10 +270,10 @@ Partial Public Class frm_Main
                     H1 = H1 - .Q_HR_Target(1) * 1000 / mWork
 
                     If hLT2LT > H1 AndAlso (System.Math.Abs(hLT2LT / H1 - 1) > betaEnd) OrElse (H1 > hLT2LT _
-                           AndAlso System.Math.Abs(H1 / hLT2LT - 1) > betaEnd AndAlso ncicli <> 1) OrElse (hHRoutput(0) < h2 AndAlso hTout < MaxHR) Then
+                           AndAlso System.Math.Abs(H1 / hLT2LT - 1) > betaEnd AndAlso ncicli <> 1) OrElse (hHRoutput(0) < h2 AndAlso pHDTrial < MaxHR) Then
 
                         If ncicli = 1 AndAlso ciclo_flag = 1 Then ch = True
-                        If hTout >= MaxHR AndAlso ch Then
+                        If pHDTrial >= MaxHR AndAlso ch Then
 
                             ' This is the same duty-weighted split as in the first-stage case,
                             ' because both exchangers share one mass flow.
@@ -297,25 +297,25 @@ Partial Public Class frm_Main
 
                                 TGc = CalcoloToutGC(ciclo, Tamb, mHR, Q0) '(£¡£)10_04_2013
                                 .THD = LibreriaRefrigerante.T_ph(.Refrigerant, .pHD * 100000, TGc) - 273.15
-                                WPs(.id(WPs, "3'")).Calc("ph", hTout, TGc)
+                                WPs(.id(WPs, "3'")).Calc("ph", pHDTrial, TGc)
                             End If
                         Else
                             ncicli = ncicli + 1
                             If ncicli = 1 Then
                                 h01 = Math.Max(pHRmin, .pHD)
                                 h02 = MaxHR
-                                hTout = h02
+                                pHDTrial = h02
 
                             ElseIf ncicli = 2 Then
-                                hTout = (h01 + h02) / 2
+                                pHDTrial = (h01 + h02) / 2
                                 conh = True
                             Else
                                 If hLT2LT > H1 OrElse hHRoutput(0) < h2 Then
-                                    h01 = hTout
-                                    hTout = (hTout + h02) / 2
+                                    h01 = pHDTrial
+                                    pHDTrial = (pHDTrial + h02) / 2
                                 Else
-                                    h02 = hTout
-                                    hTout = (h01 + hTout) / 2
+                                    h02 = pHDTrial
+                                    pHDTrial = (h01 + pHDTrial) / 2
                                 End If
                             End If
                         End If
@@ -324,13 +324,13 @@ Partial Public Class frm_Main
                         ' In this single-line If, both statements after Else belong to the Else.
                         ' If the target was met right after the jump to the ceiling, the search
                         ' drops back to the lower bound instead of exiting.
-                        If ncicli = 1 AndAlso ciclo_flag = 1 Then hTout = h01 Else hHRoutput(1) = H1 : uscita = True
+                        If ncicli = 1 AndAlso ciclo_flag = 1 Then pHDTrial = h01 Else hHRoutput(1) = H1 : uscita = True
                     End If 'if hLT2LT>H1
                 Else
                     ' In this single-line If, both statements after Else belong to the Else. The
                     ' same fallback to the lower bound applies when only one recovery stage is
                     ' set.
-                    If ncicli = 1 AndAlso ciclo_flag = 1 Then hTout = h01 Else hHRoutput(0) = H1 : uscita = True
+                    If ncicli = 1 AndAlso ciclo_flag = 1 Then pHDTrial = h01 Else hHRoutput(0) = H1 : uscita = True
                 End If
 
                 ciclo_flag = ciclo_flag + 1
