@@ -328,7 +328,7 @@ Partial Public Class TecData
         'definizione variabili locali modulo
         Dim tev As Double
         Dim tek As Double
-        Dim pdis As Double
+        Dim TeEnd As Double
         Dim TcEnd As Double
         Dim stepW As Double
         Dim stepP As Double
@@ -376,8 +376,7 @@ Partial Public Class TecData
         Next
 
         tev = ud_TeStart.Value
-        ' pdis holds the Te end value, not a pressure.
-        pdis = ud_TeEnd.Value
+        TeEnd = ud_TeEnd.Value
         tek = ud_TcStart.Value
         TcEnd = ud_TcEnd.Value
         stepW = ud_TeInc.Value
@@ -431,9 +430,9 @@ Partial Public Class TecData
         Dim NTc As Integer
 
         'calcolo dei parametri intero utili allo sviluppo della tabella
-        Call Calc_NTE_NTC(tev, pdis, tek, TcEnd, stepW, stepP, NTe, NTc)
+        Call Calc_NTE_NTC(tev, TeEnd, tek, TcEnd, stepW, stepP, NTe, NTc)
 
-        For i = tev To pdis Step stepW
+        For i = tev To TeEnd Step stepW
             For j = TcEnd To tek Step -stepP
                 Application.DoEvents()
                 ' Each call appends one Te and one Tc to MemoryA and MemoryB, so the table writers
@@ -450,8 +449,8 @@ Partial Public Class TecData
 
         ' Te works the same way: from -30 to 10 with step 15 the loop gives -30, -15 and 0, and
         ' this block adds 10.
-        If Not ((pdis - tev) Mod stepW = 0) Then
-            i = pdis
+        If Not ((TeEnd - tev) Mod stepW = 0) Then
+            i = TeEnd
             For j = TcEnd To tek Step -stepP
                 Application.DoEvents()
                 Call AddData(MemoryA, MemoryB, Tabella, SingleComp, i, j, ck_freq.Checked)
@@ -476,7 +475,7 @@ Partial Public Class TecData
             'calcolo numero di colonne da assegnare
             InitTable(tblPerformanceDetails, (col.Sum() * (NTc + 1) + 1), (2 + NTe), 0)
             'assegnazione dei parametri
-            Call AddDataToTable_Parametri(tblPerformanceDetails, tev, pdis, tek, TcEnd, stepW, stepP, Tabella, SingleComp, ArrD, col)
+            Call AddDataToTable_Parametri(tblPerformanceDetails, tev, TeEnd, tek, TcEnd, stepW, stepP, Tabella, SingleComp, ArrD, col)
         End If
 
 
