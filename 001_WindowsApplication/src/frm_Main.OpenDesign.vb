@@ -25,7 +25,7 @@ Partial Public Class frm_Main
         ' These limits are saved so the Catch block can put them back if loading fails partway.
         Dim oldMinDP As Double = minDPint
         Dim oldMaxDP As Double = maxDPint
-        Dim rprsa As Integer
+        Dim fgasIndex As Integer
         ' Only the major and minor numbers appear here. The first line of the file is compared
         ' against this text.
         Dim progrVersion As String = "Welrevio Selection Software - Carbon Dioxide v" + My.Application.Info.Version.Major.ToString + "." + My.Application.Info.Version.Minor.ToString
@@ -70,10 +70,10 @@ Partial Public Class frm_Main
                     ud_THD.Value = gbUM(6).CustomUM(ModDecSeparator(myReader.ReadLine()))
                 End If
                 ck_FGas.Checked = ModDecSeparator(myReader.ReadLine())
-                rprsa = ModDecSeparator(myReader.ReadLine())
+                fgasIndex = ModDecSeparator(myReader.ReadLine())
                 ' Indices 0 to 2 are applied here. Indices 3 and above are applied only after ck_B
                 ' has been restored.
-                If rprsa < 3 Then box_FGas.SelectedIndex = rprsa
+                If fgasIndex < 3 Then box_FGas.SelectedIndex = fgasIndex
                 ud_pMD.Value = gbUM(7).CustomUM(ModDecSeparator(myReader.ReadLine()))
                 box_1MT_CN1.SelectedIndex = ModDecSeparator(myReader.ReadLine())
                 ud_1MT_FS1.Value = ModDecSeparator(myReader.ReadLine())
@@ -84,10 +84,10 @@ Partial Public Class frm_Main
                 ud_1MT_FS2.Value = ModDecSeparator(myReader.ReadLine())
                 ud_1MT_VS2.Value = ModDecSeparator(myReader.ReadLine())
                 ud_1MT_F2.Value = gbUM(9).CustomUM(ModDecSeparator(myReader.ReadLine()))
-                If rprsa < 3 Then
+                If fgasIndex < 3 Then
                     ud_1MT_t0.Value = gbUM(5).CustomUM(ModDecSeparator(myReader.ReadLine()))
                 Else
-                    ' With rprsa of 3 or more, this line is still consumed so that every later
+                    ' With fgasIndex of 3 or more, this line is still consumed so that every later
                     ' value stays aligned.
                     myReader.ReadLine()
                 End If
@@ -123,9 +123,9 @@ Partial Public Class frm_Main
                 ud_3MT_EvOH.Value = gbUM(6).CustomUM(ModDecSeparator(myReader.ReadLine()))
 
                 ck_B.Checked = ModDecSeparator(myReader.ReadLine())
-                ' This is the second half of the rprsa split. Together with the earlier check,
+                ' This is the second half of the fgasIndex split. Together with the earlier check,
                 ' exactly one of the two assignments runs.
-                If rprsa > 2 Then box_FGas.SelectedIndex = rprsa
+                If fgasIndex > 2 Then box_FGas.SelectedIndex = fgasIndex
                 box_B_CN1.SelectedIndex = ModDecSeparator(myReader.ReadLine())
                 ud_B_FS1.Value = ModDecSeparator(myReader.ReadLine())
                 ud_B_VS1.Value = ModDecSeparator(myReader.ReadLine())
