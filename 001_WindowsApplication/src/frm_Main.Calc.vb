@@ -498,7 +498,7 @@ Partial Public Class frm_Main
                 Dim T3 As Double = If(opt_TK.Checked, gbUM(5).ReverseCustomUM(ud_THD.Value), gbUM(5).ReverseCustomUM(ud_pHD.Value) - gbUM(6).ReverseCustomUM(ud_THD.Value))
                 Dim tLiq As Double = If(ck_FGas.Checked, LibreriaRefrigerante.T_D("R744", gbUM(7).ReverseCustomUM(ud_pMD.Value) * 100000) - 273.15, T3)
                 Dim tMT As Double = gbUM(5).ReverseCustomUM(ud_1MT_t0.Value)
-                Dim dT = Function(x As Double) CDbl(gbUM(6).CustomUM(Math.Max(0, x)))
+                Dim dT = Function(x As Double) gbUM(6).CustomUM(Math.Max(0, x))
                 If ck_IHEOHM.Checked Then Limita(ud_M_IHEOH, dT(T3 - tMT - gbUM(6).ReverseCustomUM(ud_1MT_EvOH.Value)), "MT IHE Superheating")
                 If ck_IHEOHB.Checked AndAlso ck_B.Checked Then Limita(ud_B_IHEOH, dT(tLiq - gbUM(5).ReverseCustomUM(ud_B_t0.Value) - gbUM(6).ReverseCustomUM(ud_B_EvOH.Value)), "LT IHE Superheating")
                 If ck_E_IHEOH.Checked AndAlso ck_FGas.Checked Then Limita(ud_E_IHEOH, dT(T3 - tLiq), "ECO IHE Superheating")

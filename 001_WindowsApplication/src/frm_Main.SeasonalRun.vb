@@ -1050,7 +1050,7 @@ Partial Public Class frm_Main
 
 
                                 'Building Chart
-                                ResSeas_chart.Series("reqQMT").Points.AddXY(iRow, CDbl(gbUM(0).CustomUM(CTemp.MT(0).Qtarget)))
+                                ResSeas_chart.Series("reqQMT").Points.AddXY(iRow, gbUM(0).CustomUM(CTemp.MT(0).Qtarget))
                                 ResSeas_chart.Series("reqQMT2").Points.AddXY(iRow, CDbl(tbl_Seasonal.Item("QMT2target", iRow).Value))
                                 ResSeas_chart.Series("reqQLT").Points.AddXY(iRow, CDbl(tbl_Seasonal.Item("QLTtarget", iRow).Value))
                                 ' Chart values are read back from this hour's grid row, so they
