@@ -1826,7 +1826,7 @@ Public Class Compressor
                     Case 75
                         x = TestLim(te_comp, tc, lx_Maroon(j), lx_Maroon(j + 1), ly_Maroon(j), ly_Maroon(j + 1))
                     Case 100
-                        If frmMainScreen.Compressori.ModelDef = 158 Then
+                        If frmMainScreen.Compressori.ModelDef = WelrevioModels.A209NKX_N Then
                             x = TestLim(te_comp, tc, lx_Inj(j), lx_Inj(j + 1), ly_Inj(j), ly_Inj(j + 1))
                         Else
                             x = 1
@@ -1865,7 +1865,7 @@ Public Class Compressor
                     Case 75
                         x = TestLim(te_comp, tc, lEcox_Maroon(j), lEcox_Maroon(j + 1), lEcoy_Maroon(j), lEcoy_Maroon(j + 1))
                     Case 100
-                        If frmMainScreen.Compressori.ModelDef = 158 Then
+                        If frmMainScreen.Compressori.ModelDef = WelrevioModels.A209NKX_N Then
                             x = TestLim(te_comp, tc, lEcox_Inj(j), lEcox_Inj(j + 1), lEcoy_Inj(j), lEcoy_Inj(j + 1))
                         Else
                             x = 1

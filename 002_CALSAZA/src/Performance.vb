@@ -317,7 +317,7 @@ Public Class Performance
         If isEco <> 0 AndAlso c.EcoEnable Then eco = 1
         If Not c.NewLimitCk(t0, pCond, eco) Then Return 1
         If VS > 0 AndAlso Not c.FrequencyLimitCk(t0, pCond, Frequency, eco) Then Return 1
-        If (StepValue <> 100 OrElse comps.ModelDef = 158) AndAlso Not c.StepLimitCk(t0, pCond, StepValue, eco) Then Return 1
+        If (StepValue <> 100 OrElse comps.ModelDef = WelrevioModels.A209NKX_N) AndAlso Not c.StepLimitCk(t0, pCond, StepValue, eco) Then Return 1
         If c.OH_max > 0 AndAlso OH > c.OH_max Then Return 1
         Return 0
     End Function

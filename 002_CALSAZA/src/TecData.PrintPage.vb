@@ -284,7 +284,7 @@ Partial Public Class TecData
                                 ' outlined in black instead of being filled steel blue. The pen is
                                 ' set again here because the partial-load colors may still be on
                                 ' it.
-                                If frmMainScreen.Compressori.ModelDef = 158 Then
+                                If frmMainScreen.Compressori.ModelDef = WelrevioModels.A209NKX_N Then
                                     e.Graphics.FillPath(Brushes.WhiteSmoke, gbCampoOnlyCooling(i))
 
                                     BlackPen.Width = 2
@@ -838,7 +838,7 @@ Partial Public Class TecData
 
                         If Not IsNothing(gbCampoOnlyCooling) And frmMainScreen.gbIsAirCondUnit = False Then
                             For i = 0 To gbCampoOnlyCooling.Count - 1
-                                If frmMainScreen.Compressori.ModelDef = 158 Then
+                                If frmMainScreen.Compressori.ModelDef = WelrevioModels.A209NKX_N Then
                                     e.Graphics.FillPath(Brushes.WhiteSmoke, gbCampoOnlyCooling(i))
 
                                     BlackPen.Width = 2

@@ -67,7 +67,7 @@ Partial Public Class frmMainScreen
                     ' Model 158 draws the only-cooling area as a WhiteSmoke fill with a black
                     ' outline. The legend rectangle pen uses black for the same model to
                     ' match.
-                    If Compressori.ModelDef = 158 Then
+                    If Compressori.ModelDef = WelrevioModels.A209NKX_N Then
                         e.Graphics.FillPath(Brushes.WhiteSmoke, gbCampoOnlyCooling(i))
                         MyPen.Width = 2
                         MyPen.Color = Color.Black
@@ -234,7 +234,7 @@ Partial Public Class frmMainScreen
             MyPen.DashStyle = Drawing2D.DashStyle.Solid
 
             ' This matches how the only-cooling area is drawn for model 158.
-            If Compressori.ModelDef = 158 Then
+            If Compressori.ModelDef = WelrevioModels.A209NKX_N Then
                 MyPen.Color = Color.Black
             Else
                 MyPen.Color = Color.LightSteelBlue
@@ -245,7 +245,7 @@ Partial Public Class frmMainScreen
                         e.Graphics.FillPath(Brushes.LightSteelBlue, gbRettangoliLegenda(i))
                         e.Graphics.DrawPath(MyPen, gbRettangoliLegenda(i))
                     ElseIf gbCampoOnlyCooling.Count > 0 Then
-                        e.Graphics.FillPath(If(Compressori.ModelDef = 158, Brushes.WhiteSmoke, Brushes.SteelBlue), gbRettangoliLegenda(i))
+                        e.Graphics.FillPath(If(Compressori.ModelDef = WelrevioModels.A209NKX_N, Brushes.WhiteSmoke, Brushes.SteelBlue), gbRettangoliLegenda(i))
                         e.Graphics.DrawPath(MyPen, gbRettangoliLegenda(i))
                     End If
                 Next

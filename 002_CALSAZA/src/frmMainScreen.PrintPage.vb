@@ -361,7 +361,7 @@ Partial Public Class frmMainScreen
                         'stampa solo per chiller
                         If Not IsNothing(gbCampoOnlyCooling) And gbIsSingleComp = True And gbIsAirCondUnit = False Then
                             For i = 0 To gbCampoOnlyCooling.Count - 1
-                                If Compressori.ModelDef = 158 Then
+                                If Compressori.ModelDef = WelrevioModels.A209NKX_N Then
                                     e.Graphics.FillPath(Brushes.WhiteSmoke, gbCampoOnlyCooling(i))
                                     MyPen.Width = 2
                                     MyPen.Color = Color.Black
