@@ -1,7 +1,7 @@
 Imports System.Drawing.Printing
 
 ''' <summary>
-''' Handlers of issue 16 driven through the forms (main screen opened on the first family of the
+''' Handlers driven through the forms (main screen opened on the first family of the
 ''' shipped DB, as frmStartScreen opens it); message boxes are closed as they come up.
 ''' </summary>
 Public Class HandlersTests

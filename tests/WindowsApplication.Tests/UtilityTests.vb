@@ -1,6 +1,6 @@
 Imports System.IO
 
-Public Class SmallGapsTests
+Public Class UtilityTests
 
     <Fact>
     Public Sub TabPageModule_HideAndShow_PutsPagesBackAtTheirIndex()
