@@ -194,7 +194,7 @@ Partial Public Class frmMainScreen
 
         Try
             ' A missing file also ends in the error message.
-            System.Diagnostics.Process.Start(myDir & "Updates\Aggiornamenti CALSAZA - " & x(0) & "_" & x(1) & " - " & myLan & ".pdf", 3)     'Opens pdf or doc
+            System.Diagnostics.Process.Start(New ProcessStartInfo(myDir & "Updates\Aggiornamenti CALSAZA - " & x(0) & "_" & x(1) & " - " & myLan & ".pdf") With {.WindowStyle = ProcessWindowStyle.Maximized})     'Opens pdf or doc
         Catch
             MsgBox("PDF " & gbDizionario.Desc2(281), vbCritical)
         End Try
