@@ -358,10 +358,7 @@ Partial Public Class TecData
         Try
             ' The bitmap is blank; the picture itself is painted in pbox_Drawing_Paint at gbZoom.
             ' Only this bitmap's size follows the zoom.
-            Dim OldImg As Image = pbox_Drawing.Image
-            pbox_Drawing.Image = New Bitmap(W, H)
-            If OldImg IsNot Nothing Then OldImg.Dispose()
-            pbox_Drawing.Refresh()
+            SostituisciImmagineDisegno(W, H)
         Catch ex As OutOfMemoryException
             ' When the larger bitmap cannot be allocated, the previous zoom is restored and its
             ' bitmap is built again.
@@ -381,6 +378,11 @@ Partial Public Class TecData
             gbZoom = gbZoom * 1.25
             Exit Sub
         End If
+        SostituisciImmagineDisegno(W, H)
+    End Sub
+
+    ''' <summary>Gives pbox_Drawing a blank bitmap of W x H and disposes the one it replaces.</summary>
+    Private Sub SostituisciImmagineDisegno(W As Integer, H As Integer)
         Dim OldImg As Image = pbox_Drawing.Image
         pbox_Drawing.Image = New Bitmap(W, H)
         If OldImg IsNot Nothing Then OldImg.Dispose()
@@ -420,10 +422,7 @@ Partial Public Class TecData
         Dim W As Integer = ImgHigh.Width * gbZoom
         Dim H As Integer = ImgHigh.Height * gbZoom
         If W < 1 Or H < 1 Then Exit Sub
-        Dim OldImg As Image = pbox_Drawing.Image
-        pbox_Drawing.Image = New Bitmap(W, H)
-        If OldImg IsNot Nothing Then OldImg.Dispose()
-        pbox_Drawing.Refresh()
+        SostituisciImmagineDisegno(W, H)
     End Sub
 
     Private Sub panel_Drawing_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles panel_Drawing.Paint

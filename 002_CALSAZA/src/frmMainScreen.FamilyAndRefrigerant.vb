@@ -319,13 +319,7 @@ Partial Public Class frmMainScreen
                     End If
 
                     pBox_info.Visible = True
-                    ' info.png must exist under figures\logo in the startup folder, or the Bitmap
-                    ' constructor throws.
-                    Dim oldInfoImage As Image = pBox_info.BackgroundImage
-                    Using infoSource As New Bitmap(Application.StartupPath & "\figures\logo\info.png")
-                        pBox_info.BackgroundImage = New Bitmap(infoSource)
-                    End Using
-                    If oldInfoImage IsNot Nothing Then oldInfoImage.Dispose()
+                    CaricaIconaInfo()
                     pBox_info.BackgroundImageLayout = ImageLayout.Zoom
 
                     'inizializzazione valore sottoraffreddamento in aspirazione per compressore ad iniezione a vite 120 VSDi AX
@@ -739,6 +733,19 @@ Partial Public Class frmMainScreen
 
         End With
 
+    End Sub
+
+    ''' <summary>
+    ''' Shows info.png in pBox_info from a copy, so the file is not kept locked, and disposes the
+    ''' icon it replaces. info.png must exist under figures\logo in the startup folder, or the
+    ''' Bitmap constructor throws.
+    ''' </summary>
+    Private Sub CaricaIconaInfo()
+        Dim oldInfoImage As Image = pBox_info.BackgroundImage
+        Using infoSource As New Bitmap(Application.StartupPath & "\figures\logo\info.png")
+            pBox_info.BackgroundImage = New Bitmap(infoSource)
+        End Using
+        If oldInfoImage IsNot Nothing Then oldInfoImage.Dispose()
     End Sub
 
 End Class

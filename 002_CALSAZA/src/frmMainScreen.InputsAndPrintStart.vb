@@ -254,12 +254,8 @@ Partial Public Class frmMainScreen
                 cmd_SC_Eco.Visible = True
             End If
             pBox_info.Visible = True
-            ' The icon is read from disk on every change; a missing file throws here.
-            Dim oldInfoImage As Image = pBox_info.BackgroundImage
-            Using infoSource As New Bitmap(Application.StartupPath & "\figures\logo\info.png")
-                pBox_info.BackgroundImage = New Bitmap(infoSource)
-            End Using
-            If oldInfoImage IsNot Nothing Then oldInfoImage.Dispose()
+            ' The icon is read from disk on every change.
+            CaricaIconaInfo()
             pBox_info.BackgroundImageLayout = ImageLayout.Zoom
             ' For model 120 the subcooling is forced to zero, converted to the displayed unit, and
             ' locked.
