@@ -31,8 +31,8 @@ Public Class UpdateScreen
 
         Dim sDestFileLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\CALSAZA-Setup.exe"
 
-        Dim sSourceFile_noAdmin As String = "http://downloads.example/public/files/CALSAZA-Setup_-_NoAdmin.exe"
-        Dim sSourceFile As String = "http://downloads.example/public/files/CALSAZA-Setup.exe"
+        Dim sSourceFile_noAdmin As String = "https://downloads.example/public/files/CALSAZA-Setup_-_NoAdmin.exe"
+        Dim sSourceFile As String = "https://downloads.example/public/files/CALSAZA-Setup.exe"
         If sender.name = "cmd_DwnNoAdmin" Then
             W.DownloadFileAsync(New Uri(sSourceFile_noAdmin), sDestFileLocation)
         Else
