@@ -177,13 +177,12 @@ Public Class ListWelrevioModels
                 If oleConn2 IsNot Nothing Then oleConn2.Close()
             End Try
         Else
-            ' Each of the five keys must already be in the list. If one is missing, FindIndex
-            ' returns -1 and the indexer throws before the remaining keys are removed.
-            xLista.Remove(xLista(xLista.FindIndex(Function(x) x.key = 130)))
-            xLista.Remove(xLista(xLista.FindIndex(Function(x) x.key = 150)))
-            xLista.Remove(xLista(xLista.FindIndex(Function(x) x.key = 166)))
-            xLista.Remove(xLista(xLista.FindIndex(Function(x) x.key = 240)))
-            xLista.Remove(xLista(xLista.FindIndex(Function(x) x.key = 170)))
+            ' A key that is not in the list (another group, or not in the database) is skipped.
+            xLista.RemoveAll(Function(x) x.key = 130)
+            xLista.RemoveAll(Function(x) x.key = 150)
+            xLista.RemoveAll(Function(x) x.key = 166)
+            xLista.RemoveAll(Function(x) x.key = 240)
+            xLista.RemoveAll(Function(x) x.key = 170)
         End If
 
         Return xLista.Count

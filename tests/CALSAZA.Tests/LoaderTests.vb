@@ -48,4 +48,16 @@ Public Class LoaderTests
         End With
     End Sub
 
+    ' Former types (ck_FormerTypes) come and go with ModifyList; in group 1 only four of the
+    ' five former keys are there to add and to take away again.
+    <Fact>
+    Public Sub FormerTypesOfOneGroupComeAndGo()
+        Dim famiglie As New ListWelrevioModels
+        famiglie.percorso = DB
+        famiglie.Group = 1
+        Dim n As Integer = famiglie.CreateList()
+        Assert.Equal(n + 4, famiglie.ModifyList(True))
+        Assert.Equal(n, famiglie.ModifyList(False))
+    End Sub
+
 End Class
