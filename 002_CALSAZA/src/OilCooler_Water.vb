@@ -300,12 +300,14 @@ Public Class OilCooler_Water
     End Function
 
     ''' <summary>
-    ''' Runs the full WaterFlow search first, so its results 0 and -1 enter the polynomial as flows.
-    ''' A flow of 0 gives Coeff_DP(ConfigPassi, 2)/100, floored at 0.
+    ''' Runs the full WaterFlow search first. Its -1 (duty below what the minimum flow exchanges) is
+    ''' taken at the minimum flow, as frm_OilCoolerScreen does, and its 0 (duty out of reach) gives 0.
     ''' </summary>
     Public Function PressureDrop(ByVal Q As Double, ByVal TinWater As Double, ByVal TinOil As Double, ByVal TOutOil As Double, ByVal vOil As Double, ByVal ConfigPassi As Integer)
         'Calcola la perdita di carico sia nel caso monopasso che bipasso
         Dim wf = WaterFlow(Q, TinWater, TinOil, TOutOil, vOil, ConfigPassi)
+        If wf = -1 Then wf = WaterFlow(ConfigPassi)
+        If wf = 0 Then Return 0.0
         PressureDrop = Me.xCoeff_DP(ConfigPassi, 0) * wf ^ 2 + Me.xCoeff_DP(ConfigPassi, 1) * wf + Me.xCoeff_DP(ConfigPassi, 2)
         PressureDrop = Math.Max(PressureDrop / 100, 0)
     End Function

@@ -9,6 +9,8 @@ Public Class OilCoolerWaterTests
             c.Coeff_mQoil(p) = 0.1
             c.Coeff_hH2O(p, 0) = 2000
             c.Coeff_hOil(p, 0) = 500
+            c.Coeff_DP(p, 1) = 0.5
+            c.Coeff_DP(p, 2) = 2
         Next
         Return c
     End Function
@@ -23,6 +25,8 @@ Public Class OilCoolerWaterTests
         Assert.Equal(-1.0, c.WaterFlow(100, 30, 80, 79, 900, 0))
         Assert.Equal(200.0, c.WaterFlow(0))
         Assert.Equal(300.0, c.WaterFlow(1))
+        ' ... and the pressure drop is the one at that flow.
+        Assert.Equal(c.PressureDrop(200.0, 0), c.PressureDrop(100, 30, 80, 79, 900, 0))
     End Sub
 
     ' Water as warm as the oil exchanges nothing (every trial of the search is NaN): the duty is
@@ -33,6 +37,8 @@ Public Class OilCoolerWaterTests
         Dim calcolo = Threading.Tasks.Task.Run(Function() c.WaterFlow(100, 80, 80, 79, 900, 0))
         Assert.True(calcolo.Wait(10000), "WaterFlow does not end")
         Assert.Equal(0.0, calcolo.Result)
+        ' With no flow there is no pressure drop to show either.
+        Assert.Equal(0.0, c.PressureDrop(100, 80, 80, 79, 900, 0))
     End Sub
 
 End Class
