@@ -128,9 +128,7 @@ Partial Public Class Cycle
                             MT(State - 1).F(i) = Sequenze(0).Freq(i)
                         Next i
                         For j = 1 To Sequenze.Count - 1
-                            If CurrentMass < mTarget Then
-                                CurrentMass = Sequenze(j).MassFlow * xHR1 / xHR
-                            ElseIf CurrentMass > Sequenze(j).MassFlow * xHR1 / xHR AndAlso Sequenze(j).MassFlow * xHR1 / xHR > mTarget Then
+                            If CurrentMass < mTarget OrElse (CurrentMass > Sequenze(j).MassFlow * xHR1 / xHR AndAlso Sequenze(j).MassFlow * xHR1 / xHR > mTarget) Then
                                 For i = 0 To k4
                                     MT(State - 1)(i) = Sequenze(j)(i)
                                     MT(State - 1).F(i) = Sequenze(j).Freq(i)
